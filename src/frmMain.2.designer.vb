@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesmanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DaybookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProfitLossToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BalanceSheetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JournalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EndOfYearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpeningStockToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BarcodeManagerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreditDebitToolStripSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CreditNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DebitNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeliveryReceiptToolStripSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeliveryNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReceiptNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OrderReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReturnReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhysicalStockRegisterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProductionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LogWindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblTrial As System.Windows.Forms.Label
+    Friend WithEvents plMenu As System.Windows.Forms.Panel
+    Friend WithEvents btnPayment As System.Windows.Forms.Button
+    Friend WithEvents btnPurchase As System.Windows.Forms.Button
+    Friend WithEvents btnLedger As System.Windows.Forms.Button
+    Friend WithEvents btnReceipt As System.Windows.Forms.Button
+    Friend WithEvents btnItem As System.Windows.Forms.Button
+    Friend WithEvents btnSales As System.Windows.Forms.Button
+    Friend WithEvents btnCustomer As System.Windows.Forms.Button
+    Friend WithEvents btnSupplier As System.Windows.Forms.Button
+    Friend WithEvents btnAnalysis As System.Windows.Forms.Button
+    Friend WithEvents btnAccReport As System.Windows.Forms.Button
+    Friend WithEvents btnSalesReport As System.Windows.Forms.Button
+    Friend WithEvents btnDaybook As System.Windows.Forms.Button
+    Friend WithEvents VoucherReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataMigrationMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ItemSearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CustomerSearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SupplierSearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents POSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ServiceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HSNCodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GSTReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ProductInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
