@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Starts Trader: builds it, starts the SQL Server stand-in on 127.0.0.1:1433 (data in ~/.trader)
+# unless something already listens there, then runs the program under Mono.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build Trader.sln -v q -nologo
+if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
+    mkdir -p "$HOME/.trader"
+    nohup dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 1433 "$HOME/.trader/sqldata" src/Database > "$HOME/.trader/sqlserver.log" 2>&1 &
+    until grep -q READY "$HOME/.trader/sqlserver.log"; do sleep 0.2; done
+fi
+export MONO_IOMAP=all
+exec mono src/bin/Debug/net48/Trader.exe

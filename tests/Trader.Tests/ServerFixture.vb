@@ -1,0 +1,51 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+' Starts the SQL Server stand-in (stubs/SqlServer) on a free loopback port with a fresh data
+' folder for the whole test run and points the program's DataSource at it.
+Public Class ServerFixture
+    Implements IDisposable
+
+    Public Shared ReadOnly Root As String = FindRoot()
+    Public ReadOnly DataFolder As String = Path.Combine(Path.GetTempPath(), "trader-tests-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Server As Process
+
+    Public Sub New()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        Dim dll As String = Directory.GetFiles(Path.Combine(Root, "stubs", "SqlServer", "bin"), "SqlServer.dll", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ " & port & " """ & DataFolder & """ """ & Path.Combine(Root, "src", "Database") & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        Server = Process.Start(psi)
+        Dim line As String
+        Do
+            line = Server.StandardOutput.ReadLine()
+            If line Is Nothing Then Throw New InvalidOperationException("The SQL Server stand-in did not start")
+        Loop Until line.StartsWith("READY")
+        DataSource = "127.0.0.1," & port
+        GCompanyCode = "DEMO"
+    End Sub
+
+    Private Shared Function FindRoot() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(d, "Trader.sln"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return d
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If cn IsNot Nothing Then cn.Dispose() : cn = Nothing
+        If Not Server.HasExited Then Server.Kill()
+        Server.WaitForExit(5000)
+    End Sub
+End Class
+
+<CollectionDefinition("Server")>
+Public Class ServerCollection
+    Implements ICollectionFixture(Of ServerFixture)
+End Class
