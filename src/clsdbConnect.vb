@@ -55,11 +55,12 @@ Public Class clsdbConnect
         End Try
     End Function
 
-    Public Function GetDataTable(ByVal Query As String, ByVal Msg As Boolean) As DataTable
+    Public Function GetDataTable(ByVal Query As String, ByVal Msg As Boolean, ByVal ParamArray Params() As SqlParameter) As DataTable
         Dim dt As New DataTable
         Dim con As SqlConnection = Connection()
         Try
             Dim da As New SqlDataAdapter(Command(con, Query))
+            da.SelectCommand.Parameters.AddRange(Params)
             da.Fill(dt)
         Catch ex As Exception
             If Msg = False Then Throw
@@ -86,10 +87,12 @@ Public Class clsdbConnect
     End Function
 
     ' Rows affected.
-    Public Function ExecuteQuery(ByVal Query As String) As Integer
+    Public Function ExecuteQuery(ByVal Query As String, ByVal ParamArray Params() As SqlParameter) As Integer
         Dim con As SqlConnection = Connection()
         Try
-            Return Command(con, Query).ExecuteNonQuery()
+            Dim cmd As SqlCommand = Command(con, Query)
+            cmd.Parameters.AddRange(Params)
+            Return cmd.ExecuteNonQuery()
         Finally
             Release(con)
         End Try

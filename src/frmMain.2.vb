@@ -42,7 +42,7 @@ Partial Public Class frmMain
         Me.Close()
     End Sub
 
-    Private Sub CategoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CategoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CategoryToolStripMenuItem.Click
         frmCategory.MdiParent = Me
         frmCategory.LoadWindow(False, 0, False, Nothing)
         frmCategory.Show()
@@ -50,7 +50,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub ItemMasterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ItemMasterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemMasterToolStripMenuItem.Click
         ' A new frmItem is created on each click, so several item windows can be open at once.
         ' Most other menus reuse a single default instance, which Show and Activate bring to the
         ' front.
@@ -61,7 +61,7 @@ Partial Public Class frmMain
         frm.Activate()
     End Sub
 
-    Private Sub ManufacturerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManufacturerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManufacturerToolStripMenuItem.Click
         frmManufacturer.MdiParent = Me
         frmManufacturer.LoadWindow(False, 0, False, Nothing)
         frmManufacturer.Show()
@@ -69,13 +69,13 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub AccountGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AccountGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccountGroupToolStripMenuItem.Click
         frmAccountGroup.MdiParent = Me
         frmAccountGroup.Show()
         frmAccountGroup.Activate()
     End Sub
 
-    Private Sub LedgerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LedgerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LedgerToolStripMenuItem.Click
         frmLedger.MdiParent = Me
         frmLedger.Show()
         frmLedger.Activate()
@@ -88,7 +88,7 @@ Partial Public Class frmMain
         frmSalesMan.Activate()
     End Sub
 
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Application.Exit calls skip the prompt and the auto backup. ExitToolStripMenuItem_Click
         ' runs its own backup first, so the backup is not run twice.
         If e.CloseReason = CloseReason.ApplicationExitCall Then
@@ -110,7 +110,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Menu and status strip stay disabled for the rest of this method. Changing
         ' mnuMain.Enabled later fires mnuMain_EnabledChanged, which applies the feature flags.
@@ -334,7 +334,7 @@ gq1:    Try
 
     End Sub
 
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         ' The window is forced to full screen width and 30 px less than the screen height on every
         ' resize: a 1920x1080 screen gives 1920x1050.
@@ -347,7 +347,7 @@ gq1:    Try
         Me.btnMenu.Left = Me.Width - Me.plMenu.Width - 12
     End Sub
 
-    Private Sub CustomerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CustomerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomerToolStripMenuItem.Click
         frmParty.MdiParent = Me
         ' Customer and Supplier share one frmParty instance. Clicking the other menu re-runs
         ' LoadWindow on the window that is already open and switches its mode.
@@ -357,51 +357,51 @@ gq1:    Try
     End Sub
 
 
-    Private Sub SupplierToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SupplierToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SupplierToolStripMenuItem.Click
         frmParty.MdiParent = Me
         frmParty.LoadWindow("Supplier", False, 0, False, Nothing)
         frmParty.Show()
         frmParty.Activate()
     End Sub
 
-    Private Sub EditWindowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EditWindowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditWindowToolStripMenuItem.Click
         frmEditWindow.MdiParent = Me
         frmEditWindow.Show()
         frmEditWindow.Activate()
     End Sub
 
-    Private Sub StockReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StockReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StockReportsToolStripMenuItem.Click
         frmStockReports.MdiParent = Me
         frmStockReports.Show()
         frmStockReports.Activate()
     End Sub
 
 
-    Private Sub SalesRepToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesRepToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesRepToolStripMenuItem.Click
         frmSalesReport.MdiParent = Me
         frmSalesReport.Show()
         frmSalesReport.Activate()
     End Sub
 
-    Private Sub PurchaseReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PurchaseReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseReportsToolStripMenuItem.Click
         frmPurchaseReport.MdiParent = Me
         frmPurchaseReport.Show()
         frmPurchaseReport.Activate()
     End Sub
 
-    Private Sub ApplicatonSettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplicatonSettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApplicatonSettingsToolStripMenuItem.Click
         frmApplicationSettings.MdiParent = Me
         frmApplicationSettings.Show()
         frmApplicationSettings.Activate()
     End Sub
 
-    Private Sub CreateCompanyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CreateCompanyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateCompanyToolStripMenuItem.Click
         frmCompany.MdiParent = Me
         frmCompany.Show()
         frmCompany.Activate()
     End Sub
 
-    Private Sub TrialBalanceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TrialBalanceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrialBalanceToolStripMenuItem.Click
         ' Each finance report opens in its own new window, so a trial balance and a day book can
         ' be open side by side.
         Dim frmF As New frmFinanceReport
@@ -411,7 +411,7 @@ gq1:    Try
         frmF.Activate()
     End Sub
 
-    Private Sub AccountsReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AccountsReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccountsReportsToolStripMenuItem.Click
         frmAccountsReports.MdiParent = Me
         frmAccountsReports.Show()
         frmAccountsReports.Activate()
@@ -431,14 +431,27 @@ gq1:    Try
 
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' The backup is run here because FormClosing skips it for Application.Exit.
         If GAutoBackup = True Then AutoBackup()
         Application.Exit()
     End Sub
 
+    ' Backs up the company database into GAutoBackupPath, one file per exit.
+    Private Sub AutoBackup()
+        IO.Directory.CreateDirectory(GAutoBackupPath)
+        Dim cmd As New SqlClient.SqlCommand("BACKUP DATABASE [TPP" & GCompanyCode.Replace("]", "]]") & "] TO DISK = @Path", New SqlClient.SqlConnection(clsdbConnect.ConnectionString("master")))
+        cmd.Parameters.AddWithValue("@Path", GAutoBackupPath & "\TPP" & GCompanyCode & "_" & Format(Now, "yyyyMMdd_HHmmss") & ".BAK")
+        cmd.Connection.Open()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cmd.Connection.Dispose()
+        End Try
+    End Sub
 
-    Private Sub BackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    Private Sub BackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupToolStripMenuItem.Click
         Try
 
             ' Arguments are joined with single spaces and no quotes, so each value must contain no
@@ -461,7 +474,7 @@ gq1:    Try
     End Sub
 
 
-    Private Sub CalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalculator.Click
+    Private Sub CalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalculator.Click, CalculatorToolStripMenuItem.Click
 
         Try
 
@@ -473,27 +486,27 @@ gq1:    Try
     End Sub
 
 
-    Private Sub AboutUsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutUsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutUsToolStripMenuItem.Click
         frmAboutBox.MdiParent = Me
         frmAboutBox.Show()
         frmAboutBox.Activate()
     End Sub
 
-    Private Sub UserGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UserGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserGroupToolStripMenuItem.Click
         frmUserGroups.MdiParent = Me
         frmUserGroups.Show()
         frmUserGroups.Activate()
 
     End Sub
 
-    Private Sub ChangePasswordToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChangePasswordToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordToolStripMenuItem1.Click
         frmChangePassword.MdiParent = Me
         frmChangePassword.Show()
         frmChangePassword.Activate()
 
     End Sub
 
-    Private Sub UserToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UserToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserToolStripMenuItem.Click
         frmUser.MdiParent = Me
         frmUser.Show()
         frmUser.Activate()
@@ -557,7 +570,7 @@ gq1:    Try
     End Sub
 
 
-    Private Sub mnuMain_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuMain_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMain.EnabledChanged
         ' These flags are applied again every time the menu's Enabled state changes.
         Me.PriceListToolStripMenuItem.Visible = GPriceList
         Me.ItemOfferToolStripMenuItem.Visible = GOffer
@@ -600,7 +613,7 @@ gq1:    Try
 
     End Sub
 
-    Private Sub RegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterToolStripMenuItem.Click
         frmRegister.MdiParent = Me
         frmRegister.Show()
         frmRegister.Activate()

@@ -57,7 +57,7 @@ Partial Public Class frmMain
         frmGSTR1Report.Activate()
     End Sub
 
-    Private Sub ToolStripStatusUrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripStatusUrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusUrl.Click
         ' Opens the web page only when the product name matches this value; otherwise the click
         ' does nothing.
         If PNAME = "CONTOSO SYSTEMS" Then

@@ -251,6 +251,63 @@ Partial Public Class frmPurchase
         End Try
     End Sub
 
+    Private Sub grd_KeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyDown
+        ' F3 opens a blank item form only from the item code column, while F4 works from any column.
+        If Me.grd.ActiveCell.Col = ICo Then
+            If e.KeyCode = Keys.F3 Then
+                Dim f As New frmItem
+                f.MdiParent = frmMain
+                f.LoadWindow(False, 0, True, Me)
+                f.Show()
+                f.Activate()
+            End If
+        End If
+        If e.KeyCode = Keys.F4 Then
+            ' A row with no item id, such as the entry row, gives 0, and no item form opens.
+            Dim ItemID As Integer = Val(grd.Cell(grd.ActiveCell.Row, IId).Text)
+            If ItemID <> 0 Then
+                Dim f As New frmItem
+                f.MdiParent = frmMain
+                f.LoadWindow(True, ItemID, True, Me)
+                f.Show()
+                f.Activate()
+            End If
+        End If
+        If e.KeyCode = Keys.F8 Then
+            ' Only item rows can be deleted, never the header or the trailing entry row, and the
+            ' totals are redone at once.
+            If grd.ActiveCell.Row > 0 And grd.ActiveCell.Row < grd.Rows - 1 Then
+                grd.Row(grd.ActiveCell.Row).Delete()
+                Summation()
+            End If
+        End If
+    End Sub
+    Private Sub grd_KeyUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyUp
+        If e.KeyCode = Keys.Enter Then
+            ' Enter in the taxable column sends focus back to the item code of the entry row.
+            If Me.grd.ActiveCell.Col = txbl Then grd.Cell(grd.Rows - 1, ICo).SetFocus()
+        End If
+
+        ' Gross comes from the purchase rate; the sales rate sets margin and unit prices.
+        If grd.ActiveCell.Col = Qty Or grd.ActiveCell.Col = PRat Or grd.ActiveCell.Col = Rat Or grd.ActiveCell.Col = DisPer Then
+            Calculation(grd.ActiveCell.Row)
+        End If
+        ' An edited item discount amount is first turned back into a percentage, and then the row
+        ' is recalculated.
+        If grd.ActiveCell.Col = DisAmt Then
+            CalculateRevDis(grd.ActiveCell.Row)
+            Calculation(grd.ActiveCell.Row)
+        End If
+        ' A change to free quantity changes only the totals, so the row is not recalculated.
+        If grd.ActiveCell.Col = Free Then
+            Summation()
+        End If
+        ' The price calculator percentages (shown by chkRatePerCal) set S.Rate and MRP.
+        If grd.ActiveCell.Col = SRP Or grd.ActiveCell.Col = MEP Or grd.ActiveCell.Col = SMP Then AutoPerCal(grd.ActiveCell.Row)
+        ' MRP and pack change only the per-unit prices.
+        If grd.ActiveCell.Col = MRP Or grd.ActiveCell.Col = Pak Then CalculateSalesPrice(grd.ActiveCell.Row)
+    End Sub
+
     Private Sub cboBillType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBillType.SelectedIndexChanged
 
     End Sub
@@ -301,7 +358,7 @@ Partial Public Class frmPurchase
         BillType()
     End Sub
 
-    Private Sub cboParty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboParty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParty.TextChanged
         If txtParty.Text = "" Then
             ' With the state just set to the company state, the check below gives INTRASTATE
             ' unless the combo rejects that text.

@@ -39,18 +39,19 @@ Partial Public Class frmPurchase
     Public WithEvents txtParty As System.Windows.Forms.TextBox
 
 #Region "Form Events"
-    Private Sub frmPurchase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmPurchase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.F2 Then Save(sender, e)
         If e.KeyCode = Keys.F11 Then ShowProfit()
     End Sub
-    Private Sub frmPurchase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmPurchase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cboState.Text = GCompanyState
         cboBillType.Text = "NONE"
         cboMOP.SelectedIndex = 0
         cboTaxType.SelectedIndex = 1
         cboPurchaseOrder.SelectedIndex = 0
         cboReceiptNote.SelectedIndex = 0
+        obj = New clsdbConnect("") 'Initialise DB Object
         bw.RunWorkerAsync()
         timer.Start()
         Dim dt As DataTable

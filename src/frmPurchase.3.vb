@@ -393,4 +393,68 @@ Partial Public Class frmPurchase
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Clears the grid, totals and supplier for a new bill. The invoice number is the supplier's,
+    ''' so it is left blank; the next voucher number is already in txt from Bind.
+    ''' </summary>
+    Public Sub NewEntry()
+        ' Setting Rows to 1 drops every item row, and setting it to 2 adds the single blank entry
+        ' row that the totals loop and F8 rely on.
+        grd.Rows = 1
+        grd.Rows = 2
+        Me.lblQty.Text = Val("0").ToString(FixQFormat)
+        Me.lblFree.Text = Val("0").ToString(FixQFormat)
+        Me.lblGrossAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblItemDiscount.Text = "0.00"
+        Me.lblAmount.Text = Val("0").ToString(FixCFormat)
+        Me.lblCGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblSGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblIGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblCessAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblTaxAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblTaxableAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblNonTaxAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblNetAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblSOH.Text = Val("0").ToString(FixQFormat)
+        Me.txtOtherExpense.Text = "0.00"
+        Me.txtDiscountPer.Text = "0.00"
+        Me.txtDiscount.Text = "0.00"
+        Me.txtRoundOff.Text = "0.00"
+        Me.txtInvDisPer.Text = "0.00"
+        Me.txtInvDiscount.Text = "0.00"
+        Me.txtFreightCharge.Text = "0.00"
+        Me.txtCustomsDuty.Text = "0.00"
+        Me.lblTotal.Text = Val("0").ToString(FixBFormat)
+        Me.txtNarration.Text = ""
+        Me.txtInvNo.Text = ""
+        Me.txtRefNo.Text = ""
+        ' The supplier's invoice number is typed first, but barcode mode or GSetFocusonItem moves
+        ' focus to the item code of the entry row.
+        Me.txtInvNo.Focus()
+        If BarCode Then
+            grd.Cell(grd.Rows - 1, ICo).SetFocus()
+        Else
+            If GSetFocusonItem Then grd.Cell(grd.Rows - 1, ICo).SetFocus()
+        End If
+        ' Clearing the party runs cboParty_TextChanged, which resets the state, GSTIN and supply.
+        txtParty.Text = ""
+        txtParty.Tag = "101"
+        lblLedgerBalance.Text = ""
+        cboMOP.SelectedIndex = 0
+        lblTotal.Tag = "0"
+        ' SOP and DNP are kept: LoadData calls this after a purchase order or receipt note is
+        ' picked.
+        ie = False
+        invImp = False
+        strSql = ""
+        ' DateTimePicker throws if LoginDate is outside its range, and the picker then keeps its
+        ' previous date.
+        Try
+            dtpDate.Value = LoginDate
+            dtpStockDate.Value = LoginDate
+        Catch ex As Exception
+
+        End Try
+    End Sub
 End Class

@@ -369,6 +369,70 @@ Partial Public Class frmPurchase
         ' Totals are refreshed after every row change, so they always show this row's new figures.
         Call Summation()
     End Sub
+    ''' <summary>
+    ''' Totals item rows 1 to Rows-2 into the labels SaveBill stores. Any error in the loop leaves the
+    ''' labels part-summed and skips BillType, because the error is swallowed.
+    ''' </summary>
+    Public Sub Summation()
+        Try
+            Dim i As Integer
+            Me.lblQty.Text = 0
+            Me.lblFree.Text = 0
+            Me.lblGrossAmt.Text = 0
+            Me.lblTaxAmt.Text = 0
+            Me.lblItemDiscount.Text = 0
+            Me.lblAmount.Text = 0
+            Me.lblNetAmt.Text = 0
+            Me.lblTotal.Text = 0
+            Me.lblTaxableAmt.Text = 0
+            Me.lblNonTaxAmt.Text = 0
+            Me.lblCGSTAmt.Text = 0
+            Me.lblSGSTAmt.Text = 0
+            Me.lblIGSTAmt.Text = 0
+            Me.lblCessAmt.Text = 0
+            ' Row 0 is the header and the last row is the blank entry row, so only the rows
+            ' between them are totalled.
+            For i = 1 To grd.Rows - 2
+                ' The total quantity includes free quantity, which is also totalled on its own in
+                ' lblFree, as in the sales bill.
+                Me.lblQty.Text = Val(lblQty.Text) + Val(grd.Cell(i, Qty).Text) + Val(grd.Cell(i, Free).Text)
+                Me.lblFree.Text = Val(lblFree.Text) + Val(grd.Cell(i, Free).Text)
+                Me.lblGrossAmt.Text = Val(Me.lblGrossAmt.Text) + Val(grd.Cell(i, GroAmt).Text)
+                Me.lblItemDiscount.Text = Val(lblItemDiscount.Text) + Val(grd.Cell(i, DisAmt).Text)
+                Me.lblAmount.Text = Val(Me.lblAmount.Text) + Val(grd.Cell(i, Amt).Text)
+                Me.lblCGSTAmt.Text = Val(Me.lblCGSTAmt.Text) + Val(grd.Cell(i, CAmt).Text)
+                Me.lblSGSTAmt.Text = Val(Me.lblSGSTAmt.Text) + Val(grd.Cell(i, SAmt).Text)
+                Me.lblIGSTAmt.Text = Val(Me.lblIGSTAmt.Text) + Val(grd.Cell(i, IAmt).Text)
+                Me.lblCessAmt.Text = Val(Me.lblCessAmt.Text) + Val(grd.Cell(i, CSAmt).Text)
+                Me.lblTaxAmt.Text = Val(Me.lblTaxAmt.Text) + Val(grd.Cell(i, TaxAmt).Text)
+                ' Taxable value is counted only for rows with a non-zero tax percent, but
+                ' non-taxable value is added for every row.
+                If Val(grd.Cell(i, TPer).Text) <> 0 Then Me.lblTaxableAmt.Text = Val(Me.lblTaxableAmt.Text) + Val(grd.Cell(i, txbl).Text)
+                Me.lblNonTaxAmt.Text = Val(Me.lblNonTaxAmt.Text) + Val(grd.Cell(i, Ntxbl).Text)
+                Me.lblNetAmt.Text = Val(Me.lblNetAmt.Text) + Val(grd.Cell(i, NetAmt).Text)
+            Next i
+            ' The same total the discount, other expense and round-off boxes build, from the
+            ' unrounded net sum.
+            Me.lblTotal.Text = Val(Me.lblNetAmt.Text) - Val(txtDiscount.Text) + Val(txtRoundOff.Text)
+            If GIncludeExpense Then Me.lblTotal.Text = Val(Me.lblTotal.Text) + Val(txtOtherExpense.Text) + Val(txtFreightCharge.Text)
+            Me.lblTotal.Text = Math.Round(Val(Me.lblTotal.Text), GBillAmtRound, MidpointRounding.AwayFromZero).ToString(FixBFormat)
+            Me.lblQty.Text = Math.Round(Val(lblQty.Text), GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            Me.lblFree.Text = Math.Round(Val(lblFree.Text), GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            Me.lblGrossAmt.Text = Math.Round(Val(lblGrossAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblItemDiscount.Text = Math.Round(Val(lblItemDiscount.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString("0.00")
+            Me.lblAmount.Text = Math.Round(Val(lblAmount.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblCGSTAmt.Text = Math.Round(Val(Me.lblCGSTAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblSGSTAmt.Text = Math.Round(Val(Me.lblSGSTAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblIGSTAmt.Text = Math.Round(Val(Me.lblIGSTAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblCessAmt.Text = Math.Round(Val(Me.lblCessAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblTaxAmt.Text = Math.Round(Val(Me.lblTaxAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblTaxableAmt.Text = Math.Round(Val(Me.lblTaxableAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblNonTaxAmt.Text = Math.Round(Val(Me.lblNonTaxAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            Me.lblNetAmt.Text = Math.Round(Val(Me.lblNetAmt.Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            BillType()
+        Catch ' ignore all error
+        End Try
+    End Sub
     Sub CalculateSalesPrice(ByVal e As Integer)
         ' A zero or blank pack leaves the per-unit prices as they were.
         If Val(grd.Cell(e, Pak).Text) = 0 Then Exit Sub

@@ -321,6 +321,26 @@ Partial Public Class frmPurchase
             If drCH("EmpCode").ToString = EMPCode Then CheckSM = True
         Next
     End Function
+    ''' <summary>
+    ''' True when the code is among the batches SaveBill has just read into dtBatch, which holds
+    ''' every tblBatch row whose code is in the grid.
+    ''' </summary>
+    Function CheckBatchExist(ByVal BatchCode As String) As Boolean
+        For Each drCH As DataRow In dtBatch.Rows
+            If drCH("BatchCode").ToString = BatchCode Then Return True
+        Next
+        Return False
+    End Function
+    ''' <summary>
+    ''' As CheckBatchExist, but the batch must also belong to this item, since a tblBatch row is
+    ''' updated by code and ItemID together.
+    ''' </summary>
+    Function CheckMBatchExist(ByVal BatchCode As String, ByVal ItemID As Integer) As Boolean
+        For Each drCH As DataRow In dtBatch.Rows
+            If drCH("BatchCode").ToString = BatchCode And Val(drCH("ItemID").ToString) = ItemID Then Return True
+        Next
+        Return False
+    End Function
 
     Private Sub cboSalesMan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboSalesMan.KeyDown
         SetFocus(e)

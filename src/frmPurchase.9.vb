@@ -28,6 +28,13 @@ Partial Public Class frmPurchase
         End If
     End Sub
 
+    Private Sub Save(sender As Object, e As EventArgs) Handles SaveToolStripButton.Click
+        ' While Savings is True, a click does nothing, so a save in progress is not started twice.
+        If Not Savings Then
+            SaveBill()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Errors are swallowed. A failure on any write silently skips all the settings after it.
     ''' </summary>
@@ -198,7 +205,7 @@ Partial Public Class frmPurchase
     ''' This prompts only in new-entry mode with more than two rows. Answering No cancels the close
     ''' and skips SaveWindow. In every other case the window settings are saved.
     ''' </summary>
-    Private Sub frmPurchase_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmPurchase_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If grd.Rows > 2 And EditMode = False Then
             If MessageBox.Show("do you want to close this window", "Sales", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True

@@ -326,7 +326,7 @@ Partial Public Class frmPurchase
         End If
 
         'Non Taxable Amount of SGST
-        If CNT > 0 Then
+        If STNT > 0 Then
             TaxF = 71
             strSql &= "INSERT INTO [tblAccounts] ([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1],[AmountD],[SalesManID]," &
             "[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) VALUES(" & AccID & "," & ID & ",'" & InvNoText & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "','" & VchDate & "'," &

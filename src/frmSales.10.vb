@@ -2,10 +2,6 @@ Imports FlexCell
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 #Region "Variables"
-    'Column Index Of Grid
-    Public Const Qty As Integer = 8, Free As Integer = 9, Unt As Integer = 10, Rat As Integer = 13, _
-    DisPer As Integer = 15, txbl As Integer = 18, CPer As Integer = 20, _
-    taxInc As Integer = 30, SOH As Integer = 35, com As Integer = 45
 
 #End Region
 

@@ -6,6 +6,76 @@ Imports System.Math
 Partial Public Class frmSales
     Inherits Form
 
+    ''' <summary>
+    ''' Appends the tblAccounts pairs of the sales bill to strSql and runs none of them, as
+    ''' frmPurchase.VoucherInsert does for a purchase. AccID is ByVal; each row takes the next
+    ''' number from it, and the tax rows come last.
+    ''' </summary>
+    Public Sub VoucherInsert(ByVal ID As Integer, ByVal VchTypeID As Integer, ByVal AccID As Integer, ByVal CCId As Integer)
+        Dim TrDate As Date = dtpDate.Value.Date
+        TrDate = TrDate.AddHours(Now.Hour)
+        TrDate = TrDate.AddMinutes(Now.Minute)
+        TrDate = TrDate.AddSeconds(Now.Second)
+        Dim PartyId As Integer
+        Dim PartyName As String = ""
+        Dim CashTag As Short
+        Try
+            If cboMOP.Text = "Cash" Then CashTag = 0 Else CashTag = 1
+            ' Cash and Mixed bills debit the cash ledger 3, credit bills the party in txtParty.Tag.
+            If cboMOP.Text = "Cash" Or cboMOP.Text = "Mixed" Then
+                PartyId = LI.Cash
+            Else
+                PartyId = CInt(Val(txtParty.Tag))
+                PartyName = txtParty.Text
+            End If
+
+            ' Tax, other expense and freight get their own pairs. A Mixed bill moves its card, UPI
+            ' and credit parts off the cash ledger, and cash keeps the rest.
+            Dim Amt As Double = Val(lblTotal.Text) - Val(lblTaxAmt.Text) - Val(txtOtherExpense.Text) - Val(txtFreightCharge.Text)
+            If cboMOP.Text = "Mixed" Then Amt = Amt - Val(lblCardAmount.Text) - Val(lblUPIAmount.Text) - Val(lblCreditAmt.Text)
+            VoucherPair(ID, VchTypeID, TrDate, PartyId, PartyName, LI.Sales, "SALES", Amt, CashTag, CCId, AccID)
+            If cboMOP.Text = "Mixed" Then
+                If Val(lblCardAmount.Text) > 0 Then VoucherPair(ID, VchTypeID, TrDate, CInt(Val(lblBankLedger.Tag)), lblBankLedger.Text, LI.Sales, "SALES", Val(lblCardAmount.Text), CashTag, CCId, AccID)
+                If Val(lblUPIAmount.Text) > 0 Then VoucherPair(ID, VchTypeID, TrDate, CInt(Val(lblUPIBankLedger.Tag)), lblUPIBankLedger.Text, LI.Sales, "SALES", Val(lblUPIAmount.Text), CashTag, CCId, AccID)
+                If Val(lblCreditAmt.Text) > 0 Then VoucherPair(ID, VchTypeID, TrDate, CInt(Val(txtParty.Tag)), txtParty.Text, LI.Sales, "SALES", Val(lblCreditAmt.Text), CashTag, CCId, AccID)
+            End If
+            If Val(txtOtherExpense.Text) > 0 Then VoucherPair(ID, VchTypeID, TrDate, PartyId, PartyName, LI.OtherExpense, "OTHER EXPENSE", Val(txtOtherExpense.Text), CashTag, CCId, AccID)
+            If Val(txtFreightCharge.Text) > 0 Then VoucherPair(ID, VchTypeID, TrDate, PartyId, PartyName, LI.FreightCharges, "FREIGHT CHARGES", Val(txtFreightCharge.Text), CashTag, CCId, AccID)
+
+            If chkTax.Checked = True Then
+                If Val(lblTaxAmt.Text) > 0 Then TaxSplitPosting(ID, VchTypeID, TrDate, "To Sales,GST Collected", PartyId, CashTag, AccID, CCId)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Appends one pair to strSql: DrLID debited and CrLID credited with the same amount, and moves
+    ''' AccID past both rows. A debit row with no name (cash) is named after what it pays for.
+    ''' </summary>
+    Private Sub VoucherPair(ByVal ID As Integer, ByVal VchTypeID As Integer, ByVal TrDate As Date, ByVal DrLID As Integer, ByVal DrName As String, ByVal CrLID As Integer, ByVal CrName As String, ByVal Amount As Double, ByVal CashTag As Short, ByVal CCId As Integer, ByRef AccID As Integer)
+        If DrName = "" Then DrName = CrName
+        Dim InvNo As String = Replace(txtInvNo.Text, "'", "''")
+        Dim Narration As String = Replace(txtNarration.Text, "'", "''")
+        Dim strLine As String = "INSERT INTO [tblAccounts] " _
+            & "([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
+            & "[Particulars],[Particulars1],[AmountD],[SalesManID],[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) " _
+            & "VALUES(" & AccID & "," & ID & ",'" & InvNo & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "','" & TrDate & "'," _
+            & DrLID & ",'Dr'," & CrLID & ",'To Sales,GST Collected','" & Replace(DrName, "'", "''") & "'," & Amount & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value _
+            & ",'" & Narration & "'," & CashTag & "," & CCId & "," & ID & ",'To Sales')"
+        strSql = strSql & strLine & vbCrLf
+        AccID = AccID + 1
+        strLine = "INSERT INTO [tblAccounts] " _
+            & "([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
+            & "[Particulars],[Particulars1],[AmountC],[SalesManID],[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) " _
+            & "VALUES(" & AccID & "," & ID & ",'" & InvNo & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "','" & TrDate & "'," _
+            & CrLID & ",'Cr'," & DrLID & ",'To Sales,GST Collected','" & CrName & "'," & Amount & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value _
+            & ",'" & Narration & "',1," & CCId & "," & ID & ",'To Sales')"
+        strSql = strSql & strLine & vbCrLf
+        AccID = AccID + 1
+    End Sub
+
     Sub TaxSplitPosting(ByVal ID As Integer, ByVal VchTypeID As Integer, ByVal VchDate As Date, ByVal Particulars As String, ByVal LID1 As Integer, ByVal Key As Integer, ByVal AccId As Integer, ByVal CCId As Integer)
         Dim vGst28 As Double
         Dim vGst18 As Double

@@ -8,7 +8,6 @@ Partial Public Class frmSales
     ''' discount amount). The literals 7, 11, 12, 13 and 40 stand for MRP, PRat, CRat, Rat and Pak,
     ''' so renumbering a constant means updating those literals as well.
     ''' </summary>
-    Public Const Qty As Integer = 8
     ' variables
 
     ''' <summary>

@@ -302,6 +302,55 @@ Partial Public Class frmStockJournal
 
         End Try
     End Sub
+    Private Sub grd_KeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyDown
+        ' F3 opens a blank item form only from column 3, while F4 works from any column.
+        If Me.grd.ActiveCell.Col = 3 Then
+            If e.KeyCode = Keys.F3 Then
+                Dim f As New frmItem
+                f.MdiParent = frmMain
+                f.LoadWindow(False, 0, True, Me)
+                f.Show()
+                f.Activate()
+            End If
+        End If
+        If e.KeyCode = Keys.F4 Then
+            Dim ItemID As Integer = Val(grd.Cell(grd.ActiveCell.Row, 2).Text)
+            If ItemID <> 0 Then
+                Dim f As New frmItem
+                f.MdiParent = frmMain
+                f.LoadWindow(True, ItemID, True, Me)
+                f.Show()
+                f.Activate()
+            End If
+        End If
+        If e.KeyCode = Keys.F8 Then
+            ' Only item rows can be deleted, never the header or the trailing entry row.
+            If grd.ActiveCell.Row > 0 And grd.ActiveCell.Row < grd.Rows - 1 Then
+                grd.Row(grd.ActiveCell.Row).Delete()
+                Summation()
+            End If
+        End If
+    End Sub
+    Private Sub grd_KeyUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyUp
+        If e.KeyCode = Keys.Enter Then
+            If Me.grd.ActiveCell.Col = txbl Then grd.Cell(grd.Rows - 1, 3).SetFocus()
+        End If
+        If grd.ActiveCell.Col = Qty Or grd.ActiveCell.Col = Rat Or grd.ActiveCell.Col = DisPer Then
+            Calculation(grd.ActiveCell.Row)
+        End If
+        If grd.ActiveCell.Col = DisAmt Then
+            CalculateRevDis(grd.ActiveCell.Row)
+            Calculation(grd.ActiveCell.Row)
+        End If
+        If grd.ActiveCell.Col = Free Then
+            Summation()
+        End If
+        ' Physical stock turns the counted quantity into stock in or out. StockAdjust also points
+        ' Qty at this row's column before recalculating, so a rate change goes through it too.
+        If ParentVoucher = "PhysicalStock" And (grd.ActiveCell.Col = AQt Or grd.ActiveCell.Col = Rat) Then StockAdjust(grd.ActiveCell.Row)
+        ' The price calculator percentages set S.Rate and MRP from P.Rate.
+        If grd.ActiveCell.Col = SRP Or grd.ActiveCell.Col = 16 Then AutoPerCal(grd.ActiveCell.Row)
+    End Sub
     Private Sub cboTaxType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTaxType.SelectedIndexChanged
         Dim i As Integer
 
@@ -460,7 +509,7 @@ Partial Public Class frmStockJournal
     End Sub
 
 
-    Private Sub frmStockJournal_Activated(sender As Object, e As EventArgs)
+    Private Sub frmStockJournal_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
     End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class frmStockJournal
     Public WithEvents cboCostCenter As System.Windows.Forms.ComboBox
     Public WithEvents txtParty As System.Windows.Forms.TextBox
 
-    Private Sub frmStockJournal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmStockJournal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A new entry with more than two grid rows asks before closing. Edit mode closes without
         ' asking. Answering No cancels the close and skips SaveWindow.
         If grd.Rows > 2 And Not EditMode Then
@@ -47,7 +47,7 @@ Partial Public Class frmStockJournal
         SaveWindow()
     End Sub
 
-    Private Sub frmStockJournal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmStockJournal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         End If
@@ -57,11 +57,12 @@ Partial Public Class frmStockJournal
         End If
     End Sub
 
-    Private Sub frmStockJournal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmStockJournal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cboMOP.SelectedIndex = 0   'PAYMENT MODE OF JOURNAL,,, CASH,BANK,CHECK,CARD...
         cboTaxType.SelectedIndex = 1   ' BOTH INCO.. TAX TYPE..
         cboState.Text = GCompanyState
         cboBillType.SelectedIndex = 0  ' BILL OF SUPPLY OR TAX INVOICE
+        obj = New clsdbConnect("") 'Initialise DB Object
         bw.RunWorkerAsync()     ' POPULATE LEDGER
         timer.Start()
         ' Single quotes in VchType are doubled so the value stays inside the SQL literal.

@@ -140,4 +140,58 @@ Partial Public Class frmStockJournal
         iLoad = False
     End Sub
 
+    ''' <summary>
+    ''' Clears the grid and totals for a new voucher and proposes the next voucher number.
+    ''' </summary>
+    Public Sub NewEntry()
+        ' Rows 1 then 2 drops every item row and leaves the one blank entry row.
+        grd.Rows = 1
+        grd.Rows = 2
+        Me.lblQtyIn.Text = Val("0").ToString(FixQFormat)
+        Me.lblQtyOut.Text = Val("0").ToString(FixQFormat)
+        Me.lblFreeIn.Text = Val("0").ToString(FixQFormat)
+        Me.lblFreeOut.Text = Val("0").ToString(FixQFormat)
+        Me.lblGrossAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblItemDiscount.Text = "0.00"
+        Me.lblAmount.Text = Val("0").ToString(FixCFormat)
+        Me.lblCGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblSGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblIGSTAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblCessAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblTaxAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblTaxableAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblNonTaxAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblNetAmt.Text = Val("0").ToString(FixCFormat)
+        Me.lblSOH.Text = Val("0").ToString(FixQFormat)
+        Me.txtOtherExpense.Text = "0.00"
+        Me.txtDiscountPer.Text = "0.00"
+        Me.txtDiscount.Text = "0.00"
+        Me.txtRoundOff.Text = "0.00"
+        Me.txtInvDisPer.Text = "0.00"
+        Me.txtInvDiscount.Text = "0.00"
+        Me.lblTotal.Text = Val("0").ToString(FixBFormat)
+        Me.txtNarration.Text = ""
+        ' The same next number Bind proposes; stock journals have no prefix.
+        Me.txtInvNo.Text = obj.GetVchID("AN", "tblStockJournal", VchType).ToString
+        Me.dtpDate.Focus()
+        If BarCode Then
+            grd.Cell(grd.Rows - 1, 3).SetFocus()
+        Else
+            If GSetFocusonItem Then grd.Cell(grd.Rows - 1, 3).SetFocus()
+        End If
+        lblSupply.Text = "INTRASTATE"
+        ' The tag falls back to the general ledger SaveVoucher uses for an empty party.
+        txtParty.Text = ""
+        txtParty.Tag = "101"
+        If ParentVoucher = "SalesReturn" Then txtParty.Tag = "100"
+        cboMOP.SelectedIndex = 0
+        cboPriceList.SelectedIndex = 0
+        strSql = ""
+        Try
+            dtpDate.Value = LoginDate
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
 End Class

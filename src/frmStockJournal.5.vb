@@ -319,4 +319,76 @@ Partial Public Class frmStockJournal
             Calculation(e)
         End If
     End Sub
+    ''' <summary>
+    ''' Works out one line from the columns Qty, Rat and TaxInc name for this voucher, then the
+    ''' totals. StockAdjust calls this, so this must not call StockAdjust.
+    ''' </summary>
+    Sub Calculation(ByVal e As Integer)
+        Try
+            grd.Cell(e, GroAmt).Text = Math.Round(Val(grd.Cell(e, Qty).Text) * Val(grd.Cell(e, Rat).Text), GCurrencyRound).ToString(FixCFormat)
+            ' While the user edits the discount amount, it is kept as typed.
+            If grd.ActiveCell.Col <> DisAmt Then grd.Cell(e, DisAmt).Text = Math.Round(Val(grd.Cell(e, GroAmt).Text) * (Val(grd.Cell(e, DisPer).Text) / 100), GCurrencyRound).ToString("0.00")
+            Dim GstPercent As Double = Val(grd.Cell(e, IPer).Text) + Val(grd.Cell(e, CPer).Text) + Val(grd.Cell(e, SPer).Text) + Val(grd.Cell(e, CSPer).Text)
+            grd.Cell(e, Amt).Text = Math.Round(Val(grd.Cell(e, GroAmt).Text) - Val(grd.Cell(e, DisAmt).Text), GCurrencyRound).ToString(FixCFormat)
+            ' An inclusive rate holds the tax: 118 at 18% gives tax 18 and taxable 100.
+            If grd.Cell(e, TaxInc).Text = "True" Then
+                grd.Cell(e, TaxAmt).Text = Math.Round(Val(grd.Cell(e, Amt).Text) * GstPercent / (100 + GstPercent), GCurrencyRound).ToString(FixCFormat)
+                grd.Cell(e, txbl).Text = Math.Round(Val(grd.Cell(e, Amt).Text) - Val(grd.Cell(e, TaxAmt).Text), GCurrencyRound).ToString(FixCFormat)
+            Else
+                grd.Cell(e, TaxAmt).Text = Math.Round(Val(grd.Cell(e, Amt).Text) * GstPercent / 100, GCurrencyRound).ToString(FixCFormat)
+                grd.Cell(e, txbl).Text = Math.Round(Val(grd.Cell(e, Amt).Text), GCurrencyRound).ToString(FixCFormat)
+            End If
+            If GstPercent = 0 Then
+                grd.Cell(e, Ntxbl).Text = Math.Round(Val(grd.Cell(e, txbl).Text), GCurrencyRound).ToString(FixCFormat)
+            Else
+                grd.Cell(e, Ntxbl).Text = 0
+            End If
+            grd.Cell(e, IAmt).Text = Math.Round(Val(grd.Cell(e, txbl).Text) * Val(grd.Cell(e, IPer).Text) / 100, GCurrencyRound).ToString(FixCFormat)
+            grd.Cell(e, CAmt).Text = Math.Round(Val(grd.Cell(e, txbl).Text) * Val(grd.Cell(e, CPer).Text) / 100, GCurrencyRound).ToString(FixCFormat)
+            grd.Cell(e, SAmt).Text = Math.Round(Val(grd.Cell(e, txbl).Text) * Val(grd.Cell(e, SPer).Text) / 100, GCurrencyRound).ToString(FixCFormat)
+            grd.Cell(e, CSAmt).Text = Math.Round(Val(grd.Cell(e, txbl).Text) * Val(grd.Cell(e, CSPer).Text) / 100, GCurrencyRound).ToString(FixCFormat)
+            grd.Cell(e, NetAmt).Text = Math.Round(Val(grd.Cell(e, txbl).Text) + Val(grd.Cell(e, TaxAmt).Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+        Catch ex As Exception
+        End Try
+        Summation()
+    End Sub
+    ''' <summary>
+    ''' Fills the totals bar that SaveVoucher reads, from item rows 1 to Rows-2. Quantities keep
+    ''' their four columns: 7 in, QtyOut out, 9 free in, FreOut free out.
+    ''' </summary>
+    Sub Summation()
+        Try
+            Dim QIn, QOut, FIn, FOut, Gross, IDis, Amount, Taxable, NonTax, CGST, SGST, IGST, Cess, Tax, Net As Double
+            For i As Integer = 1 To grd.Rows - 2
+                QIn += Val(grd.Cell(i, 7).Text) : QOut += Val(grd.Cell(i, QtyOut).Text)
+                FIn += Val(grd.Cell(i, 9).Text) : FOut += Val(grd.Cell(i, FreOut).Text)
+                Gross += Val(grd.Cell(i, GroAmt).Text) : IDis += Val(grd.Cell(i, DisAmt).Text) : Amount += Val(grd.Cell(i, Amt).Text)
+                ' Taxable value counts only rows with a tax percent; non-taxable counts every row.
+                If Val(grd.Cell(i, TPer).Text) <> 0 Then Taxable += Val(grd.Cell(i, txbl).Text)
+                NonTax += Val(grd.Cell(i, Ntxbl).Text)
+                CGST += Val(grd.Cell(i, CAmt).Text) : SGST += Val(grd.Cell(i, SAmt).Text) : IGST += Val(grd.Cell(i, IAmt).Text) : Cess += Val(grd.Cell(i, CSAmt).Text)
+                Tax += Val(grd.Cell(i, TaxAmt).Text) : Net += Val(grd.Cell(i, NetAmt).Text)
+            Next
+            lblQtyIn.Text = Math.Round(QIn, GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            lblQtyOut.Text = Math.Round(QOut, GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            lblFreeIn.Text = Math.Round(FIn, GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            lblFreeOut.Text = Math.Round(FOut, GQtyRound, MidpointRounding.AwayFromZero).ToString(FixQFormat)
+            lblGrossAmt.Text = Math.Round(Gross, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblItemDiscount.Text = Math.Round(IDis, GCurrencyRound, MidpointRounding.AwayFromZero).ToString("0.00")
+            lblAmount.Text = Math.Round(Amount, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblTaxableAmt.Text = Math.Round(Taxable, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblNonTaxAmt.Text = Math.Round(NonTax, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblCGSTAmt.Text = Math.Round(CGST, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblSGSTAmt.Text = Math.Round(SGST, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblIGSTAmt.Text = Math.Round(IGST, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblCessAmt.Text = Math.Round(Cess, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblTaxAmt.Text = Math.Round(Tax, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            lblNetAmt.Text = Math.Round(Net, GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
+            ' The total is built from the unrounded net sum, with the same terms as the discount,
+            ' other-expense and round-off handlers.
+            lblTotal.Text = Math.Round(Net + Val(txtOtherExpense.Text) - Val(txtDiscount.Text) + Val(txtRoundOff.Text), GBillAmtRound, MidpointRounding.AwayFromZero).ToString(FixBFormat)
+            BillType()
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

@@ -1,6 +1,13 @@
 Partial Public Class frmStockJournal
     Inherits Form
 
+    Private Sub Save(sender As Object, e As EventArgs) Handles SaveToolStripButton.Click
+        ' While Savings is True, a click does nothing, so a save in progress is not started twice.
+        If Not Savings Then
+            SaveVoucher()
+        End If
+    End Sub
+
     Public Sub SaveVoucher()
         Dim sql As String
         Dim RetID As Integer

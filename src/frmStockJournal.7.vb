@@ -108,7 +108,7 @@ Partial Public Class frmStockJournal
     Private Sub txtNarration_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNarration.KeyDown
         SetFocus(e)
     End Sub
-    Private Sub frmStockJournal_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmStockJournal_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Skipped when minimised, so the controls are not sized to a collapsed window.
         If Me.WindowState <> FormWindowState.Minimized Then
             Dim MenSid As Integer = 0
