@@ -440,16 +440,8 @@ gq1:    Try
     ' Backs up the company database into GAutoBackupPath, one file per exit.
     Private Sub AutoBackup()
         IO.Directory.CreateDirectory(GAutoBackupPath)
-        Dim cmd As New SqlClient.SqlCommand("BACKUP DATABASE [TPP" & GCompanyCode.Replace("]", "]]") & "] TO DISK = @Path", New SqlClient.SqlConnection(clsdbConnect.ConnectionString("master")))
-        cmd.Parameters.AddWithValue("@Path", GAutoBackupPath & "\TPP" & GCompanyCode & "_" & Format(Now, "yyyyMMdd_HHmmss") & ".BAK")
-        cmd.Connection.Open()
-        Try
-            cmd.ExecuteNonQuery()
-        Finally
-            cmd.Connection.Dispose()
-        End Try
+        Call New clsServerConnect().ExecuteQuery("BACKUP DATABASE [TPP" & GCompanyCode.Replace("]", "]]") & "] TO DISK = @Path", New SqlClient.SqlParameter("@Path", GAutoBackupPath & "\TPP" & GCompanyCode & "_" & Format(Now, "yyyyMMdd_HHmmss") & ".BAK"))
     End Sub
-
 
     Private Sub BackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupToolStripMenuItem.Click
         Try

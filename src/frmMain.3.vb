@@ -169,7 +169,7 @@ Partial Public Class frmMain
         frmBatchSearch.Show()
         frmBatchSearch.Activate()
     End Sub
-    Private Sub MigrationReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MigrationReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MigrationReportToolStripMenuItem.Click
         frmMigrationReport.MdiParent = Me
         frmMigrationReport.Show()
         frmMigrationReport.Activate()
@@ -325,12 +325,12 @@ Partial Public Class frmMain
         frmStockMovementReport.Show()
         frmStockMovementReport.Activate()
     End Sub
-    Private Sub CounterToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CounterToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CounterToolStripMenuItem.Click
         frmCounter.MdiParent = Me
         frmCounter.Show()
         frmCounter.Activate()
     End Sub
-    Private Sub GraphicalReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub GraphicalReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles GraphicalReportToolStripMenuItem.Click
         ' This window checks permission each time it is opened, before it is shown.
         If CheckPermission("GraphicalReport", 0, True) = False Then Exit Sub
         frmGraphicalReport.MdiParent = Me
@@ -435,7 +435,7 @@ Partial Public Class frmMain
     Private Sub bwItem_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwItem.RunWorkerCompleted
 
     End Sub
-    Private Sub CounterManagerToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CounterManagerToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CounterManagerToolStripMenuItem.Click
         frmCounterManger.MdiParent = Me
         frmCounterManger.Show()
         frmCounterManger.Activate()

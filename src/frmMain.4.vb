@@ -71,7 +71,7 @@ Partial Public Class frmMain
         frmGSTR2Report.Activate()
     End Sub
 
-    Private Sub LoyaltyCardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LoyaltyCardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoyaltyCardToolStripMenuItem.Click
         frmLoyaltyCard.MdiParent = Me
         frmLoyaltyCard.Show()
         frmLoyaltyCard.Activate()
@@ -107,13 +107,13 @@ Partial Public Class frmMain
         frmMigrationReport.Activate()
     End Sub
 
-    Private Sub TTMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TTMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TTMToolStripMenuItem.Click
         frmTTM.MdiParent = Me
         frmTTM.Show()
         frmTTM.Activate()
     End Sub
 
-    Private Sub VTMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VTMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VTMToolStripMenuItem.Click
         frmVTM.MdiParent = Me
         frmVTM.Show()
         frmVTM.Activate()
@@ -157,6 +157,13 @@ Partial Public Class frmMain
         frmOffer.MdiParent = Me
         frmOffer.Show()
         frmOffer.Activate()
+    End Sub
+
+    Private Sub SchemeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SchemeToolStripMenuItem.Click
+        frmScheme.MdiParent = Me
+        frmScheme.LoadWindow(False)
+        frmScheme.Show()
+        frmScheme.Activate()
     End Sub
 
     Private Sub SoftwareUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoftwareUpdateToolStripMenuItem.Click

@@ -21,6 +21,14 @@ Partial Class frmMain
         Me.ApplicatonSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OfferToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ItemOfferToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LoyaltyCardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CounterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GraphicalReportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TTMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VTMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CounterManagerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MigrationReportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SchemeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.UserGroupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UserToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -253,7 +261,7 @@ Partial Class frmMain
         '
         'OfferToolStripMenuItem
         '
-        Me.OfferToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ItemOfferToolStripMenuItem})
+        Me.OfferToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ItemOfferToolStripMenuItem, Me.SchemeToolStripMenuItem})
         Me.OfferToolStripMenuItem.Name = "OfferToolStripMenuItem"
         Me.OfferToolStripMenuItem.Size = New System.Drawing.Size(132, 22)
         Me.OfferToolStripMenuItem.Text = "Offers"
@@ -263,6 +271,46 @@ Partial Class frmMain
         Me.ItemOfferToolStripMenuItem.Name = "ItemOfferToolStripMenuItem"
         Me.ItemOfferToolStripMenuItem.Size = New System.Drawing.Size(128, 22)
         Me.ItemOfferToolStripMenuItem.Text = "Item Offer"
+        '
+        'LoyaltyCardToolStripMenuItem
+        '
+        Me.LoyaltyCardToolStripMenuItem.Name = "LoyaltyCardToolStripMenuItem"
+        Me.LoyaltyCardToolStripMenuItem.Text = "Loyalty Card"
+        '
+        'CounterToolStripMenuItem
+        '
+        Me.CounterToolStripMenuItem.Name = "CounterToolStripMenuItem"
+        Me.CounterToolStripMenuItem.Text = "Counter"
+        '
+        'GraphicalReportToolStripMenuItem
+        '
+        Me.GraphicalReportToolStripMenuItem.Name = "GraphicalReportToolStripMenuItem"
+        Me.GraphicalReportToolStripMenuItem.Text = "Graphical Report"
+        '
+        'TTMToolStripMenuItem
+        '
+        Me.TTMToolStripMenuItem.Name = "TTMToolStripMenuItem"
+        Me.TTMToolStripMenuItem.Text = "Transaction Transfer (TTM)"
+        '
+        'VTMToolStripMenuItem
+        '
+        Me.VTMToolStripMenuItem.Name = "VTMToolStripMenuItem"
+        Me.VTMToolStripMenuItem.Text = "Voucher Transfer (VTM)"
+        '
+        'CounterManagerToolStripMenuItem
+        '
+        Me.CounterManagerToolStripMenuItem.Name = "CounterManagerToolStripMenuItem"
+        Me.CounterManagerToolStripMenuItem.Text = "Counter Manager"
+        '
+        'MigrationReportToolStripMenuItem
+        '
+        Me.MigrationReportToolStripMenuItem.Name = "MigrationReportToolStripMenuItem"
+        Me.MigrationReportToolStripMenuItem.Text = "Migration Report"
+        '
+        'SchemeToolStripMenuItem
+        '
+        Me.SchemeToolStripMenuItem.Name = "SchemeToolStripMenuItem"
+        Me.SchemeToolStripMenuItem.Text = "Scheme"
         '
         'ToolStripMenuItem1
         '
@@ -319,7 +367,7 @@ Partial Class frmMain
         '
         'MastersToolStripMenuItem
         '
-        Me.MastersToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CategoryToolStripMenuItem, Me.ItemMasterToolStripMenuItem, Me.ManufacturerToolStripMenuItem, Me.AccountGroupToolStripMenuItem, Me.LedgerToolStripMenuItem, Me.CustomerToolStripMenuItem, Me.SupplierToolStripMenuItem, Me.HSNCodeToolStripMenuItem, Me.VoucherTypeToolStripMenuItem, Me.CostCenterToolStripMenuItem, Me.SalesmanToolStripMenuItem, Me.PriceListToolStripMenuItem, Me.UnitToolStripMenuItem, Me.EmployeeToolStripMenuItem, Me.AgentToolStripMenuItem, Me.AreaToolStripMenuItem, Me.DoctorToolStripMenuItem})
+        Me.MastersToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CategoryToolStripMenuItem, Me.ItemMasterToolStripMenuItem, Me.ManufacturerToolStripMenuItem, Me.AccountGroupToolStripMenuItem, Me.LedgerToolStripMenuItem, Me.CustomerToolStripMenuItem, Me.SupplierToolStripMenuItem, Me.HSNCodeToolStripMenuItem, Me.VoucherTypeToolStripMenuItem, Me.CostCenterToolStripMenuItem, Me.SalesmanToolStripMenuItem, Me.PriceListToolStripMenuItem, Me.UnitToolStripMenuItem, Me.EmployeeToolStripMenuItem, Me.AgentToolStripMenuItem, Me.AreaToolStripMenuItem, Me.DoctorToolStripMenuItem, Me.LoyaltyCardToolStripMenuItem, Me.CounterToolStripMenuItem})
         Me.MastersToolStripMenuItem.Name = "MastersToolStripMenuItem"
         Me.MastersToolStripMenuItem.Size = New System.Drawing.Size(60, 20)
         Me.MastersToolStripMenuItem.Text = "Masters"
@@ -603,7 +651,7 @@ Partial Class frmMain
         '
         'ReportsToolStripMenuItem
         '
-        Me.ReportsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SalesRepToolStripMenuItem, Me.StockReportsToolStripMenuItem, Me.PurchaseReportsToolStripMenuItem, Me.AccountsReportsToolStripMenuItem, Me.OrderReportsToolStripMenuItem, Me.ReturnReportsToolStripMenuItem, Me.VoucherReportToolStripMenuItem, Me.StockMovementReportToolStripMenuItem, Me.GSTReportsToolStripMenuItem, Me.ToolStripSeparator8, Me.GSTR1ReturnToolStripMenuItem, Me.GSTR2ReturnToolStripMenuItem})
+        Me.ReportsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SalesRepToolStripMenuItem, Me.StockReportsToolStripMenuItem, Me.PurchaseReportsToolStripMenuItem, Me.AccountsReportsToolStripMenuItem, Me.OrderReportsToolStripMenuItem, Me.ReturnReportsToolStripMenuItem, Me.VoucherReportToolStripMenuItem, Me.StockMovementReportToolStripMenuItem, Me.GSTReportsToolStripMenuItem, Me.ToolStripSeparator8, Me.GSTR1ReturnToolStripMenuItem, Me.GSTR2ReturnToolStripMenuItem, Me.GraphicalReportToolStripMenuItem})
         Me.ReportsToolStripMenuItem.Name = "ReportsToolStripMenuItem"
         Me.ReportsToolStripMenuItem.Size = New System.Drawing.Size(59, 20)
         Me.ReportsToolStripMenuItem.Text = "Reports"
@@ -824,7 +872,7 @@ Partial Class frmMain
         '
         'ToolsToolStripMenuItem
         '
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BackupToolStripMenuItem, Me.DataMigrationMenuItem, Me.BarcodeManagerToolStripMenuItem, Me.BarcodePrintToolStripMenuItem, Me.MBRManagerToolStripMenuItem, Me.PrintManagerToolStripMenuItem, Me.QueryAnalyserToolStripMenuItem, Me.LabelPrintToolStripMenuItem, Me.WebAPIToolStripMenuItem, Me.EWayBillToolStripMenuItem, Me.MessageToolStripMenuItem, Me.ToolStripSeparator5, Me.CalculatorToolStripMenuItem})
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BackupToolStripMenuItem, Me.DataMigrationMenuItem, Me.BarcodeManagerToolStripMenuItem, Me.BarcodePrintToolStripMenuItem, Me.MBRManagerToolStripMenuItem, Me.PrintManagerToolStripMenuItem, Me.QueryAnalyserToolStripMenuItem, Me.LabelPrintToolStripMenuItem, Me.WebAPIToolStripMenuItem, Me.EWayBillToolStripMenuItem, Me.MessageToolStripMenuItem, Me.ToolStripSeparator5, Me.CalculatorToolStripMenuItem, Me.TTMToolStripMenuItem, Me.VTMToolStripMenuItem, Me.CounterManagerToolStripMenuItem, Me.MigrationReportToolStripMenuItem})
         Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
         Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(58, 20)
         Me.ToolsToolStripMenuItem.Text = "Utilities"
@@ -1278,4 +1326,12 @@ Partial Class frmMain
 
     End Sub
 
+    Friend WithEvents LoyaltyCardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CounterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GraphicalReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TTMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VTMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CounterManagerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MigrationReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchemeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -20,6 +20,7 @@ Public Class ServerFixture
         Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ " & port & " """ & DataFolder & """ """ & Path.Combine(Root, "src", "Database") & """")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables("TRADER_DRIVE_C") = Path.Combine(DataFolder, "C")
         Server = Process.Start(psi)
         Dim line As String
         Do
@@ -28,6 +29,7 @@ Public Class ServerFixture
         Loop Until line.StartsWith("READY")
         DataSource = "127.0.0.1," & port
         GCompanyCode = "DEMO"
+        Trader.My.MyApplication.MakeTemplateBackup()
     End Sub
 
     Private Shared Function FindRoot() As String
