@@ -6,8 +6,11 @@ cd "$(dirname "$0")"
 dotnet build Trader.sln -v q -nologo
 if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
     mkdir -p "$HOME/.trader"
-    nohup dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 1433 "$HOME/.trader/sqldata" src/Database > "$HOME/.trader/sqlserver.log" 2>&1 &
-    until grep -q READY "$HOME/.trader/sqlserver.log"; do sleep 0.2; done
+    TRADER_DRIVE_C="$HOME/.trader/C" nohup dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 1433 "$HOME/.trader/sqldata" src/Database > "$HOME/.trader/sqlserver.log" 2>&1 &
+    until grep -q READY "$HOME/.trader/sqlserver.log"; do
+        pgrep -f "SqlServer.dll 1433" >/dev/null || { cat "$HOME/.trader/sqlserver.log"; exit 1; }
+        sleep 0.2
+    done
 fi
 export MONO_IOMAP=all
 exec mono src/bin/Debug/net48/Trader.exe

@@ -59,7 +59,7 @@ Public Class frmLogin
             frmMain.StatusStrip.Enabled = True
             frmMain.plMenu.Enabled = True
             frmMain.ToolStripStatusUserName.Text = DisplayName
-            frmMain.ToolStripStatusServerName.Text = DataSource & " : " & GCompanyCode & " - " & GCompanyName
+            frmMain.ToolStripStatusServerName.Text = DataSource
             frmMain.ToolStripStatusType.Text = ServerModel
             frmMain.MenuLoad()
             frmMain.tmMain.Start()

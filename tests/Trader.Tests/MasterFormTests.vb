@@ -40,4 +40,70 @@ Public Class MasterFormTests
         Assert.Single(dtLM.Select("[LedgerID]=" & id))
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub Price_list_saves_the_rates_of_two_items_and_shows_them_again_on_reload()
+        Session.EnsureAdmin()
+        Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[SRate],[PRate],[Active]) VALUES(9001,'PL-A','Item A',20,15,'True'),(9002,'PL-B','Item B',10,8,'True')")
+        Session.Main.PriceListToolStripMenuItem.PerformClick()
+        Dim f As frmPriceList = Trader.My.MyProject.Forms.frmPriceList
+        Dim row As Func(Of String, Integer) = Function(code) Enumerable.Range(1, f.grd.Rows - 2).First(Function(r) f.grd.Cell(r, frmPriceList.ICo).Text = code)
+        f.txtPriceList.Text = "WHOLESALE"
+        f.rdoFix.Checked = True
+        Assert.Empty(MessageBoxes.Answer(Sub() f.btnAdd.PerformClick()))
+        Dim id As Integer = Db.GetID("SELECT [PriceListID] FROM [tblPriceList] WHERE [PriceList]='WHOLESALE' AND [FixedRate]='True'")
+        f.rdoFix.Checked = True ' Add's Reset goes back to Rate (%), which disables the item panel
+        f.cboPriceList.SelectedIndex = f.cboPriceList.FindStringExact("WHOLESALE")
+        f.btnShow.PerformClick()
+        f.grd.Cell(row("PL-A"), frmPriceList.Rat).Text = "18.5"
+        f.grd.Cell(row("PL-B"), frmPriceList.Rat).Text = "9"
+        Assert.Equal({"Price Updated"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        f.Close()
+        Session.Main.PriceListToolStripMenuItem.PerformClick()
+        f = Trader.My.MyProject.Forms.frmPriceList
+        f.rdoFix.Checked = True
+        f.cboPriceList.SelectedIndex = f.cboPriceList.FindStringExact("WHOLESALE")
+        f.btnShow.PerformClick()
+        Assert.Equal("18.50", f.grd.Cell(row("PL-A"), frmPriceList.Rat).Text)
+        Assert.Equal("9.00", f.grd.Cell(row("PL-B"), frmPriceList.Rat).Text)
+        Assert.Equal({"Price Updated"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        Assert.Equal(2, Db.GetCount("SELECT COUNT(*) FROM [tblPriceListDetail] WHERE [PriceListID]=" & id))
+        Assert.Equal(18.5, Db.GetAmount("SELECT [Rate] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9001"))
+        Assert.Equal("Item B", Db.GetValue("SELECT [ItemName] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9002 AND [Rate]=9 AND [PRate]=8 AND [SRate]=10"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MBR_manager_deactivates_the_ticked_batch_at_its_MRP_and_leaves_other_batches()
+        Session.EnsureAdmin()
+        Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[Active]) VALUES(9011,'MBR-A','Item M','True')")
+        Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[ItemID],[BatchType],[BatchCode],[QtyIN],[QtyOut],[MRP]) VALUES(9011,9011,'MNF','MB77',10,0,55),(9012,9011,'MNF','MB77',0,4,55),(9013,9011,'MNF','MB78',5,0,55)")
+        Session.Main.MBRManagerToolStripMenuItem.PerformClick()
+        Dim f As frmMBR = Trader.My.MyProject.Forms.frmMBR
+        f.txtBatch.Text = "MB77"
+        Assert.Equal(3, f.grd.Rows)
+        Assert.Equal("MBR-A", f.grd.Cell(1, frmMBR.ICo).Text)
+        Assert.Equal("6", f.grd.Cell(1, frmMBR.SOH).Text)
+        f.grd.Cell(1, frmMBR.Act).Text = "1"
+        Assert.Equal({"Updated"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        Assert.Equal(2, Db.GetCount("SELECT COUNT(*) FROM [tblStockHistory] WHERE [BatchCode]='MB77' AND [deActMBR]='True'"))
+        Assert.Equal(0, Db.GetCount("SELECT COUNT(*) FROM [tblStockHistory] WHERE [BatchCode]='MB78' AND [deActMBR]='True'"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Counter_manager_opens_and_closes_the_chosen_counter_only()
+        Session.EnsureAdmin()
+        Db.ExecuteQuery("INSERT INTO [tblCounter]([CounterId],[Counter],[Status],[Active]) VALUES(9,'COUNTER 9',2,'True')")
+        Session.Main.CounterManagerToolStripMenuItem.PerformClick()
+        Dim f As frmCounterManger = Trader.My.MyProject.Forms.frmCounterManger
+        Assert.Equal("Closed", f.dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Counter").Value) = "COUNTER 9").Cells("Status").Value)
+        f.cboCounter.SelectedIndex = f.cboCounter.FindStringExact("COUNTER 9")
+        Assert.Equal({"Counter Open"}, MessageBoxes.Answer(Sub() f.btnOpen.PerformClick()))
+        Assert.Equal(1, Db.GetID("SELECT [Status] FROM [tblCounter] WHERE [CounterId]=9"))
+        Assert.Equal({"Counter Closed"}, MessageBoxes.Answer(Sub() f.btnClose.PerformClick()))
+        Assert.Equal(2, Db.GetID("SELECT [Status] FROM [tblCounter] WHERE [CounterId]=9"))
+        Assert.Equal(1, Db.GetID("SELECT [Status] FROM [tblCounter] WHERE [CounterId]=1"))
+        f.Close()
+    End Sub
 End Class
