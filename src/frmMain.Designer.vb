@@ -991,7 +991,7 @@ Partial Class frmMain
         Me.lblTrial.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.lblTrial.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.lblTrial.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.lblTrial.Location = New System.Drawing.Point(561, 5)
+        Me.lblTrial.Location = New System.Drawing.Point(665, 5)
         Me.lblTrial.Name = "lblTrial"
         Me.lblTrial.Size = New System.Drawing.Size(69, 15)
         Me.lblTrial.TabIndex = 3
@@ -1302,7 +1302,7 @@ Partial Class frmMain
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.ClientSize = New System.Drawing.Size(1016, 709)
         Me.Controls.Add(Me.btnMenu)
