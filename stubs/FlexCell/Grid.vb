@@ -76,6 +76,7 @@ Namespace Global.FlexCell
         Private mGridColor As Color = Color.FromArgb(192, 192, 192)
         Private mDisplayRowArrow, mDisplayRowNumber As Boolean
         Private mNullText As String = ""
+        Private mForeColor As Color = Color.Empty
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
@@ -173,6 +174,20 @@ Namespace Global.FlexCell
             End Get
             Set(value As Boolean)
                 mDisplayRowNumber = value : Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>Colour of the cell text and of the in-cell editors. Unlike a plain control the grid
+        ''' does not take its form's ForeColor (frmParty's is White, which drew white text on the white
+        ''' cells): until set it is WindowText.</summary>
+        Public Overrides Property ForeColor As Color
+            Get
+                Return If(mForeColor.IsEmpty, SystemColors.WindowText, mForeColor)
+            End Get
+            Set(value As Color)
+                If value = mForeColor Then Return
+                mForeColor = value
+                OnForeColorChanged(EventArgs.Empty)
             End Set
         End Property
 

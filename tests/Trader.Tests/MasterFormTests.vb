@@ -42,6 +42,38 @@ Public Class MasterFormTests
     End Sub
 
     <Fact>
+    Public Sub Customer_opening_balance_grid_shows_the_cost_center_picked_from_its_combo()
+        Session.EnsureAdmin()
+        Session.Main.CustomerToolStripMenuItem.PerformClick()
+        Dim f As frmParty = Trader.My.MyProject.Forms.frmParty
+        f.btnExpand.PerformClick()
+        Dim g As FlexCell.Grid = f.grd, cb As FlexCell.ComboBox = g.ComboBox(frmParty.CC)
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim raise As Action(Of Object, String, Object) = Sub(o, name, arg) o.GetType().GetMethod(name, Hidden, Nothing, {arg.GetType()}, Nothing).Invoke(o, {arg})
+        Dim rc As Drawing.Rectangle = g.GetType().GetMethod("CellRect", Hidden).Invoke(g, {1, frmParty.CC})
+        ' A click on the Cost Center cell of row 1 drops its list; the user picks MAIN from it.
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, rc.X + 10, rc.Y + 5, 0)
+        raise(g, "OnMouseDown", click) : raise(g, "OnMouseUp", click)
+        Pump.Until(Function() cb.DroppedDown, 5)
+        Assert.True(cb.DroppedDown)
+        cb.SelectedIndex = cb.FindStringExact("MAIN")
+        raise(cb, "OnSelectionChangeCommitted", EventArgs.Empty)
+        cb.DroppedDown = False
+        Pump.Until(Function() g.ActiveCell.Col = frmParty.SM, 5)
+        Assert.Equal("MAIN", g.Cell(1, frmParty.CC).Text)
+        Assert.Equal("1", g.Cell(1, frmParty.CCId).Text)
+        Assert.Equal(3, g.Rows)
+        ' The cell shows it: dark text on the white cell, although frmParty's own ForeColor is White.
+        Using bmp As New Drawing.Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, g.Width, g.Height))
+            Dim dark As Integer = (From x In Enumerable.Range(rc.Left + 2, rc.Width - 4) From y In Enumerable.Range(rc.Top + 2, rc.Height - 4)
+                                   Where bmp.GetPixel(x, y).GetBrightness() < 0.5).Count()
+            Assert.True(dark > 10, "MAIN is not drawn legibly in its cell")
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Price_list_saves_the_rates_of_two_items_and_shows_them_again_on_reload()
         Session.EnsureAdmin()
         Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[SRate],[PRate],[Active]) VALUES(9001,'PL-A','Item A',20,15,'True'),(9002,'PL-B','Item B',10,8,'True')")
