@@ -98,24 +98,6 @@ Public Class frmInvoiceImport
 End Class
 
 ' Issue 8 (Reports) fills this form.
-Public Class frmReports
-    Inherits System.Windows.Forms.Form
-    Public grd As New FlexCell.Grid
-    Public Sub SetWindow(ByVal ModuleName As String, ByVal VchType As String)
-    End Sub
-    Public Sub LoadWindow(ByVal Query As String, ByVal Title As String, ByVal SumCols As String, ByVal Cols2 As String, ByVal Cols3 As String)
-    End Sub
-    Public Sub LoadStock(ByVal Query As String, ByVal Title As String, ByVal SumCols As String, ByVal Cols2 As String, ByVal Cols3 As String)
-    End Sub
-    Public Sub FillRowData(ByVal Kind As String, ByVal Title As String, ByVal CostCenterIds As String, ByVal FromDate As Date, ByVal ToDate As Date, ByVal SalesUnit As Boolean)
-    End Sub
-    Public Sub FillGroupData(ByVal GroupId As Object, ByVal Kind As String, ByVal Title As String, ByVal CostCenterIds As String, ByVal FromDate As Date, ByVal ToDate As Date, ByVal SalesUnit As Boolean)
-    End Sub
-    Public Sub FillExpData(ByVal Query As String, ByVal Title As String, ByVal FromDate As Date, ByVal ToDate As Date, ByVal Cols As String)
-    End Sub
-End Class
-
-' Issue 8 (Reports) fills this form.
 Public Class frmPurchaseReport
     Inherits System.Windows.Forms.Form
 End Class
