@@ -1,0 +1,165 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmReturnReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim TreeNode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Bill Wise")
+        Dim TreeNode2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Item Wise")
+        Me.ToolTip = New System.Windows.Forms.ToolTip(Me.components)
+        Me.trvMain = New System.Windows.Forms.TreeView()
+        Me.lblVchType = New System.Windows.Forms.Label()
+        Me.cboVchType = New System.Windows.Forms.ComboBox()
+        Me.lblFrom = New System.Windows.Forms.Label()
+        Me.dtpFrom = New System.Windows.Forms.DateTimePicker()
+        Me.lblTo = New System.Windows.Forms.Label()
+        Me.dtpTo = New System.Windows.Forms.DateTimePicker()
+        Me.btnShow = New System.Windows.Forms.Button()
+        Me.btnClose = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'trvMain
+        '
+        Me.trvMain.FullRowSelect = True
+        Me.trvMain.HideSelection = False
+        Me.trvMain.HotTracking = True
+        Me.trvMain.Location = New System.Drawing.Point(3, 8)
+        Me.trvMain.Name = "trvMain"
+        TreeNode1.Name = "BillWise"
+        TreeNode1.Text = "Bill Wise"
+        TreeNode2.Name = "ItemWise"
+        TreeNode2.Text = "Item Wise"
+        Me.trvMain.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode1, TreeNode2})
+        Me.trvMain.Size = New System.Drawing.Size(196, 265)
+        Me.trvMain.TabIndex = 0
+        '
+        'lblVchType
+        '
+        Me.lblVchType.AutoSize = True
+        Me.lblVchType.Location = New System.Drawing.Point(212, 18)
+        Me.lblVchType.Name = "lblVchType"
+        Me.lblVchType.Size = New System.Drawing.Size(88, 13)
+        Me.lblVchType.TabIndex = 1
+        Me.lblVchType.Text = "Voucher Type :"
+        '
+        'cboVchType
+        '
+        Me.cboVchType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboVchType.FormattingEnabled = True
+        Me.cboVchType.Location = New System.Drawing.Point(213, 34)
+        Me.cboVchType.Name = "cboVchType"
+        Me.cboVchType.Size = New System.Drawing.Size(230, 21)
+        Me.cboVchType.TabIndex = 2
+        '
+        'lblFrom
+        '
+        Me.lblFrom.AutoSize = True
+        Me.lblFrom.Location = New System.Drawing.Point(212, 184)
+        Me.lblFrom.Name = "lblFrom"
+        Me.lblFrom.Size = New System.Drawing.Size(40, 13)
+        Me.lblFrom.TabIndex = 3
+        Me.lblFrom.Text = "From :"
+        '
+        'dtpFrom
+        '
+        Me.dtpFrom.CustomFormat = "dd-MMM-yyyy"
+        Me.dtpFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpFrom.Location = New System.Drawing.Point(213, 201)
+        Me.dtpFrom.Name = "dtpFrom"
+        Me.dtpFrom.Size = New System.Drawing.Size(97, 20)
+        Me.dtpFrom.TabIndex = 4
+        '
+        'lblTo
+        '
+        Me.lblTo.AutoSize = True
+        Me.lblTo.Location = New System.Drawing.Point(343, 184)
+        Me.lblTo.Name = "lblTo"
+        Me.lblTo.Size = New System.Drawing.Size(28, 13)
+        Me.lblTo.TabIndex = 5
+        Me.lblTo.Text = "To :"
+        '
+        'dtpTo
+        '
+        Me.dtpTo.CustomFormat = "dd-MMM-yyyy"
+        Me.dtpTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpTo.Location = New System.Drawing.Point(346, 201)
+        Me.dtpTo.Name = "dtpTo"
+        Me.dtpTo.Size = New System.Drawing.Size(97, 20)
+        Me.dtpTo.TabIndex = 6
+        '
+        'btnShow
+        '
+        Me.btnShow.Location = New System.Drawing.Point(235, 246)
+        Me.btnShow.Name = "btnShow"
+        Me.btnShow.Size = New System.Drawing.Size(75, 23)
+        Me.btnShow.TabIndex = 7
+        Me.btnShow.Text = "Show"
+        Me.ToolTip.SetToolTip(Me.btnShow, "F5 To Show")
+        Me.btnShow.UseVisualStyleBackColor = True
+        '
+        'btnClose
+        '
+        Me.btnClose.Location = New System.Drawing.Point(346, 246)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 8
+        Me.btnClose.Text = "Close"
+        Me.ToolTip.SetToolTip(Me.btnClose, "Esc To Close")
+        Me.btnClose.UseVisualStyleBackColor = True
+        '
+        'frmReturnReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(454, 281)
+        Me.Controls.Add(Me.btnClose)
+        Me.Controls.Add(Me.btnShow)
+        Me.Controls.Add(Me.dtpTo)
+        Me.Controls.Add(Me.lblTo)
+        Me.Controls.Add(Me.dtpFrom)
+        Me.Controls.Add(Me.lblFrom)
+        Me.Controls.Add(Me.cboVchType)
+        Me.Controls.Add(Me.lblVchType)
+        Me.Controls.Add(Me.trvMain)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmReturnReport"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "Return Report"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents trvMain As System.Windows.Forms.TreeView
+    Friend WithEvents lblVchType As System.Windows.Forms.Label
+    Friend WithEvents cboVchType As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents dtpFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents dtpTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnShow As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+End Class
