@@ -27,6 +27,7 @@ Public Class frmLogWindow
                 grd.Cols = grd.Cols + 1
             Next
             grd.Rows = 2
+            grd.Column(1).Width = 90
             grd.Column(3).Width = 120
             grd.Column(5).Width = 450
             grd.Column(6).Width = 120

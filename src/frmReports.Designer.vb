@@ -25,6 +25,7 @@ Partial Class frmReports
         Me.components = New System.ComponentModel.Container()
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.btnExcel = New System.Windows.Forms.Button()
+        Me.btnPreview = New System.Windows.Forms.Button()
         Me.btnPrint = New System.Windows.Forms.Button()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -38,13 +39,13 @@ Partial Class frmReports
         Me.lblTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold)
         Me.lblTitle.Location = New System.Drawing.Point(7, 12)
         Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(740, 18)
+        Me.lblTitle.Size = New System.Drawing.Size(659, 18)
         Me.lblTitle.TabIndex = 0
         '
         'btnExcel
         '
         Me.btnExcel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnExcel.Location = New System.Drawing.Point(753, 8)
+        Me.btnExcel.Location = New System.Drawing.Point(672, 8)
         Me.btnExcel.Name = "btnExcel"
         Me.btnExcel.Size = New System.Drawing.Size(75, 23)
         Me.btnExcel.TabIndex = 1
@@ -52,15 +53,26 @@ Partial Class frmReports
         Me.ToolTip1.SetToolTip(Me.btnExcel, "Save the report as an Excel file")
         Me.btnExcel.UseVisualStyleBackColor = True
         '
+        'btnPreview
+        '
+        Me.btnPreview.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnPreview.Location = New System.Drawing.Point(753, 8)
+        Me.btnPreview.Name = "btnPreview"
+        Me.btnPreview.Size = New System.Drawing.Size(75, 23)
+        Me.btnPreview.TabIndex = 2
+        Me.btnPreview.Text = "Preview"
+        Me.ToolTip1.SetToolTip(Me.btnPreview, "Print Preview")
+        Me.btnPreview.UseVisualStyleBackColor = True
+        '
         'btnPrint
         '
         Me.btnPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnPrint.Location = New System.Drawing.Point(834, 8)
         Me.btnPrint.Name = "btnPrint"
         Me.btnPrint.Size = New System.Drawing.Size(75, 23)
-        Me.btnPrint.TabIndex = 2
+        Me.btnPrint.TabIndex = 3
         Me.btnPrint.Text = "Print"
-        Me.ToolTip1.SetToolTip(Me.btnPrint, "Print Preview")
+        Me.ToolTip1.SetToolTip(Me.btnPrint, "Print")
         Me.btnPrint.UseVisualStyleBackColor = True
         '
         'btnClose
@@ -69,7 +81,7 @@ Partial Class frmReports
         Me.btnClose.Location = New System.Drawing.Point(915, 8)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(75, 23)
-        Me.btnClose.TabIndex = 3
+        Me.btnClose.TabIndex = 4
         Me.btnClose.Text = "Close"
         Me.ToolTip1.SetToolTip(Me.btnClose, "Esc to Close")
         Me.btnClose.UseVisualStyleBackColor = True
@@ -88,7 +100,7 @@ Partial Class frmReports
         Me.grd.NullText = ""
         Me.grd.Rows = 1
         Me.grd.Size = New System.Drawing.Size(995, 536)
-        Me.grd.TabIndex = 4
+        Me.grd.TabIndex = 5
         '
         'frmReports
         '
@@ -98,6 +110,7 @@ Partial Class frmReports
         Me.Controls.Add(Me.grd)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.btnPrint)
+        Me.Controls.Add(Me.btnPreview)
         Me.Controls.Add(Me.btnExcel)
         Me.Controls.Add(Me.lblTitle)
         Me.KeyPreview = True
@@ -110,6 +123,7 @@ Partial Class frmReports
 
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents btnExcel As System.Windows.Forms.Button
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
     Friend WithEvents btnPrint As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

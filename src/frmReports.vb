@@ -258,36 +258,76 @@ Public Class frmReports
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Prints the report on the default printer; a printer's error is shown.
+    ''' </summary>
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Try
             Dim pd As New PrintDocument
             pd.DocumentName = Me.Text
             pd.DefaultPageSettings.Landscape = True
             AddHandler pd.BeginPrint, Sub() PrintRow = 1
-            AddHandler pd.PrintPage, AddressOf PrintPage
-            Dim dlg As New PrintPreviewDialog
-            dlg.Document = pd
-            dlg.WindowState = FormWindowState.Maximized
-            dlg.ShowDialog()
+            AddHandler pd.PrintPage, Sub(s As Object, ev As PrintPageEventArgs) ev.HasMorePages = DrawPage(ev.Graphics, ev.MarginBounds)
+            pd.Print()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Draws the company name, the title and as many grid rows as fit, the visible columns scaled
-    ''' to the page width; the next page goes on from PrintRow. The header row repeats on every page.
+    ''' Shows the pages as they print, landscape A4 at 100 dots an inch, one picture a page, in a
+    ''' window of their own. The pages are drawn here rather than through PrintPreviewDialog, which
+    ''' needs an installed printer.
     ''' </summary>
-    Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
-        Dim g As Graphics = e.Graphics
-        Dim m As Rectangle = e.MarginBounds
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
+        Try
+            Dim frm As New Form
+            frm.Text = "Print Preview - " & Me.Text
+            frm.ClientSize = New Size(1210, Math.Min(870, Screen.PrimaryScreen.WorkingArea.Height - 40))
+            frm.StartPosition = FormStartPosition.CenterScreen
+            frm.KeyPreview = True
+            AddHandler frm.KeyDown, Sub(s As Object, ev As KeyEventArgs) If ev.KeyCode = Keys.Escape Then frm.Close()
+            Dim pnlPage As New Panel
+            pnlPage.Dock = DockStyle.Fill
+            pnlPage.AutoScroll = True
+            pnlPage.BackColor = Color.Gray
+            frm.Controls.Add(pnlPage)
+            PrintRow = 1
+            Dim More As Boolean = True
+            Dim y As Integer = 10
+            Do While More
+                Dim bmp As New Bitmap(1169, 827)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    More = DrawPage(g, New Rectangle(50, 50, 1069, 727))
+                End Using
+                Dim pic As New PictureBox
+                pic.Image = bmp
+                pic.SizeMode = PictureBoxSizeMode.AutoSize
+                pic.BorderStyle = BorderStyle.FixedSingle
+                pic.Location = New Point(10, y)
+                pnlPage.Controls.Add(pic)
+                y = y + bmp.Height + 10
+            Loop
+            frm.ShowDialog()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Draws the company name, the title and as many grid rows as fit in Bounds, the visible
+    ''' columns scaled to its width, from PrintRow on; the header row repeats on every page. True
+    ''' when rows are left for another page.
+    ''' </summary>
+    Private Function DrawPage(ByVal g As Graphics, ByVal Bounds As Rectangle) As Boolean
         Dim fTitle As New Font("Times New Roman", 14, FontStyle.Bold)
         Dim fHead As New Font("Tahoma", 8, FontStyle.Bold)
         Dim fCell As New Font("Tahoma", 8)
-        Dim y As Single = m.Top
-        g.DrawString(GCompanyName, fTitle, Brushes.Black, m.Left, y)
+        Dim y As Single = Bounds.Top
+        g.DrawString(GCompanyName, fTitle, Brushes.Black, Bounds.Left, y)
         y = y + fTitle.GetHeight(g) + 2
-        g.DrawString(Me.Text, fHead, Brushes.Black, m.Left, y)
+        g.DrawString(Me.Text, fHead, Brushes.Black, Bounds.Left, y)
         y = y + fHead.GetHeight(g) + 8
 
         Dim PrintCols As New List(Of Integer)
@@ -295,13 +335,13 @@ Public Class frmReports
         For c As Integer = 1 To grd.Cols - 1
             If grd.Column(c).Visible Then PrintCols.Add(c) : GridWidth = GridWidth + grd.Column(c).Width
         Next
-        If PrintCols.Count = 0 Then Exit Sub
-        Dim sc As Single = CSng(m.Width / GridWidth)
+        If PrintCols.Count = 0 Then Return False
+        Dim sc As Single = CSng(Bounds.Width / GridWidth)
         Dim h As Single = fCell.GetHeight(g) + 4
         Dim fmtRight As New StringFormat With {.Alignment = StringAlignment.Far, .Trimming = StringTrimming.EllipsisCharacter}
         Dim fmtLeft As New StringFormat With {.Trimming = StringTrimming.EllipsisCharacter}
         Dim DrawRow = Sub(r As Integer)
-                          Dim x As Single = m.Left
+                          Dim x As Single = Bounds.Left
                           For Each c As Integer In PrintCols
                               Dim w As Single = grd.Column(c).Width * sc
                               Dim fmt As StringFormat = fmtLeft
@@ -309,21 +349,18 @@ Public Class frmReports
                               g.DrawString(grd.Cell(r, c).Text, If(r = 0, fHead, fCell), Brushes.Black, New RectangleF(x + 2, y + 2, w - 4, h - 2), fmt)
                               x = x + w
                           Next
-                          g.DrawLine(Pens.Gray, m.Left, y + h, m.Right, y + h)
+                          g.DrawLine(Pens.Gray, Bounds.Left, y + h, Bounds.Right, y + h)
                           y = y + h
                       End Sub
 
         DrawRow(0)
         Do While PrintRow <= grd.Rows - 1
-            If y + h > m.Bottom Then
-                e.HasMorePages = True
-                Exit Sub
-            End If
+            If y + h > Bounds.Bottom Then Return True
             DrawRow(PrintRow)
             PrintRow = PrintRow + 1
         Loop
-        e.HasMorePages = False
-    End Sub
+        Return False
+    End Function
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()

@@ -482,4 +482,35 @@ Public Class ReportsTests
         IO.File.Delete(file)
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub Print_preview_draws_a_long_report_on_as_many_pages_as_it_needs()
+        Session.EnsureAdmin()
+        ' 45 purchase bills of one day: one row each, more than a landscape page holds.
+        Db.ExecuteQuery("INSERT INTO [tblPurchase]([VchID],[VchNo],[VchType],[ParentVoucher],[VchDate],[LedgerID],[Party],[BillAmt],[Cancelled]) VALUES" & _
+                        String.Join(",", Enumerable.Range(8971, 45).Select(Function(i) "(" & i & ",'P" & i & "','Purchase','Purchase','21-May-2026',101,'<GENERAL SUPPLIER>',10,'False')")))
+        Session.Main.PurchaseReportsToolStripMenuItem.PerformClick()
+        Dim f As frmPurchaseReport = Trader.My.MyProject.Forms.frmPurchaseReport
+        f.dtpFrom.Value = #5/21/2026#
+        f.dtpTo.Value = #5/21/2026#
+        f.trvMain.SelectedNode = f.trvMain.Nodes("BillWise")
+        Dim r As frmReports = Report(Sub() f.btnShow.PerformClick())
+        Assert.Equal(47, r.grd.Rows)
+        Dim pages As Integer = 0
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each p As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If p.Text.StartsWith("Print Preview") AndAlso p.Visible Then
+                                        tm.Stop()
+                                        pages = p.Controls(0).Controls.OfType(Of PictureBox).Count()
+                                        p.Close()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Assert.Empty(MessageBoxes.Answer(Sub() r.btnPreview.PerformClick()))
+        tm.Stop()
+        Assert.Equal(2, pages)
+        f.Close()
+    End Sub
 End Class
