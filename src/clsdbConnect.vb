@@ -3,8 +3,13 @@ Imports System.Data.SqlClient
 ' Data access of one database. clsdbConnect("") works on the current company database
 ' ("TPP" & GCompanyCode) through the shared connection mdlMain.cn, opened once, and joins
 ' mdlMain.Trans while a transaction is open on it; any other name opens its own database.
+' One command at a time uses the shared connection: under Mono a form's background worker can
+' run its AccessControl on the worker thread (InvokeRequired is False before the form's handle
+' exists), and a second command on the connection would fail with "There is already an open
+' DataReader".
 Public Class clsdbConnect
     Dim DBName As String
+    Private Shared ReadOnly SharedLock As New Object
 
     Public Sub New(ByVal DatabaseName As String)
         DBName = DatabaseName
@@ -21,14 +26,21 @@ Public Class clsdbConnect
             con.Open()
             Return con
         End If
-        If cn IsNot Nothing AndAlso (cn.State <> ConnectionState.Open Or cn.Database <> "TPP" & GCompanyCode) Then
-            cn.Dispose()
-            cn = Nothing
-        End If
-        If cn Is Nothing Then
-            cn = New SqlConnection(ConnectionString("TPP" & GCompanyCode))
-            cn.Open()
-        End If
+        ' Held until Release.
+        Threading.Monitor.Enter(SharedLock)
+        Try
+            If cn IsNot Nothing AndAlso (cn.State <> ConnectionState.Open Or cn.Database <> "TPP" & GCompanyCode) Then
+                cn.Dispose()
+                cn = Nothing
+            End If
+            If cn Is Nothing Then
+                cn = New SqlConnection(ConnectionString("TPP" & GCompanyCode))
+                cn.Open()
+            End If
+        Catch
+            Threading.Monitor.Exit(SharedLock)
+            Throw
+        End Try
         Return cn
     End Function
 
@@ -40,7 +52,7 @@ Public Class clsdbConnect
     End Function
 
     Private Sub Release(ByVal con As SqlConnection)
-        If DBName <> "" Then con.Dispose()
+        If DBName <> "" Then con.Dispose() Else Threading.Monitor.Exit(SharedLock)
     End Sub
 
     ' First value of the first row, Nothing when there is no row.
@@ -111,8 +123,9 @@ Public Class clsdbConnect
     ' Runs a whole voucher (statements joined by vbCrLf) in one transaction.
     Public Function SQLBulkQuery(ByVal Script As String) As Boolean
         Dim con As SqlConnection = Connection()
-        Dim tr As SqlTransaction = con.BeginTransaction()
+        Dim tr As SqlTransaction = Nothing
         Try
+            tr = con.BeginTransaction()
             Dim cmd As SqlCommand = Command(con, Script)
             cmd.Transaction = tr
             cmd.ExecuteNonQuery()
