@@ -95,7 +95,7 @@ Public Class ReportsTests
         SaveBill("Sales", day, "SR-A1")
         Session.Main.SalesRepToolStripMenuItem.PerformClick()
         Dim f As frmSalesReport = Trader.My.MyProject.Forms.frmSalesReport
-        Pump.Until(Function() f.clbCostCenter.Items.Count > 0)
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.clbCostCenter.Items.Count > 0)
         f.dtpFrom.Value = day
         f.dtpTo.Value = day
         f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes("DayBookCustomer")
@@ -133,7 +133,7 @@ Public Class ReportsTests
         Session.EnsureAdmin()
         Session.Main.SalesRepToolStripMenuItem.PerformClick()
         Dim f As frmSalesReport = Trader.My.MyProject.Forms.frmSalesReport
-        Pump.Until(Function() f.clbCostCenter.Items.Count > 0)
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.clbCostCenter.Items.Count > 0)
         f.dtpFrom.Value = #5/5/2026#
         f.dtpTo.Value = #5/5/2026#
         f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes("DayBookCustomer")
@@ -152,7 +152,7 @@ Public Class ReportsTests
         SaveBill("Sales", #5/6/2026#, "ST-A1", "ST-A1", "ST-B1")
         Session.Main.StockReportsToolStripMenuItem.PerformClick()
         Dim f As frmStockReports = Trader.My.MyProject.Forms.frmStockReports
-        Pump.Until(Function() f.clbCostCenter.Items.Count > 0 AndAlso f.cboCategory.Items.Count > 1)
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.cboCategory.Items.Count > 1)
         f.trvMain.SelectedNode = f.trvMain.Nodes(0).Nodes("StockCategory")
         f.cboCategory.SelectedIndex = f.cboCategory.FindStringExact("ST CATEGORY")
         Dim r As frmReports = Report(Sub() f.btnShow.PerformClick())
@@ -174,7 +174,7 @@ Public Class ReportsTests
         SaveBill("Sales", #5/7/2026#, "SV-A1", "SV-A1", "SV-A1")
         Session.Main.StockReportsToolStripMenuItem.PerformClick()
         Dim f As frmStockReports = Trader.My.MyProject.Forms.frmStockReports
-        Pump.Until(Function() f.clbCostCenter.Items.Count > 0)
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.clbCostCenter.Items.Count > 0)
         Press(f, Keys.F6) ' reloads the item list, which was read before the item was made
         f.trvMain.SelectedNode = f.trvMain.Nodes("StockValue").Nodes("StockValueItem")
         f.cboItem.SelectedIndex = f.cboItem.FindStringExact("SV-A")
@@ -208,7 +208,7 @@ Public Class ReportsTests
         SaveBill("SalesOrder", #5/8/2026#, "OR-A1")
         Session.Main.OrderReportsToolStripMenuItem.PerformClick()
         Dim f As frmOrderReport = Trader.My.MyProject.Forms.frmOrderReport
-        Pump.Until(Function() f.cboOrderType.Items.Count > 0 AndAlso f.cboParty.Items.Count > 0)
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.cboParty.Items.Count > 0)
         f.cboOrderType.SelectedIndex = f.cboOrderType.FindStringExact("SalesOrder")
         f.cboParty.SelectedIndex = f.cboParty.FindStringExact("ORDER CUSTOMER")
         f.dtpFrom.Value = #5/8/2026#
