@@ -308,9 +308,13 @@ Public Class frmOrderReport
             ' The string is inserted after the fill, so "<ALL>" always sits at index 0. Category
             ' and manufacturer get no such entry, so one of them must be chosen.
             cboParty.Items.Insert(0, "<ALL>")
+            ' Mono's Items.Insert leaves the selection at index 0, now "<ALL>", while the box still
+            ' shows the first party; .NET moves the selection to index 1 with the party, as here.
+            If cboParty.SelectedIndex = 0 Then cboParty.SelectedIndex = 1
 
             FillItemData(cboSalesMan, "SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'", True)
             cboSalesMan.Items.Insert(0, "<ALL>")
+            If cboSalesMan.SelectedIndex = 0 Then cboSalesMan.SelectedIndex = 1
 
             FillItemData(cboCategory, "SELECT [CategoryID],[Category] FROM [tblCategories]", True)
 

@@ -1386,20 +1386,23 @@ Public Class frmSalesReport
             FillItemData(cboCounter, "SELECT [CounterID],[Counter] FROM [tblCounter]", False)
             cboCounter.Items.Insert(0, "<ALL>")
             cboCounter.SelectedIndex = 0
-            FillItemData(cboCategory, "SELECT [CategoryID],[Category] FROM [tblCategories]", True)
+            ' These lists are filled with nothing selected, as the salesman and counter lists are: Mono's
+            ' Items.Insert does not move a selection along, so "<ALL>" came in under the selection
+            ' while the box still showed the first name, and Show failed on the cast.
+            FillItemData(cboCategory, "SELECT [CategoryID],[Category] FROM [tblCategories]", False)
             cboCategory.Items.Insert(0, "<ALL>")
             cboCategory.SelectedIndex = 0
-            FillItemData(cboMnf, "SELECT [MnfID],[Mnf] FROM [tblMnf]", True)
+            FillItemData(cboMnf, "SELECT [MnfID],[Mnf] FROM [tblMnf]", False)
             cboMnf.Items.Insert(0, "<ALL>")
             cboMnf.SelectedIndex = 0
             ' The two fixed user names are kept out of the user filter list.
-            FillItemData(cboUser, "SELECT [UserId],[DisplayName] FROM [tblUser] WHERE [Active]='True' AND [UserName]<>'trader' AND [UserName]<>'dealer'", True)
+            FillItemData(cboUser, "SELECT [UserId],[DisplayName] FROM [tblUser] WHERE [Active]='True' AND [UserName]<>'trader' AND [UserName]<>'dealer'", False)
             cboUser.Items.Insert(0, "<ALL>")
             cboUser.SelectedIndex = 0
-            FillItemData(cboAgent, "SELECT [AgentID],[AgentCode] FROM [tblAgent] WHERE [Active]='True'", True)
+            FillItemData(cboAgent, "SELECT [AgentID],[AgentCode] FROM [tblAgent] WHERE [Active]='True'", False)
             cboAgent.Items.Insert(0, "<ALL>")
             cboAgent.SelectedIndex = 0
-            FillItemData(cboDoctor, "SELECT [DoctorID],[DoctorCode] FROM [tblDoctor] WHERE [Active]='True'", True)
+            FillItemData(cboDoctor, "SELECT [DoctorID],[DoctorCode] FROM [tblDoctor] WHERE [Active]='True'", False)
             cboDoctor.Items.Insert(0, "<ALL>")
             cboDoctor.SelectedIndex = 0
             ' Same placeholder pattern as lstCUST. "<ALL>" with key "0" sits first in the item

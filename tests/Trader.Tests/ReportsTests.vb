@@ -125,6 +125,11 @@ Public Class ReportsTests
         Assert.Equal("2.00", r.grd.Cell(1, Col(r, "Qty")).Text)
         Assert.Equal("3.00", r.grd.Cell(3, Col(r, "Qty")).Text)
         Assert.Equal("130.00", r.grd.Cell(3, Col(r, "Net Amount")).Text)
+
+        ' The user filter as it opens, "<ALL>", takes in both bills.
+        f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes("DayBookUserWise")
+        r = Report(Sub() f.btnShow.PerformClick())
+        Assert.Equal("130.00", r.grd.Cell(3, Col(r, "Bill Amount")).Text)
         f.Close()
     End Sub
 
