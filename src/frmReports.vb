@@ -8,14 +8,14 @@ Imports System.Drawing.Printing
 ''' The three column lists are 1-based grid columns, as the callers' comments and their
 ''' grd.Column(n) calls count them (column 1 is the first field of the query):
 ''' TextCols are the name columns (left aligned, the first one carries the "Total" caption),
-''' SumCols are the columns to total (empty: every decimal column that is in neither of the other
-''' lists) and NoSumCols are columns shown but left out of the totals (rates, percentages).
+''' SumCols are columns to total, and NoSumCols columns shown but left out of the totals (rates,
+''' percentages); every other decimal column, quantities and amounts, is totalled as well.
 ''' </summary>
 Public Class frmReports
     Dim obj As New clsdbConnect("")
-    ' Set by SetWindow: the module ("Sales", "Order", "Purchase", "Return") whose vouchers the rows
-    ' are, and the voucher type chosen in the report window ("<ALL>" when the row's own column 2
-    ' names it).
+    ' Set by SetWindow: the module whose vouchers the rows are ("Sales", "Order", "Purchase",
+    ' "Return", "Voucher"), and the voucher type chosen in the report window ("<ALL>" when the
+    ' row's own column 2 names it).
     Dim ModuleName As String = ""
     Dim VchType As String = ""
     ' Number of data rows; the total row, when there is one, follows them.
@@ -179,12 +179,8 @@ Public Class frmReports
             Next
 
             If DataRows > 0 Then
-                Dim Totalled As Boolean
-                If SumCols <> "" Then
-                    Totalled = IsNumber And Sums.Contains(c.ToString)
-                Else
-                    Totalled = IsDecimal And Not Names.Contains(c.ToString) And Not NoSums.Contains(c.ToString)
-                End If
+                Dim Totalled As Boolean = IsNumber And Sums.Contains(c.ToString)
+                If IsDecimal And Not Names.Contains(c.ToString) And Not NoSums.Contains(c.ToString) Then Totalled = True
                 If Totalled Then grd.Cell(DataRows + 1, c).Text = Total.ToString(FixCFormat)
                 grd.Cell(DataRows + 1, c).BackColor = Color.FromArgb(255, 255, 192)
             End If
