@@ -101,16 +101,16 @@ Public Class frmReports
             If SalesUnit Then sUnit = "*[tblStockHistory].[Pack]"
             Dim sPeriod As String = "[tblStockHistory].[VchDate] BETWEEN @FromDate AND @ToDate"
             Dim sQuery As String = "SELECT " & sName & " AS " & sAlias & "," & _
-                "SUM(CASE WHEN " & sPeriod & " THEN ([tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut])" & sUnit & " ELSE 0 END) AS [Balance]," & _
-                "SUM(CASE WHEN [tblStockHistory].[ParentVoucher]='OpeningStock' OR [tblStockHistory].[ParentVoucher]='Opening' OR [tblStockHistory].[VchDate]<@FromDate THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0 END) AS [Opening]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Sales' OR [tblStockHistory].[ParentVoucher]='POS') THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0 END) AS [Sales]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='Purchase' THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0 END) AS [Purchase]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='SalesReturn' THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0 END) AS [Sales Return]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='PurchaseReturn' THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0 END) AS [Purch.Return]," & _
-                "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[FreeQtyIN]" & sUnit & " ELSE 0 END) AS [Free In]," & _
-                "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[FreeQtyOut]" & sUnit & " ELSE 0 END) AS [Free Out]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Production' OR [tblStockHistory].[ParentVoucher]='ReceiptNote' OR [tblStockHistory].[ParentVoucher]='PhysicalStock' OR [tblStockHistory].[ParentVoucher]='StockTransfer') THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0 END) AS [Other In]," & _
-                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Production' OR [tblStockHistory].[ParentVoucher]='DeliveryNote' OR [tblStockHistory].[ParentVoucher]='PhysicalStock' OR [tblStockHistory].[ParentVoucher]='StockTransfer') THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0 END) AS [Other Out]" & _
+                "SUM(CASE WHEN " & sPeriod & " THEN ([tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut])" & sUnit & " ELSE 0.0 END) AS [Balance]," & _
+                "SUM(CASE WHEN [tblStockHistory].[ParentVoucher]='OpeningStock' OR [tblStockHistory].[ParentVoucher]='Opening' OR [tblStockHistory].[VchDate]<@FromDate THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0.0 END) AS [Opening]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Sales' OR [tblStockHistory].[ParentVoucher]='POS') THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0.0 END) AS [Sales]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='Purchase' THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0.0 END) AS [Purchase]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='SalesReturn' THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0.0 END) AS [Sales Return]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND [tblStockHistory].[ParentVoucher]='PurchaseReturn' THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0.0 END) AS [Purch.Return]," & _
+                "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[FreeQtyIN]" & sUnit & " ELSE 0.0 END) AS [Free In]," & _
+                "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[FreeQtyOut]" & sUnit & " ELSE 0.0 END) AS [Free Out]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Production' OR [tblStockHistory].[ParentVoucher]='ReceiptNote' OR [tblStockHistory].[ParentVoucher]='PhysicalStock' OR [tblStockHistory].[ParentVoucher]='StockTransfer') THEN [tblStockHistory].[QtyIN]" & sUnit & " ELSE 0.0 END) AS [Other In]," & _
+                "SUM(CASE WHEN " & sPeriod & " AND ([tblStockHistory].[ParentVoucher]='Production' OR [tblStockHistory].[ParentVoucher]='DeliveryNote' OR [tblStockHistory].[ParentVoucher]='PhysicalStock' OR [tblStockHistory].[ParentVoucher]='StockTransfer') THEN [tblStockHistory].[QtyOut]" & sUnit & " ELSE 0.0 END) AS [Other Out]" & _
                 " FROM [tblStockHistory],[tblItemMaster] WHERE [tblStockHistory].[ItemID]=[tblItemMaster].[ItemID] AND [tblStockHistory].[CostCenterId] IN (" & sCC & ")" & sGroup & _
                 " GROUP BY " & sName & " ORDER BY " & sName
             Dim dt As DataTable

@@ -12,9 +12,9 @@ Public Class frmStockMovementReport
         Dim ToDate As Date = dtpTo.Value.Date.AddHours(23).AddMinutes(59).AddSeconds(59)
         Dim sPeriod As String = "[tblStockHistory].[VchDate] BETWEEN @FromDate AND @ToDate"
         Dim sQuery As String = "SELECT [tblItemMaster].[ItemCode] AS [Item Code],[tblItemMaster].[ItemName] AS [Item Name]," & _
-            "SUM(CASE WHEN [tblStockHistory].[VchDate]<@FromDate THEN [tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut] ELSE 0 END) AS [Opening]," & _
-            "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[QtyIN]+[tblStockHistory].[FreeQtyIN] ELSE 0 END) AS [In]," & _
-            "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyOut] ELSE 0 END) AS [Out]," & _
+            "SUM(CASE WHEN [tblStockHistory].[VchDate]<@FromDate THEN [tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut] ELSE 0.0 END) AS [Opening]," & _
+            "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[QtyIN]+[tblStockHistory].[FreeQtyIN] ELSE 0.0 END) AS [In]," & _
+            "SUM(CASE WHEN " & sPeriod & " THEN [tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyOut] ELSE 0.0 END) AS [Out]," & _
             "SUM([tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut]) AS [Closing]" & _
             " FROM [tblStockHistory],[tblItemMaster] WHERE [tblStockHistory].[ItemID]=[tblItemMaster].[ItemID] AND [tblStockHistory].[VchDate]<=@ToDate" & _
             " GROUP BY [tblItemMaster].[ItemCode],[tblItemMaster].[ItemName]" & _
