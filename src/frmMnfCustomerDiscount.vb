@@ -49,15 +49,6 @@ Public Class frmMnfCustomerDiscount
                 Exit Sub
             End If
             grd.EndEdit()
-            For Each r As DataGridViewRow In grd.Rows
-                Dim DisPer As Double = Val(r.Cells(colDisPer.Index).Value & "")
-                If DisPer < 0 Or DisPer > 100 Then
-                    MsgBox("Discount % must be between 0 and 100", MsgBoxStyle.Information)
-                    grd.CurrentCell = r.Cells(colDisPer.Index)
-                    Exit Sub
-                End If
-            Next
-
             obj.ExecuteQuery("DELETE FROM [tblMnfDiscount] WHERE [LID]=@LID", New SqlParameter("@LID", LedgerId))
             For Each r As DataGridViewRow In grd.Rows
                 Dim DisPer As Double = Val(r.Cells(colDisPer.Index).Value & "")
