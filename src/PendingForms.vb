@@ -224,52 +224,6 @@ Public Class frmAccountGroup
 End Class
 
 ' Issue 10 (Masters) fills this form.
-Public Class frmCategory
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer, ByVal tp As Boolean, ByVal Caller As Object)
-    End Sub
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmManufacturer
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer, ByVal tp As Boolean, ByVal Caller As Object)
-    End Sub
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmUnit
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmAgent
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmSalesMan
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmEmployee
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmCostCenter
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer)
-    End Sub
-End Class
-
-' Issue 10 (Masters) fills this form.
-Public Class frmCounter
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 10 (Masters) fills this form.
 Public Class frmHSN
     Inherits System.Windows.Forms.Form
 End Class

@@ -229,6 +229,7 @@ CREATE TABLE [tblMnfDiscount] (
 )
 GO
 CREATE TABLE [tblUnit] (
+  [UnitID] int NULL,
   [Unit] varchar(20) NULL
 )
 GO
