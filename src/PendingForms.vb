@@ -224,13 +224,6 @@ Public Class frmAccountGroup
 End Class
 
 ' Issue 10 (Masters) fills this form.
-Public Class frmVchType
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer)
-    End Sub
-End Class
-
-' Issue 10 (Masters) fills this form.
 Public Class frmOffer
     Inherits System.Windows.Forms.Form
 End Class
