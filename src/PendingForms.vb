@@ -223,11 +223,6 @@ Public Class frmAccountGroup
     Inherits System.Windows.Forms.Form
 End Class
 
-' Issue 10 (Masters) fills this form.
-Public Class frmOffer
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' Issue 11 (Year end, company transfer, opening stock and stock transfer) fills this form.
 Public Class frmOpeningStock
     Inherits System.Windows.Forms.Form
