@@ -9,6 +9,8 @@
 -- groups, cost centre 1 MAIN, default salesman/agent/area/category/manufacturer, a counter,
 -- the company profile, one voucher type per family routed by frmMain.MenuItem_Click, the
 -- users admin/dealer/trader in group ADMIN).
+-- Account groups carry a Nature (Assets, Liabilities, Income, Expenses) that sends their ledgers to
+-- the balance sheet or to profit and loss; every seeded ledger has a group.
 CREATE TABLE [tblVersion] (
   [Build] int NULL
 )
@@ -93,7 +95,8 @@ CREATE TABLE [tblVchType] (
 GO
 CREATE TABLE [tblAccountGroup] (
   [AccountGroupID] int NULL,
-  [AccountGroup] varchar(50) NULL
+  [AccountGroup] varchar(50) NULL,
+  [Nature] varchar(20) NULL
 )
 GO
 CREATE TABLE [tblLedger] (
@@ -162,20 +165,48 @@ CREATE TABLE [tblAccounts] (
 GO
 CREATE TABLE [tblAccountsVoucher] (
   [VchId] int NULL,
-  [VchDate] datetime NULL
+  [VchNo] int NULL,
+  [VchDate] datetime NULL,
+  [VchTypeID] int NULL,
+  [VchType] varchar(50) NULL,
+  [ParentVoucher] varchar(50) NULL,
+  [LedgerID] int NULL,
+  [Ledger] varchar(100) NULL,
+  [Amount] float NULL,
+  [Narration] varchar(250) NULL,
+  [CostCenterId] int NULL,
+  [UserId] int NULL
 )
 GO
 CREATE TABLE [tblAccountsVoucherDetails] (
-  [VchId] int NULL
+  [VchId] int NULL,
+  [SlNo] int NULL,
+  [LedgerID] int NULL,
+  [Ledger] varchar(100) NULL,
+  [Amount] float NULL
 )
 GO
 CREATE TABLE [tblJournal] (
   [VchId] int NULL,
-  [VchDate] datetime NULL
+  [VchNo] int NULL,
+  [VchDate] datetime NULL,
+  [VchTypeID] int NULL,
+  [VchType] varchar(50) NULL,
+  [ParentVoucher] varchar(50) NULL,
+  [Debit] float NULL,
+  [Credit] float NULL,
+  [Narration] varchar(250) NULL,
+  [CostCenterId] int NULL,
+  [UserId] int NULL
 )
 GO
 CREATE TABLE [tblJournalDetails] (
-  [VchId] int NULL
+  [VchId] int NULL,
+  [SlNo] int NULL,
+  [LedgerID] int NULL,
+  [Ledger] varchar(100) NULL,
+  [Debit] float NULL,
+  [Credit] float NULL
 )
 GO
 CREATE TABLE [tblEmployeeMaster] (
@@ -798,58 +829,67 @@ GO
 INSERT INTO [tblCounter] ([CounterId],[Counter],[Status],[Active]) VALUES
 (1,'COUNTER 1',1,1)
 GO
-INSERT INTO [tblAccountGroup] ([AccountGroupID],[AccountGroup]) VALUES
-(10,'CUSTOMER'),
-(11,'SUPPLIER'),
-(16,'BANK ACCOUNTS')
+INSERT INTO [tblAccountGroup] ([AccountGroupID],[AccountGroup],[Nature]) VALUES
+(1,'CAPITAL ACCOUNT','Liabilities'),
+(2,'CASH IN HAND','Assets'),
+(3,'DUTIES & TAXES','Liabilities'),
+(4,'SALES ACCOUNTS','Income'),
+(5,'PURCHASE ACCOUNTS','Expenses'),
+(6,'INCOME','Income'),
+(7,'EXPENSES','Expenses'),
+(8,'CURRENT ASSETS','Assets'),
+(9,'CURRENT LIABILITIES','Liabilities'),
+(10,'CUSTOMER','Assets'),
+(11,'SUPPLIER','Liabilities'),
+(16,'BANK ACCOUNTS','Assets')
 GO
 INSERT INTO [tblLedger] ([LedgerID],[LedgerName],[AliasName],[AccountGroup],[Type],[OpBalance],[AccountGroupID],[Active]) VALUES
-(1,'OPENING BALANCE','OPENING BALANCE',NULL,NULL,0,NULL,1),
-(2,'CAPITAL','CAPITAL',NULL,'Cr',0,NULL,1),
-(3,'CASH','CASH',NULL,'Dr',0,NULL,1),
+(1,'OPENING BALANCE','OPENING BALANCE','CAPITAL ACCOUNT',NULL,0,1,1),
+(2,'CAPITAL','CAPITAL','CAPITAL ACCOUNT','Cr',0,1,1),
+(3,'CASH','CASH','CASH IN HAND','Dr',0,2,1),
 (4,'BANK','BANK','BANK ACCOUNTS','Dr',0,16,1),
-(5,'SALES','SALES',NULL,NULL,0,NULL,1),
-(6,'PURCHASE','PURCHASE',NULL,NULL,0,NULL,1),
-(7,'SALES RETURN','SALES RETURN',NULL,NULL,0,NULL,1),
-(8,'PURCHASE RETURN','PURCHASE RETURN',NULL,NULL,0,NULL,1),
-(22,'GST COLLECTED','GST COLLECTED',NULL,'Cr',0,NULL,1),
-(23,'GST PAID','GST PAID',NULL,'Dr',0,NULL,1),
-(24,'OTHER INCOME','OTHER INCOME',NULL,NULL,0,NULL,1),
-(25,'OTHER EXPENSE','OTHER EXPENSE',NULL,NULL,0,NULL,1),
-(31,'FREIGHT CHARGES','FREIGHT CHARGES',NULL,NULL,0,NULL,1),
-(33,'CUSTOMS DUTY','CUSTOMS DUTY',NULL,NULL,0,NULL,1),
-(40,'SALES 28% IGST','SALES 28% IGST',NULL,'Cr',0,NULL,1),
-(41,'SALES 18% IGST','SALES 18% IGST',NULL,'Cr',0,NULL,1),
-(42,'SALES 12% IGST','SALES 12% IGST',NULL,'Cr',0,NULL,1),
-(43,'SALES 5% IGST','SALES 5% IGST',NULL,'Cr',0,NULL,1),
-(44,'SALES 14% CGST','SALES 14% CGST',NULL,'Cr',0,NULL,1),
-(45,'SALES 9% CGST','SALES 9% CGST',NULL,'Cr',0,NULL,1),
-(46,'SALES 6% CGST','SALES 6% CGST',NULL,'Cr',0,NULL,1),
-(47,'SALES 2.5% CGST','SALES 2.5% CGST',NULL,'Cr',0,NULL,1),
-(48,'SALES 14% SGST','SALES 14% SGST',NULL,'Cr',0,NULL,1),
-(49,'SALES 9% SGST','SALES 9% SGST',NULL,'Cr',0,NULL,1),
-(50,'SALES 6% SGST','SALES 6% SGST',NULL,'Cr',0,NULL,1),
-(51,'SALES 2.5% SGST','SALES 2.5% SGST',NULL,'Cr',0,NULL,1),
-(52,'PURCHASE 28% IGST','PURCHASE 28% IGST',NULL,'Dr',0,NULL,1),
-(53,'PURCHASE 18% IGST','PURCHASE 18% IGST',NULL,'Dr',0,NULL,1),
-(54,'PURCHASE 12% IGST','PURCHASE 12% IGST',NULL,'Dr',0,NULL,1),
-(55,'PURCHASE 5% IGST','PURCHASE 5% IGST',NULL,'Dr',0,NULL,1),
-(56,'PURCHASE 14% CGST','PURCHASE 14% CGST',NULL,'Dr',0,NULL,1),
-(57,'PURCHASE 9% CGST','PURCHASE 9% CGST',NULL,'Dr',0,NULL,1),
-(58,'PURCHASE 6% CGST','PURCHASE 6% CGST',NULL,'Dr',0,NULL,1),
-(59,'PURCHASE 2.5% CGST','PURCHASE 2.5% CGST',NULL,'Dr',0,NULL,1),
-(60,'PURCHASE 14% SGST','PURCHASE 14% SGST',NULL,'Dr',0,NULL,1),
-(61,'PURCHASE 9% SGST','PURCHASE 9% SGST',NULL,'Dr',0,NULL,1),
-(62,'PURCHASE 6% SGST','PURCHASE 6% SGST',NULL,'Dr',0,NULL,1),
-(63,'PURCHASE 2.5% SGST','PURCHASE 2.5% SGST',NULL,'Dr',0,NULL,1),
-(64,'SALES CESS','SALES CESS',NULL,'Cr',0,NULL,1),
-(65,'PURCHASE CESS','PURCHASE CESS',NULL,'Dr',0,NULL,1),
-(66,'SALES IGST','SALES IGST',NULL,'Cr',0,NULL,1),
-(67,'SALES CGST','SALES CGST',NULL,'Cr',0,NULL,1),
-(68,'SALES SGST','SALES SGST',NULL,'Cr',0,NULL,1),
-(69,'PURCHASE IGST','PURCHASE IGST',NULL,'Dr',0,NULL,1),
-(70,'PURCHASE CGST','PURCHASE CGST',NULL,'Dr',0,NULL,1),
-(71,'PURCHASE SGST','PURCHASE SGST',NULL,'Dr',0,NULL,1),
+(5,'SALES','SALES','SALES ACCOUNTS',NULL,0,4,1),
+(6,'PURCHASE','PURCHASE','PURCHASE ACCOUNTS',NULL,0,5,1),
+(7,'SALES RETURN','SALES RETURN','SALES ACCOUNTS',NULL,0,4,1),
+(8,'PURCHASE RETURN','PURCHASE RETURN','PURCHASE ACCOUNTS',NULL,0,5,1),
+(22,'GST COLLECTED','GST COLLECTED','DUTIES & TAXES','Cr',0,3,1),
+(23,'GST PAID','GST PAID','DUTIES & TAXES','Dr',0,3,1),
+(24,'OTHER INCOME','OTHER INCOME','INCOME',NULL,0,6,1),
+(25,'OTHER EXPENSE','OTHER EXPENSE','EXPENSES',NULL,0,7,1),
+(31,'FREIGHT CHARGES','FREIGHT CHARGES','EXPENSES',NULL,0,7,1),
+(33,'CUSTOMS DUTY','CUSTOMS DUTY','EXPENSES',NULL,0,7,1),
+(40,'SALES 28% IGST','SALES 28% IGST','DUTIES & TAXES','Cr',0,3,1),
+(41,'SALES 18% IGST','SALES 18% IGST','DUTIES & TAXES','Cr',0,3,1),
+(42,'SALES 12% IGST','SALES 12% IGST','DUTIES & TAXES','Cr',0,3,1),
+(43,'SALES 5% IGST','SALES 5% IGST','DUTIES & TAXES','Cr',0,3,1),
+(44,'SALES 14% CGST','SALES 14% CGST','DUTIES & TAXES','Cr',0,3,1),
+(45,'SALES 9% CGST','SALES 9% CGST','DUTIES & TAXES','Cr',0,3,1),
+(46,'SALES 6% CGST','SALES 6% CGST','DUTIES & TAXES','Cr',0,3,1),
+(47,'SALES 2.5% CGST','SALES 2.5% CGST','DUTIES & TAXES','Cr',0,3,1),
+(48,'SALES 14% SGST','SALES 14% SGST','DUTIES & TAXES','Cr',0,3,1),
+(49,'SALES 9% SGST','SALES 9% SGST','DUTIES & TAXES','Cr',0,3,1),
+(50,'SALES 6% SGST','SALES 6% SGST','DUTIES & TAXES','Cr',0,3,1),
+(51,'SALES 2.5% SGST','SALES 2.5% SGST','DUTIES & TAXES','Cr',0,3,1),
+(52,'PURCHASE 28% IGST','PURCHASE 28% IGST','DUTIES & TAXES','Dr',0,3,1),
+(53,'PURCHASE 18% IGST','PURCHASE 18% IGST','DUTIES & TAXES','Dr',0,3,1),
+(54,'PURCHASE 12% IGST','PURCHASE 12% IGST','DUTIES & TAXES','Dr',0,3,1),
+(55,'PURCHASE 5% IGST','PURCHASE 5% IGST','DUTIES & TAXES','Dr',0,3,1),
+(56,'PURCHASE 14% CGST','PURCHASE 14% CGST','DUTIES & TAXES','Dr',0,3,1),
+(57,'PURCHASE 9% CGST','PURCHASE 9% CGST','DUTIES & TAXES','Dr',0,3,1),
+(58,'PURCHASE 6% CGST','PURCHASE 6% CGST','DUTIES & TAXES','Dr',0,3,1),
+(59,'PURCHASE 2.5% CGST','PURCHASE 2.5% CGST','DUTIES & TAXES','Dr',0,3,1),
+(60,'PURCHASE 14% SGST','PURCHASE 14% SGST','DUTIES & TAXES','Dr',0,3,1),
+(61,'PURCHASE 9% SGST','PURCHASE 9% SGST','DUTIES & TAXES','Dr',0,3,1),
+(62,'PURCHASE 6% SGST','PURCHASE 6% SGST','DUTIES & TAXES','Dr',0,3,1),
+(63,'PURCHASE 2.5% SGST','PURCHASE 2.5% SGST','DUTIES & TAXES','Dr',0,3,1),
+(64,'SALES CESS','SALES CESS','DUTIES & TAXES','Cr',0,3,1),
+(65,'PURCHASE CESS','PURCHASE CESS','DUTIES & TAXES','Dr',0,3,1),
+(66,'SALES IGST','SALES IGST','DUTIES & TAXES','Cr',0,3,1),
+(67,'SALES CGST','SALES CGST','DUTIES & TAXES','Cr',0,3,1),
+(68,'SALES SGST','SALES SGST','DUTIES & TAXES','Cr',0,3,1),
+(69,'PURCHASE IGST','PURCHASE IGST','DUTIES & TAXES','Dr',0,3,1),
+(70,'PURCHASE CGST','PURCHASE CGST','DUTIES & TAXES','Dr',0,3,1),
+(71,'PURCHASE SGST','PURCHASE SGST','DUTIES & TAXES','Dr',0,3,1),
 (100,'<GENERAL CUSTOMER>','<GENERAL CUSTOMER>','CUSTOMER','Dr',0,10,1),
 (101,'<GENERAL SUPPLIER>','<GENERAL SUPPLIER>','SUPPLIER','Cr',0,11,1)
 GO
