@@ -181,20 +181,6 @@ Public Class frmMigrationReport
 End Class
 
 ' Issue 9 (Accounts) fills this form.
-Public Class frmAccounts
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal VchType As String, ByVal ParentVoucher As String, ByVal EditMode As Boolean, ByVal RefId As Integer)
-    End Sub
-End Class
-
-' Issue 9 (Accounts) fills this form.
-Public Class frmJournal
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal VchType As String, ByVal ParentVoucher As String, ByVal EditMode As Boolean, ByVal RefId As Integer)
-    End Sub
-End Class
-
-' Issue 9 (Accounts) fills this form.
 Public Class frmFinanceReport
     Inherits System.Windows.Forms.Form
     Public Sub LoadWindow(ByVal Kind As String)
