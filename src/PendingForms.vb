@@ -199,16 +199,6 @@ Public Class frmAccountsReports
     Inherits System.Windows.Forms.Form
 End Class
 
-' Issue 9 (Accounts) fills this form.
-Public Class frmLedger
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 9 (Accounts) fills this form.
-Public Class frmAccountGroup
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' Issue 11 (Year end, company transfer, opening stock and stock transfer) fills this form.
 Public Class frmOpeningStock
     Inherits System.Windows.Forms.Form
