@@ -180,25 +180,6 @@ Public Class frmMigrationReport
     Inherits System.Windows.Forms.Form
 End Class
 
-' Issue 9 (Accounts) fills this form.
-Public Class frmFinanceReport
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Kind As String)
-    End Sub
-End Class
-
-' Issue 9 (Accounts) fills this form.
-Public Class frmAccountsDisplay
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Kind As String)
-    End Sub
-End Class
-
-' Issue 9 (Accounts) fills this form.
-Public Class frmAccountsReports
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' Issue 11 (Year end, company transfer, opening stock and stock transfer) fills this form.
 Public Class frmOpeningStock
     Inherits System.Windows.Forms.Form
