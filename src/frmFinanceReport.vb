@@ -29,8 +29,9 @@ Public Class frmFinanceReport
             lblFrom.Visible = False
             dtpFrom.Visible = False
             lblTo.Text = "As On :"
-            lblTo.Left = 7
-            dtpTo.Left = 55
+            lblTo.Left = lblFrom.Left
+            dtpTo.Left = dtpFrom.Left
+            btnShow.Left = dtpTo.Right + 10
         End If
         ShowReport()
     End Sub
