@@ -191,9 +191,9 @@ Public Class frmAccounts
                     obj.ExecuteQuery("INSERT INTO [tblAccountsVoucherDetails] ([VchId],[SlNo],[LedgerID],[Ledger],[Amount]) VALUES (@VchId,@SlNo,@LedgerID,@Ledger,@Amount)", _
                         New SqlParameter("@VchId", VchId), New SqlParameter("@SlNo", i), New SqlParameter("@LedgerID", LedgerID), New SqlParameter("@Ledger", grd.Cell(i, LName).Text), New SqlParameter("@Amount", Amount))
                     If ParentVoucher = "Receipt" Or ParentVoucher = "CreditNote" Then
-                        VoucherPair(VchId, VchNo, TrDate, AccLID, cboCashBank.Text, LedgerID, grd.Cell(i, LName).Text, Amount, AccID)
+                        VoucherPair(obj, VchId, VchNo, VchTypeID, VchType, ParentVoucher, TrDate, txtNarration.Text, CostCenterId, AccLID, cboCashBank.Text, LedgerID, grd.Cell(i, LName).Text, Amount, AccID)
                     Else
-                        VoucherPair(VchId, VchNo, TrDate, LedgerID, grd.Cell(i, LName).Text, AccLID, cboCashBank.Text, Amount, AccID)
+                        VoucherPair(obj, VchId, VchNo, VchTypeID, VchType, ParentVoucher, TrDate, txtNarration.Text, CostCenterId, LedgerID, grd.Cell(i, LName).Text, AccLID, cboCashBank.Text, Amount, AccID)
                     End If
                 Next
                 Trans.Commit()
@@ -214,10 +214,12 @@ Public Class frmAccounts
     End Sub
 
     ''' <summary>
-    ''' Writes one pair: DrLID debited and CrLID credited with the same amount, each row under its
-    ''' own ledger as DrLID (the shape frmSales.VoucherPair gives), and moves AccID past both rows.
+    ''' Writes one pair of a voucher: DrLID debited and CrLID credited with the same amount, each
+    ''' row under its own ledger as DrLID (the shape frmSales.VoucherPair gives), and moves AccID
+    ''' past both rows. frmJournal posts through it too.
     ''' </summary>
-    Private Sub VoucherPair(ByVal VchId As Integer, ByVal VchNo As Integer, ByVal TrDate As Date, ByVal DrLID As Integer, ByVal DrName As String, ByVal CrLID As Integer, ByVal CrName As String, ByVal Amount As Double, ByRef AccID As Integer)
+    Friend Shared Sub VoucherPair(ByVal obj As clsdbConnect, ByVal VchId As Integer, ByVal VchNo As Integer, ByVal VchTypeID As Integer, ByVal VchType As String, ByVal ParentVoucher As String, ByVal TrDate As Date, ByVal Narration As String, ByVal CostCenterId As Integer, _
+                                  ByVal DrLID As Integer, ByVal DrName As String, ByVal CrLID As Integer, ByVal CrName As String, ByVal Amount As Double, ByRef AccID As Integer)
         Dim q As String = "INSERT INTO [tblAccounts] ([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1],[AmountD],[AmountC],[Narration],[CostCenterId],[RefId],[Particulars2]) " & _
             "VALUES (@AccountID,@VchId,@VchNo,@VchTypeID,@TrType,@ParentVoucher,@TrDate,@DrLID,@DrCr,@CrLID,@Particulars,@Particulars1,@AmountD,@AmountC,@Narration,@CostCenterId,@VchId,@Particulars2)"
         For k As Integer = 0 To 1
@@ -226,7 +228,7 @@ Public Class frmAccounts
                 New SqlParameter("@DrLID", IIf(k = 0, DrLID, CrLID)), New SqlParameter("@DrCr", IIf(k = 0, "Dr", "Cr")), New SqlParameter("@CrLID", IIf(k = 0, CrLID, DrLID)), _
                 New SqlParameter("@Particulars", VchType), New SqlParameter("@Particulars1", IIf(k = 0, DrName, CrName)), _
                 New SqlParameter("@AmountD", IIf(k = 0, Amount, 0.0)), New SqlParameter("@AmountC", IIf(k = 0, 0.0, Amount)), _
-                New SqlParameter("@Narration", txtNarration.Text), New SqlParameter("@CostCenterId", CostCenterId), New SqlParameter("@Particulars2", ParentVoucher))
+                New SqlParameter("@Narration", Narration), New SqlParameter("@CostCenterId", CostCenterId), New SqlParameter("@Particulars2", ParentVoucher))
             AccID = AccID + 1
         Next
     End Sub

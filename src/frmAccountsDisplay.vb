@@ -57,7 +57,7 @@ Public Class frmAccountsDisplay
                 For Each row As DataRow In dt.Rows
                     RightSide.Add(New KeyValuePair(Of String, Double)("Closing Balance : " & row("LedgerName").ToString, Math.Round(Val(row("Balance").ToString), 2)))
                 Next
-                SetColumns("Receipts", "Amount", "Payments", "Amount")
+                frmFinanceReport.SetColumns(grd, "Receipts", "Amount", "Payments", "Amount")
             Else
                 dt = obj.GetDataTable("SELECT [tblLedger].[LedgerName],SUM(ISNULL([tblAccounts].[AmountD],0))-SUM(ISNULL([tblAccounts].[AmountC],0)) AS [Balance] " & _
                     "FROM [tblAccounts] INNER JOIN [tblLedger] ON [tblLedger].[LedgerID]=[tblAccounts].[DrLID] INNER JOIN [tblAccountGroup] ON [tblAccountGroup].[AccountGroupID]=[tblLedger].[AccountGroupID] " & _
@@ -76,9 +76,10 @@ Public Class frmAccountsDisplay
                 Else
                     RightSide.Add(New KeyValuePair(Of String, Double)("Excess of Expenditure over Income", -Excess))
                 End If
-                SetColumns("Expenditure", "Amount", "Income", "Amount")
+                frmFinanceReport.SetColumns(grd, "Expenditure", "Amount", "Income", "Amount")
             End If
-            FillSides(LeftSide, RightSide)
+            ' The totals show the left and the right side.
+            frmFinanceReport.FillSides(grd, lblDebit, lblCredit, LeftSide, RightSide)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -91,40 +92,6 @@ Public Class frmAccountsDisplay
             "WHERE [tblAccounts].[DrLID] IN (" & CashBank & ") AND (" & Condition & ") " & _
             "GROUP BY [tblLedger].[LedgerName] ORDER BY [tblLedger].[LedgerName]", False, New SqlParameter("@FromDate", FromDate), New SqlParameter("@ToDate", ToDate))
     End Function
-
-    Sub SetColumns(ByVal ParamArray Captions() As String)
-        grd.Rows = 1
-        grd.Cols = Captions.Length + 1
-        For i As Integer = 0 To Captions.Length - 1
-            grd.Cell(0, i + 1).Text = Captions(i)
-            grd.Column(i + 1).Locked = True
-        Next
-    End Sub
-
-    Sub FillSides(ByVal LeftSide As List(Of KeyValuePair(Of String, Double)), ByVal RightSide As List(Of KeyValuePair(Of String, Double)))
-        grd.Column(1).Width = 230
-        grd.Column(2).Width = 120
-        grd.Column(3).Width = 230
-        grd.Column(4).Width = 120
-        grd.Column(2).Alignment = FlexCell.AlignmentEnum.RightCenter
-        grd.Column(4).Alignment = FlexCell.AlignmentEnum.RightCenter
-        grd.Rows = Math.Max(LeftSide.Count, RightSide.Count) + 2
-        Dim TotLeft As Double = 0
-        Dim TotRight As Double = 0
-        For i As Integer = 0 To LeftSide.Count - 1
-            grd.Cell(i + 1, 1).Text = LeftSide(i).Key
-            grd.Cell(i + 1, 2).Text = LeftSide(i).Value.ToString(FixCFormat)
-            TotLeft = TotLeft + LeftSide(i).Value
-        Next
-        For i As Integer = 0 To RightSide.Count - 1
-            grd.Cell(i + 1, 3).Text = RightSide(i).Key
-            grd.Cell(i + 1, 4).Text = RightSide(i).Value.ToString(FixCFormat)
-            TotRight = TotRight + RightSide(i).Value
-        Next
-        ' The totals show the left and the right side.
-        lblDebit.Text = TotLeft.ToString(FixCFormat)
-        lblCredit.Text = TotRight.ToString(FixCFormat)
-    End Sub
 
     Private Sub btnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcel.Click
         Try

@@ -66,7 +66,8 @@ Public Class frmFinanceReport
             "ORDER BY [tblAccountGroup].[AccountGroup],[tblLedger].[LedgerName]", False, New SqlParameter("@ToDate", ToDate))
     End Function
 
-    Sub SetColumns(ByVal ParamArray Captions() As String)
+    ''' <summary>Clears grd to a header row with these captions in columns 1, 2, ... (frmAccountsDisplay uses it too).</summary>
+    Friend Shared Sub SetColumns(ByVal grd As FlexCell.Grid, ByVal ParamArray Captions() As String)
         grd.Rows = 1
         grd.Cols = Captions.Length + 1
         For i As Integer = 0 To Captions.Length - 1
@@ -78,7 +79,7 @@ Public Class frmFinanceReport
     End Sub
 
     Sub TrialBalance(ByVal ToDate As Date)
-        SetColumns("LedgerID", "Account Group", "Ledger", "Debit", "Credit")
+        SetColumns(grd, "LedgerID", "Account Group", "Ledger", "Debit", "Credit")
         grd.Column(1).Visible = False
         grd.Column(2).Width = 200
         grd.Column(3).Width = 250
@@ -110,7 +111,7 @@ Public Class frmFinanceReport
     End Sub
 
     Sub DayBook(ByVal FromDate As Date, ByVal ToDate As Date)
-        SetColumns("Date", "Voucher", "No", "Ledger", "Particulars", "Debit", "Credit")
+        SetColumns(grd, "Date", "Voucher", "No", "Ledger", "Particulars", "Debit", "Credit")
         grd.Column(1).Width = 80
         grd.Column(2).Width = 100
         grd.Column(3).Width = 50
@@ -177,14 +178,20 @@ Public Class frmFinanceReport
             RightSide.Add(New KeyValuePair(Of String, Double)("Net Loss", -Profit))
         End If
         If Report = "ProfitLoss" Then
-            SetColumns("Expenses", "Amount", "Income", "Amount")
+            SetColumns(grd, "Expenses", "Amount", "Income", "Amount")
         Else
-            SetColumns("Liabilities", "Amount", "Assets", "Amount")
+            SetColumns(grd, "Liabilities", "Amount", "Assets", "Amount")
         End If
-        FillSides(LeftSide, RightSide)
+        ' For the two-sided statements the totals show the left and the right side.
+        FillSides(grd, lblDebit, lblCredit, LeftSide, RightSide)
     End Sub
 
-    Sub FillSides(ByVal LeftSide As List(Of KeyValuePair(Of String, Double)), ByVal RightSide As List(Of KeyValuePair(Of String, Double)))
+    ''' <summary>
+    ''' Writes a two-sided statement into grd (names and amounts of the left side in columns 1-2,
+    ''' of the right side in 3-4) and the two sides' totals into lblLeft and lblRight
+    ''' (frmAccountsDisplay uses it too).
+    ''' </summary>
+    Friend Shared Sub FillSides(ByVal grd As FlexCell.Grid, ByVal lblLeft As Label, ByVal lblRight As Label, ByVal LeftSide As List(Of KeyValuePair(Of String, Double)), ByVal RightSide As List(Of KeyValuePair(Of String, Double)))
         grd.Column(1).Width = 230
         grd.Column(2).Width = 120
         grd.Column(3).Width = 230
@@ -204,9 +211,8 @@ Public Class frmFinanceReport
             grd.Cell(i + 1, 4).Text = RightSide(i).Value.ToString(FixCFormat)
             TotRight = TotRight + RightSide(i).Value
         Next
-        ' For the two-sided statements the totals show the left and the right side.
-        lblDebit.Text = TotLeft.ToString(FixCFormat)
-        lblCredit.Text = TotRight.ToString(FixCFormat)
+        lblLeft.Text = TotLeft.ToString(FixCFormat)
+        lblRight.Text = TotRight.ToString(FixCFormat)
     End Sub
 
     Private Sub btnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcel.Click

@@ -203,7 +203,7 @@ Public Class frmJournal
                 If c > 0 Then LeftCr = Math.Round(Val(grd.Cell(c, Cr).Text), 2)
                 Do While d > 0 And c > 0
                     Dim Amount As Double = Math.Round(Math.Min(LeftDr, LeftCr), 2)
-                    If Amount > 0 Then VoucherPair(VchId, VchNo, TrDate, CInt(Val(grd.Cell(d, LId).Text)), grd.Cell(d, LName).Text, CInt(Val(grd.Cell(c, LId).Text)), grd.Cell(c, LName).Text, Amount, AccID)
+                    If Amount > 0 Then frmAccounts.VoucherPair(obj, VchId, VchNo, VchTypeID, VchType, ParentVoucher, TrDate, txtNarration.Text, CostCenterId, CInt(Val(grd.Cell(d, LId).Text)), grd.Cell(d, LName).Text, CInt(Val(grd.Cell(c, LId).Text)), grd.Cell(c, LName).Text, Amount, AccID)
                     LeftDr = Math.Round(LeftDr - Amount, 2)
                     LeftCr = Math.Round(LeftCr - Amount, 2)
                     If LeftDr <= 0 Then
@@ -239,24 +239,6 @@ Public Class frmJournal
         Next
         Return 0
     End Function
-
-    ''' <summary>
-    ''' Writes one pair: DrLID debited and CrLID credited with the same amount, each row under its
-    ''' own ledger as DrLID (the shape frmSales.VoucherPair gives), and moves AccID past both rows.
-    ''' </summary>
-    Private Sub VoucherPair(ByVal VchId As Integer, ByVal VchNo As Integer, ByVal TrDate As Date, ByVal DrLID As Integer, ByVal DrName As String, ByVal CrLID As Integer, ByVal CrName As String, ByVal Amount As Double, ByRef AccID As Integer)
-        Dim q As String = "INSERT INTO [tblAccounts] ([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1],[AmountD],[AmountC],[Narration],[CostCenterId],[RefId],[Particulars2]) " & _
-            "VALUES (@AccountID,@VchId,@VchNo,@VchTypeID,@TrType,@ParentVoucher,@TrDate,@DrLID,@DrCr,@CrLID,@Particulars,@Particulars1,@AmountD,@AmountC,@Narration,@CostCenterId,@VchId,@Particulars2)"
-        For k As Integer = 0 To 1
-            obj.ExecuteQuery(q, New SqlParameter("@AccountID", AccID), New SqlParameter("@VchId", VchId), New SqlParameter("@VchNo", VchNo.ToString), New SqlParameter("@VchTypeID", VchTypeID), _
-                New SqlParameter("@TrType", VchType), New SqlParameter("@ParentVoucher", ParentVoucher), New SqlParameter("@TrDate", TrDate), _
-                New SqlParameter("@DrLID", IIf(k = 0, DrLID, CrLID)), New SqlParameter("@DrCr", IIf(k = 0, "Dr", "Cr")), New SqlParameter("@CrLID", IIf(k = 0, CrLID, DrLID)), _
-                New SqlParameter("@Particulars", VchType), New SqlParameter("@Particulars1", IIf(k = 0, DrName, CrName)), _
-                New SqlParameter("@AmountD", IIf(k = 0, Amount, 0.0)), New SqlParameter("@AmountC", IIf(k = 0, 0.0, Amount)), _
-                New SqlParameter("@Narration", txtNarration.Text), New SqlParameter("@CostCenterId", CostCenterId), New SqlParameter("@Particulars2", ParentVoucher))
-            AccID = AccID + 1
-        Next
-    End Sub
 
     Private Function NextVchId(ByVal Query As String) As Integer
         Dim dt As DataTable = obj.GetDataTable(Query, False, New SqlParameter("@VchType", VchType), New SqlParameter("@VchId", RefId))
