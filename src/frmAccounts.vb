@@ -4,9 +4,9 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Receipt, Payment, Credit Note and Debit Note. The header ledger (cash or bank for receipts and
-''' payments, the returns ledger for notes) stands against every grid line, and each line posts
-''' one pair of tblAccounts rows: a receipt or credit note credits the line's ledger, a payment or
-''' debit note debits it.
+''' payments; for notes any ledger, sales return or purchase return until another is picked)
+''' stands against every grid line, and each line posts one pair of tblAccounts rows: a receipt
+''' or credit note credits the line's ledger, a payment or debit note debits it.
 ''' </summary>
 Public Class frmAccounts
     Public Const LId As Integer = 1
