@@ -12,5 +12,8 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
         sleep 0.2
     done
 fi
+# The program's C:\ paths land in its working folder, the stand-in's TRADER_DRIVE_C (README, Paths).
+mkdir -p "$HOME/.trader/C/C:/TSDATA/Temp"
 export MONO_IOMAP=all
-exec mono src/bin/Debug/net48/Trader.exe
+cd "$HOME/.trader/C"
+exec mono "$OLDPWD/src/bin/Debug/net48/Trader.exe"

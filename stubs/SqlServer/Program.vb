@@ -60,15 +60,22 @@ Public Module Program
         Save()
     End Sub
 
-    ' A path the program gives: backslashes become slashes, and a drive letter X: becomes the
-    ' folder in the environment variable TRADER_DRIVE_X (default "/").
+    ' A path the program gives, found where Mono finds it for the program (README, Paths). A drive
+    ' path X:\... is relative to the program's working folder, named by the environment variable
+    ' TRADER_DRIVE_X (default "/"), and names one file there, backslashes and all, as Mono's
+    ' File.Exists, File.Delete and File.Move take it; a file that Mono's File.Copy wrote into the
+    ' sub-folders X:/.../ instead is moved to that name first. In other paths backslashes become
+    ' slashes, as MONO_IOMAP makes them for the program.
     Public Function ResolvePath(p As String) As String
         If String.IsNullOrWhiteSpace(p) Then Throw New SqlError("A file path is required.")
-        p = p.Trim().Replace("\"c, "/"c)
+        p = p.Trim()
         If p.Length >= 2 AndAlso Char.IsLetter(p(0)) AndAlso p(1) = ":"c Then
             Dim root = Environment.GetEnvironmentVariable("TRADER_DRIVE_" & Char.ToUpperInvariant(p(0)))
-            p = Path.Combine(If(String.IsNullOrEmpty(root), "/", root), p.Substring(2).TrimStart("/"c))
+            root = Path.GetFullPath(If(String.IsNullOrEmpty(root), "/", root))
+            Dim named = Path.Combine(root, p), copied = Path.Combine(root, p.Replace("\"c, "/"c))
+            If Not File.Exists(named) AndAlso File.Exists(copied) Then File.Move(copied, named)
+            Return named
         End If
-        Return Path.GetFullPath(p)
+        Return Path.GetFullPath(p.Replace("\"c, "/"c))
     End Function
 End Module

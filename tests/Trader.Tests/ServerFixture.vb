@@ -20,7 +20,12 @@ Public Class ServerFixture
         Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ " & port & " """ & DataFolder & """ """ & Path.Combine(Root, "src", "Database") & """")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
-        psi.EnvironmentVariables("TRADER_DRIVE_C") = Path.Combine(DataFolder, "C")
+        ' The program's C:\ paths land in its working folder (README, Paths): this run's folder C,
+        ' with the sub-folder frmEOY's File.Copy of the template backup writes into.
+        Dim driveC As String = Path.Combine(DataFolder, "C")
+        Directory.CreateDirectory(driveC & "/C:/TSDATA/Temp")
+        Environment.CurrentDirectory = driveC
+        psi.EnvironmentVariables("TRADER_DRIVE_C") = driveC
         Server = Process.Start(psi)
         Dim line As String
         Do

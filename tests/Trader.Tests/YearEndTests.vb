@@ -1,0 +1,66 @@
+Imports System.Data.SqlClient
+
+' Year end, company transfer (TTM), voucher transfer (VTM), opening stock and stock transfer,
+' through the main window's menus.
+<Collection("Server")>
+Public Class YearEndTests
+    Private Const StockOf As String = "SELECT SUM([QtyIN])-SUM([QtyOut]) FROM [tblStockHistory] WHERE [BatchCode]='YE-B1'"
+
+    ' A company made as a user makes one (Settings > Company), logged in.
+    Private Sub NewCompany(ByVal code As String)
+        Session.EnsureAdmin()
+        Session.Main.CreateCompanyToolStripMenuItem.PerformClick()
+        Dim f As frmCompany = Trader.My.MyProject.Forms.frmCompany
+        f.txtCompanyCode.Text = code
+        f.txtCompanyName.Text = code & " STORES"
+        Assert.Equal({"Company Created"}, MessageBoxes.Answer(Sub() f.btnCreate.PerformClick()))
+        f.Close()
+        Assert.Empty(Session.Login("admin", "admin", code))
+    End Sub
+
+    ' An item with batch YE-B1, a purchase of 10 at 50 on credit and a cash bill of 3 at 80, as
+    ' frmPurchase and frmSales write them (header, line, stock and accounts rows).
+    Private Sub SeedBills()
+        Dim db As New clsdbConnect(""), d As New SqlParameter("@d", LoginDate.Date)
+        db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[HSNCode],[PRate],[SRate],[MRP],[ItemType],[Active]) VALUES(501,'YE-A','Year End Item','3004',50,80,90,'STOCK ITEM','True');" &
+                        "INSERT INTO [tblBatch]([BatchId],[BatchType],[AN],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[Active]) VALUES(1,'System',1,'YE-B1',501,'YE-A','Year End Item',50,50,80,90,'True');" &
+                        "INSERT INTO [tblPurchase]([VchID],[VchNo],[AN],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[LedgerID],[Party],[MOP],[TaxMode],[Qty],[NetAmt],[OtherExpense],[Discount],[RoundOff],[BillAmt],[CostCenterId],[Cancelled]) VALUES(1,'P1',1,7,'Purchase','Purchase',@d,101,'<GENERAL SUPPLIER>','Credit','EXCL',10,500,0,0,0,500,1,'False');" &
+                        "INSERT INTO [tblPurchaseDetails]([VchID],[SlNo],[ItemID],[ItemCode],[ItemName],[HSNCode],[BatchId],[BatchType],[BatchCode],[Qty],[PRate],[SRate],[MRP],[Amount],[NetAmt]) VALUES(1,1,501,'YE-A','Year End Item','3004',1,'System','YE-B1',10,50,80,90,500,500);" &
+                        "INSERT INTO [tblSales]([InvId],[InvNo],[AN],[InvDate],[VchTypeID],[VchType],[ParentVoucher],[MOP],[TaxMode],[LedgerId],[Party],[Qty],[NetAmt],[OtherExpense],[Discount],[RoundOff],[BillAmt],[CostCenterId],[Cancelled]) VALUES(1,'1',1,@d,2,'Sales','Sales','Cash','EXCL',100,'<GENERAL CUSTOMER>',3,240,0,0,0,240,1,'False');" &
+                        "INSERT INTO [tblSalesDetails]([InvID],[SlNo],[BatchId],[BatchType],[BatchCode],[ItemId],[ItemCode],[ItemName],[HSNCode],[Qty],[Rate],[PRate],[MRP],[GrossAmt],[Amount],[NetAmt],[blnTaxInc]) VALUES(1,1,1,'System','YE-B1',501,'YE-A','Year End Item','3004',3,80,50,90,240,240,240,'False');" &
+                        "INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue]) VALUES" &
+                        "(1,7,'Purchase','Purchase',@d,1,501,1,'System','YE-B1',10,0,50,80,50,90,1,500),(2,2,'Sales','Sales',@d,1,501,1,'System','YE-B1',0,3,50,80,50,90,1,150);" &
+                        "INSERT INTO [tblAccounts]([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[AmountD],[AmountC],[CostCenterId]) VALUES" &
+                        "(1,1,'P1',7,'Purchase','Purchase',@d,6,'Dr',101,500,0,1),(2,1,'P1',7,'Purchase','Purchase',@d,101,'Cr',6,0,500,1)," &
+                        "(3,1,'1',2,'Sales','Sales',@d,3,'Dr',5,240,0,1),(4,1,'1',2,'Sales','Sales',@d,5,'Cr',3,0,240,1)", d)
+    End Sub
+
+    Private Function Balance(ByVal db As clsdbConnect, ByVal ledger As Integer) As Double
+        Return db.GetAmount("SELECT SUM([AmountD])-SUM([AmountC]) FROM [tblAccounts] WHERE [DrLID]=" & ledger)
+    End Function
+
+    <Fact>
+    Public Sub End_of_year_carries_stock_and_balances_into_a_new_company_and_refuses_a_used_code()
+        NewCompany("YE")
+        SeedBills()
+        Session.Main.EndOfYearToolStripMenuItem.PerformClick()
+        Dim f As frmEOY = Trader.My.MyProject.Forms.frmEOY
+        f.txtNewCompanyCode.Text = "DEMO"
+        Assert.Equal({"Company Code already used try another one"}, MessageBoxes.Answer(Sub() f.btnApply.PerformClick()))
+        f.txtNewCompanyCode.Text = "YE_NEXT"
+        Assert.Equal({"End of year completed"}, MessageBoxes.Answer(Sub() f.btnApply.PerformClick()))
+        f.Close()
+        Assert.Empty(Session.Login("admin", "admin", "YE_NEXT"))
+        Dim db As New clsdbConnect("")
+        Assert.Equal(7.0, db.GetAmount(StockOf))
+        Assert.Equal(240.0, Balance(db, 3))
+        Assert.Equal(-500.0, Balance(db, 101))
+        Assert.Equal("Year End Item", db.GetValue("SELECT [ItemName] FROM [tblItemMaster] WHERE [ItemID]=501"))
+        Assert.Equal("YE", db.GetValue("SELECT [EOFCompanyCode] FROM [tblCompanyMaster]"))
+        Session.Login("admin", "admin")
+        Session.Main.EndOfYearToolStripMenuItem.PerformClick()
+        f = Trader.My.MyProject.Forms.frmEOY
+        Assert.Equal({"Demo Company Can't Year End"}, MessageBoxes.Answer(Sub() f.btnApply.PerformClick()))
+        f.Close()
+    End Sub
+End Class
