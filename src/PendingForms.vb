@@ -305,11 +305,6 @@ Public Class frmStockTransfer
     End Sub
 End Class
 
-' Issue 11 (Year end, company transfer, opening stock and stock transfer) fills this form.
-Public Class frmVTM
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' Issue 12 (Utilities) fills this form.
 Public Class frmControlPanel
     Inherits System.Windows.Forms.Form

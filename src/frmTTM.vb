@@ -41,21 +41,24 @@ Public Class frmTTM
         cboSVSales.SelectedIndex = 0
 
         ' Destination Voucher
-        dt = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Purchase'")
-        cboDVPurchase.Items.Clear()
-        For Each dr As DataRow In dt.Rows
-            cboDVPurchase.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
-        Next
-        cboDVPurchase.Items.Insert(0, "-- Choose --")
-        cboDVPurchase.SelectedIndex = 0
+        ' With no other company there is no destination database to read.
+        If cboDestCompany.Items.Count > 0 Then
+            dt = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Purchase'")
+            cboDVPurchase.Items.Clear()
+            For Each dr As DataRow In dt.Rows
+                cboDVPurchase.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
+            Next
+            cboDVPurchase.Items.Insert(0, "-- Choose --")
+            cboDVPurchase.SelectedIndex = 0
 
-        dt = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Sales'")
-        cboDVSales.Items.Clear()
-        For Each dr As DataRow In dt.Rows
-            cboDVSales.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
-        Next
-        cboDVSales.Items.Insert(0, "-- Choose --")
-        cboDVSales.SelectedIndex = 0
+            dt = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Sales'")
+            cboDVSales.Items.Clear()
+            For Each dr As DataRow In dt.Rows
+                cboDVSales.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
+            Next
+            cboDVSales.Items.Insert(0, "-- Choose --")
+            cboDVSales.SelectedIndex = 0
+        End If
 
         Try
             ' Min and max are set before Value. A Value outside the financial year throws, and the
@@ -660,18 +663,18 @@ Public Class frmTTM
     Private Sub cboDestCompany_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDestCompany.SelectedIndexChanged
 
 
-        Dim dt As DataTable = objSr.GetDataTable("SELECT [VchType],[VoucherName] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Purchase'")
+        Dim dt As DataTable = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Purchase'")
         cboDVPurchase.Items.Clear()
         For Each dr As DataRow In dt.Rows
-            cboDVPurchase.Items.Add(New ValueDescriptionPair(dr("VchType"), dr("VoucherName").ToString()))
+            cboDVPurchase.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
         Next
         cboDVPurchase.Items.Insert(0, "-- Choose --")
         cboDVPurchase.SelectedIndex = 0
 
-        dt = objSr.GetDataTable("SELECT [VchType],[VoucherName] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Sales'")
+        dt = objSr.GetDataTable("SELECT [VchTypeID],[VchType] FROM [TPP" & SqlName(cboDestCompany.Text) & "].[dbo].[tblVchType] WHERE [ParentVoucher]='Sales'")
         cboDVSales.Items.Clear()
         For Each dr As DataRow In dt.Rows
-            cboDVSales.Items.Add(New ValueDescriptionPair(dr("VchType"), dr("VoucherName").ToString()))
+            cboDVSales.Items.Add(New ValueDescriptionPair(dr("VchTypeID"), dr("VchType").ToString()))
         Next
         cboDVSales.Items.Insert(0, "-- Choose --")
         cboDVSales.SelectedIndex = 0

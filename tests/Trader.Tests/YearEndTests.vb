@@ -63,4 +63,56 @@ Public Class YearEndTests
         Assert.Equal({"Demo Company Can't Year End"}, MessageBoxes.Answer(Sub() f.btnApply.PerformClick()))
         f.Close()
     End Sub
+
+    ' Picks the seeded bill in a transfer window's source list and moves it to its destination list.
+    Private Sub PickBill(ByVal f As frmTTM)
+        f.dtpFrom.Value = LoginDate.Date
+        f.dtpTo.Value = LoginDate.Date
+        f.cboSVSales.SelectedIndex = f.cboSVSales.FindStringExact("Sales")
+        f.chkSourceVoucher.SetItemChecked(0, True)
+        f.btnCopy.PerformClick()
+    End Sub
+
+    ' Sends the destination list to a voucher type; returns the messages.
+    Private Function Transfer(ByVal f As frmTTM, ByVal destVchType As String) As List(Of String)
+        f.cboDVSales.SelectedIndex = f.cboDVSales.FindStringExact(destVchType)
+        Return MessageBoxes.Answer(Sub() f.btnSave.PerformClick())
+    End Function
+
+    <Fact>
+    Public Sub TTM_copies_a_chosen_bill_with_its_stock_and_accounts_rows_into_another_company()
+        NewCompany("TTD")
+        NewCompany("TTS")
+        SeedBills()
+        Session.Main.TTMToolStripMenuItem.PerformClick()
+        Dim f As frmTTM = Trader.My.MyProject.Forms.frmTTM
+        f.cboDestCompany.SelectedIndex = f.cboDestCompany.FindStringExact("TTD")
+        PickBill(f)
+        Assert.Equal({"Updated"}, Transfer(f, "Sales"))
+        f.Close()
+        Dim dest As New clsdbConnect("TPPTTD")
+        Assert.Equal(2, dest.GetID("SELECT [VchTypeID] FROM [tblSales] WHERE [InvNo]='1' AND [BillAmt]=240"))
+        Assert.Equal(-3.0, dest.GetAmount(StockOf))
+        Assert.Equal(240.0, Balance(dest, 3))
+        Assert.Equal("Year End Item", dest.GetValue("SELECT [ItemName] FROM [tblItemMaster] WHERE [ItemID]=501"))
+    End Sub
+
+    <Fact>
+    Public Sub VTM_copies_a_chosen_bill_into_another_voucher_type_of_the_same_company()
+        NewCompany("VT")
+        SeedBills()
+        Dim db As New clsdbConnect("")
+        db.ExecuteQuery("INSERT INTO [tblVchType]([VchTypeId],[VchType],[VoucherName],[ParentVoucher],[VchOrder],[ShortCut],[CostCenterId],[Active]) VALUES(21,'Counter Sales','Counter Sales','Sales',21,'NONE',1,'True')")
+        Session.Main.VTMToolStripMenuItem.PerformClick()
+        Dim f As frmVTM = Trader.My.MyProject.Forms.frmVTM
+        PickBill(f)
+        ' The same voucher type is no destination: nothing is copied.
+        Assert.Empty(Transfer(f, "Sales"))
+        Assert.Equal({"Updated"}, Transfer(f, "Counter Sales"))
+        f.Close()
+        Assert.Equal(2, db.GetCount("SELECT COUNT(*) FROM [tblSales]"))
+        Assert.Equal(21, db.GetID("SELECT [VchTypeID] FROM [tblSales] WHERE [VchType]='Counter Sales'"))
+        Assert.Equal(4.0, db.GetAmount(StockOf))
+        Assert.Equal(480.0, Balance(db, 3))
+    End Sub
 End Class
