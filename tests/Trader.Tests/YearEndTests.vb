@@ -115,4 +115,29 @@ Public Class YearEndTests
         Assert.Equal(4.0, db.GetAmount(StockOf))
         Assert.Equal(480.0, Balance(db, 3))
     End Sub
+
+    ' A voucher window as the Transactions menu opens it.
+    Private Function OpenVoucher(Of T As Form)(ByVal vchType As String) As T
+        Session.Main.TransactionsToolStripMenuItem.DropDownItems(vchType).PerformClick()
+        Return Session.Main.MdiChildren.OfType(Of T)().Last()
+    End Function
+
+    <Fact>
+    Public Sub Opening_stock_raises_the_stock_on_hand_at_the_year_start_and_asks_for_a_batch_code()
+        NewCompany("OS")
+        Dim db As New clsdbConnect("")
+        db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[PRate],[SRate],[MRP],[Active]) VALUES(601,'OS-A','Opening Item',20,30,35,'True')")
+        Dim f As frmOpeningStock = OpenVoucher(Of frmOpeningStock)("OpeningStock")
+        f.grd.Cell(1, frmOpeningStock.ICo).Text = "OS-A"
+        f.grd.Cell(1, frmOpeningStock.Qty).Text = "12"
+        Assert.Equal({"You should enter Batch Code"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        f.grd.Cell(1, frmOpeningStock.BCo).Text = "OS-B1"
+        Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        f.Close()
+        Dim h As DataRow = db.GetDataTable("SELECT SUM([QtyIN])-SUM([QtyOut]) AS SOH,MIN([VchDate]) AS D,SUM([PValue]) AS V FROM [tblStockHistory] WHERE [ItemID]=601", False).Rows(0)
+        Assert.Equal(12.0, CDbl(h("SOH")))
+        Assert.Equal(FyStartDate, CDate(h("D")))
+        Assert.Equal(240.0, CDbl(h("V")))
+        Assert.Equal(1, db.GetCount("SELECT COUNT(*) FROM [tblBatch] WHERE [BatchCode]='OS-B1' AND [ItemID]=601"))
+    End Sub
 End Class
