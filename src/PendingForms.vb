@@ -291,13 +291,6 @@ Public Class frmLoyaltyCard
     Inherits System.Windows.Forms.Form
 End Class
 
-' Issue 11 (Year end, company transfer, opening stock and stock transfer) fills this form.
-Public Class frmStockTransfer
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal VchType As String, ByVal ParentVoucher As String, ByVal EditMode As Boolean, ByVal RefId As Integer)
-    End Sub
-End Class
-
 ' Issue 12 (Utilities) fills this form.
 Public Class frmControlPanel
     Inherits System.Windows.Forms.Form

@@ -140,4 +140,22 @@ Public Class YearEndTests
         Assert.Equal(240.0, CDbl(h("V")))
         Assert.Equal(1, db.GetCount("SELECT COUNT(*) FROM [tblBatch] WHERE [BatchCode]='OS-B1' AND [ItemID]=601"))
     End Sub
+
+    <Fact>
+    Public Sub Stock_transfer_moves_stock_from_one_cost_center_to_another()
+        NewCompany("ST")
+        SeedBills()
+        Dim db As New clsdbConnect("")
+        db.ExecuteQuery("INSERT INTO [tblCostCenter]([CostCenterId],[CostCenter],[Active]) VALUES(2,'SHOP','True')")
+        Dim f As frmStockTransfer = OpenVoucher(Of frmStockTransfer)("StockTransfer")
+        f.cboToCostCenter.SelectedIndex = f.cboToCostCenter.FindStringExact("SHOP")
+        f.grd.Cell(1, frmStockTransfer.BCo).Text = "YE-B1"
+        f.grd.Cell(1, frmStockTransfer.Qty).Text = "2"
+        Assert.Equal("Year End Item", f.grd.Cell(1, frmStockTransfer.INa).Text)
+        Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        f.Close()
+        Assert.Equal(5.0, db.GetAmount(StockOf & " AND [CostCenterId]=1"))
+        Assert.Equal(2.0, db.GetAmount(StockOf & " AND [CostCenterId]=2"))
+        Assert.Equal(7.0, db.GetAmount(StockOf))
+    End Sub
 End Class
