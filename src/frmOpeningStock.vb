@@ -58,7 +58,7 @@ Public Class frmOpeningStock
                 .Column(INa).Width = 220
                 .Column(BCo).Width = 100
                 .Column(BCo).Visible = BarCode
-                .Column(EXD).Width = 85
+                .Column(EXD).Width = 95
                 .Column(EXD).CellType = FlexCell.CellTypeEnum.Calendar
                 .Column(INa).Locked = True
                 .Column(Amt).Locked = True
