@@ -34,6 +34,8 @@ Public Class ServerFixture
         Loop Until line.StartsWith("READY")
         DataSource = "127.0.0.1," & port
         GCompanyCode = "DEMO"
+        ' A template kept from an earlier run may predate the current schema scripts.
+        File.Delete(Application.StartupPath & "\Resources\TPPTEMP.BAK")
         Trader.My.MyApplication.MakeTemplateBackup()
     End Sub
 
