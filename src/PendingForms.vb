@@ -40,58 +40,6 @@ Public Class frmItem
     End Sub
 End Class
 
-' Issue 5 (Sales bill) fills this form.
-Public Class frmCashDesk
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal BillTotal As Double, ByVal EditMode As Boolean, ByVal Mode As String, ByVal Caller As frmSales, ByVal Cash As Double, ByVal CardAmount As Double, ByVal Balance As Double, ByVal UPIAmount As Double, ByVal PayMethod As String)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmCreditDesk
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Caller As frmSales, ByVal BillTotal As Double, ByVal PrevBalance As Double, ByVal QuickReceipt As Double)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmShowOffer
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Offers As DataTable, ByVal Caller As frmSales)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmSTDPrint
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Caller As Form, ByVal Scheme As String, ByVal PrinterName As String)
-    End Sub
-    Public Sub Print()
-    End Sub
-    Public Sub PrintPreview()
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmRollPrint
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Caller As Form, ByVal Scheme As String, ByVal PrinterName As String)
-    End Sub
-    Public Sub Print()
-    End Sub
-    Public Sub PrintPreview()
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmLinePrint
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal Caller As Form)
-    End Sub
-    Public Sub Print()
-    End Sub
-End Class
-
 ' Issue 6 (Purchase) fills this form.
 Public Class frmInvoiceImport
     Inherits System.Windows.Forms.Form
