@@ -94,6 +94,9 @@ Public Class frmRollPrint
         ' The layout is changed only through Print Design.
         pnlDesign.Visible = False
         btnSave.Visible = False
+        btnClose.Left = btnSave.Left
+        lblTemplate.Left = btnSave.Left + btnClose.Width + 11
+        Me.ClientSize = New Size(360, Math.Min(Me.ClientSize.Height, Screen.PrimaryScreen.WorkingArea.Height - 40))
         Me.ShowDialog()
     End Sub
 

@@ -82,6 +82,10 @@ Public Class frmSTDPrint
         ' The layout is changed only through Print Design.
         pnlDesign.Visible = False
         btnSave.Visible = False
+        btnClose.Left = btnSave.Left
+        lblTemplate.Left = btnSave.Left + btnClose.Width + 11
+        ' As wide as a page, as high as the screen allows.
+        Me.ClientSize = New Size(870, Math.Min(Me.ClientSize.Height, Screen.PrimaryScreen.WorkingArea.Height - 40))
         Me.ShowDialog()
     End Sub
 
