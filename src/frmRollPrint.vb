@@ -47,7 +47,10 @@ Public Class frmRollPrint
     End Function
 
     Private Sub ShowPages()
-        pnlPage.Controls.Clear()
+        ' The old pictures go before their images, so none is painted with a disposed image.
+        Do While pnlPage.Controls.Count > 0
+            pnlPage.Controls(0).Dispose()
+        Loop
         For Each bmp As Bitmap In Pages
             bmp.Dispose()
         Next

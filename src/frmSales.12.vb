@@ -98,7 +98,12 @@ Partial Public Class frmSales
             ' a freight edit, blocks printing until the bill is saved again. Val makes "100" and
             ' "100.00" compare equal.
             If Val(lblTotal.Tag) = Val(lblTotal.Text) Then
-                Print()
+                ' A printer's error is shown here; after a save SaveBill lets it pass.
+                Try
+                    Print()
+                Catch ex As Exception
+                    MsgBox(ex.Message)
+                End Try
             Else
                 MsgBox("Bill Amount Changed;Please Save the Bill")
             End If

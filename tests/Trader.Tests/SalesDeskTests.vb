@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 
 ' The windows a sales bill opens while it is saved and printed: the cash and credit desks, the
@@ -187,5 +188,35 @@ Public Class SalesDeskTests
         Assert.Contains("|TOOTH PASTE|", drawn)
         Assert.Contains("|Total :|45.00|", drawn)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Print_design_saves_the_layout_the_next_print_follows()
+        SeedItem("PD-BRUSH", "TOOTH BRUSH", 25, 0)
+        Dim f As frmSales = OpenSales()
+        AddLine(f, "PD-BRUSH")
+        f.cboPrintScheme.Text = "RETAIL"
+        f.tabFooter.SelectedTab = f.tabSettings
+        f.btnPrintDesign.PerformClick()
+        Dim d As frmSTDPrint = Trader.My.MyProject.Forms.frmSTDPrint
+        Dim template As String = d.Voucher.TemplateFile
+        Try
+            d.dgvLayout.Rows(1).Cells("Caption").Value = "Particulars"
+            d.btnSave.PerformClick()
+            d.Close()
+            Assert.True(File.Exists(template))
+            Dim drawn As String = ""
+            Answer(Of frmSTDPrint)(Sub() f.PrintPreviewToolStripButton.PerformClick(),
+                                   Sub(p)
+                                       drawn = String.Join("|", p.Voucher.PrintedText)
+                                       p.Close()
+                                   End Sub)
+            Assert.Contains("|Particulars|", drawn)
+            Assert.Contains("|TOOTH BRUSH|", drawn)
+        Finally
+            File.Delete(template)
+            Db.ExecuteQuery("DELETE FROM [tblSettings] WHERE [KeyName]='Sales_CURRENT PRINTSCHEME'")
+        End Try
+        MessageBoxes.Answer(Sub() f.Close(), DialogResult.Yes)
     End Sub
 End Class
