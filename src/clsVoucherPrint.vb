@@ -48,7 +48,13 @@ Public Class clsVoucherPrint
 
     Public ReadOnly Property TemplateFile As String
         Get
-            Return Application.StartupPath & "\Resources\" & GCompanyCode & "\" & Caller.VchType & "_" & Scheme & ".xml"
+            Return TemplateFolder & "\" & Caller.VchType & "_" & Scheme & ".xml"
+        End Get
+    End Property
+
+    Private ReadOnly Property TemplateFolder As String
+        Get
+            Return Application.StartupPath & "\Resources\" & GCompanyCode
         End Get
     End Property
 
@@ -71,7 +77,7 @@ Public Class clsVoucherPrint
     ''' Writes the layout as the template of this voucher type and scheme.
     ''' </summary>
     Public Sub SaveLayout()
-        If Not Directory.Exists(Path.GetDirectoryName(TemplateFile)) Then Directory.CreateDirectory(Path.GetDirectoryName(TemplateFile))
+        If Not Directory.Exists(TemplateFolder) Then Directory.CreateDirectory(TemplateFolder)
         Dim ds As New DataSet("Layout")
         Dim dt As DataTable = Layout.Copy()
         dt.TableName = "Column"
@@ -169,8 +175,10 @@ Public Class clsVoucherPrint
         PrintedText.Add(s)
     End Sub
 
-    ' One line of text across the page, left, centre or right; returns the y below it.
+    ' One line of text across the page, left, centre or right; returns the y below it (an empty
+    ' text takes no line).
     Private Function Line(ByVal g As Graphics, ByVal s As String, ByVal f As Font, ByVal b As Rectangle, ByVal y As Single, ByVal Align As StringAlignment) As Single
+        If s = "" Then Return y
         Text(g, s, f, New RectangleF(b.Left, y, b.Width, f.GetHeight(g)), Align)
         Return y + f.GetHeight(g) + 2
     End Function
