@@ -2,38 +2,6 @@
 ' callers use and nothing behind them. The issue named on each replaces it with the real form.
 
 ' Issue 5 (Sales bill) fills this form.
-Public Class frmItemSearch
-    Inherits System.Windows.Forms.Form
-    Public Sub Search(ByVal FirstChar As Char, ByVal Caller As Form, ByVal Source As String)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmBatchSearch
-    Inherits System.Windows.Forms.Form
-    Public Sub Search(ByVal FirstChar As Char, ByVal Caller As Form, ByVal Source As String)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmBatchRate
-    Inherits System.Windows.Forms.Form
-    Public Sub Search(ByVal Caller As Form, ByVal Row As Integer)
-    End Sub
-    Public Sub LoadWindow(ByVal BatchCode As String)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
-Public Class frmPartySearch
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal PartyType As String)
-    End Sub
-    Public Sub Search(ByVal FirstChar As Char, ByVal Caller As Form)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
 Public Class frmItem
     Inherits System.Windows.Forms.Form
     Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer, ByVal tp As Boolean, ByVal Caller As Object)
