@@ -2,13 +2,6 @@
 ' callers use and nothing behind them. The issue named on each replaces it with the real form.
 
 ' Issue 5 (Sales bill) fills this form.
-Public Class frmItem
-    Inherits System.Windows.Forms.Form
-    Public Sub LoadWindow(ByVal EditMode As Boolean, ByVal RefId As Integer, ByVal tp As Boolean, ByVal Caller As Object)
-    End Sub
-End Class
-
-' Issue 5 (Sales bill) fills this form.
 Public Class frmCashDesk
     Inherits System.Windows.Forms.Form
     Public Sub LoadWindow(ByVal BillTotal As Double, ByVal EditMode As Boolean, ByVal Mode As String, ByVal Caller As frmSales, ByVal Cash As Double, ByVal CardAmount As Double, ByVal Balance As Double, ByVal UPIAmount As Double, ByVal PayMethod As String)
