@@ -407,7 +407,7 @@ Partial Public Class frmSales
             "VALUES(" & AccId & ",'" & InvNo & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & _
             "','" & VchDate & "'," & LID & ",'Cr'," & LID1 & ",'" & Particulars & "','" & CgstLn & "'," & _
             vSgst14 & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",'" & Narration & "'," & ID & ",1," & _
-            CType(cboCostCenter.SelectedItem, ValueDescriptionPair).Value & "," & ID & ",'To Sales')"
+            CCId & "," & ID & ",'To Sales')"
             strSql = strSql & strLine & vbCrLf
             AccId = AccId + 1
         End If
@@ -435,7 +435,7 @@ Partial Public Class frmSales
         End If
 
         If vSgst6 > 0 Then
-            LID = 46
+            LID = 50
             Dim strLine As String = "INSERT INTO [tblAccounts] ([AccountID],[VchNo],[VchTypeID],[TrType]," & _
             "[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1]," & _
             "[AmountD],[SalesManID],[Narration],[VchId],[Set],[CostCenterId],[RefId],[Particulars2]) " & _
@@ -478,14 +478,14 @@ Partial Public Class frmSales
             AccId = AccId + 1
         End If
 
-        If vCgstO > 0 Then
-            LID = 67
+        If vSgstO > 0 Then
+            LID = 68
             Dim strLine As String = "INSERT INTO [tblAccounts] ([AccountID],[VchNo],[VchTypeID],[TrType]," & _
             "[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1]," & _
             "[AmountD],[SalesManID],[Narration],[VchId],[Set],[CostCenterId],[RefId],[Particulars2]) " & _
             "VALUES(" & AccId & ",'" & InvNo & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & _
             "','" & VchDate & "'," & LID1 & ",'Cr'," & LID & ",'" & Particulars & "','" & Party & "'," & _
-            vCgstO & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",'" & Narration & "'," & _
+            vSgstO & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",'" & Narration & "'," & _
             ID & "," & Key & "," & CCId & "," & ID & ",'To Sales')"
             strSql = strSql & strLine & vbCrLf
             AccId = AccId + 1
@@ -494,7 +494,7 @@ Partial Public Class frmSales
             "[AmountC],[SalesManID],[Narration],[VchId],[Set],[CostCenterId],[RefId],[Particulars2]) " & _
             "VALUES(" & AccId & ",'" & InvNo & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & _
             "','" & VchDate & "'," & LID & ",'Cr'," & LID1 & ",'" & Particulars & "','" & CgstLn & "'," & _
-            vCgstO & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",'" & Narration & "'," & _
+            vSgstO & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",'" & Narration & "'," & _
             ID & ",1," & CCId & "," & ID & ",'To Sales')"
             strSql = strSql & strLine & vbCrLf
             AccId = AccId + 1
