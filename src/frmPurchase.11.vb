@@ -14,6 +14,7 @@ Partial Public Class frmPurchase
             ' Table 0 holds the bill header, table 1 the item lines and table 2 per-item data
             ' matched on ItemID; the import reads the tables by index, so the file must keep this
             ' order.
+            dsIE = New DataSet
             dsIE.ReadXml(File)
 
             ' Runs after ReadXml, so a file that fails to load raises before the current entry is
