@@ -216,7 +216,12 @@ Partial Public Class frmPurchase
     End Sub
 
     Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripButton.Click
-        Print()
+        ' A printer's error is shown here; after a save SaveBill lets it pass.
+        Try
+            Print()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
