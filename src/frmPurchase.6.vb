@@ -66,10 +66,10 @@ Partial Public Class frmPurchase
         grd.Cell(grd.Rows - 1, 9).Text = Unit
         grd.Cell(grd.Rows - 1, Pak).Text = Pack
         grd.Cell(grd.Rows - 1, Mnf).Text = Mnf1
-        ' Calculation must run on the filled row before the row count grows. Afterwards Rows - 1
-        ' would point at the new blank row.
-        Calculation(grd.Rows - 1)
+        ' The blank entry row is added first, so the filled row is Rows - 2 and Calculation's
+        ' totals include it.
         grd.Rows += 1
+        Calculation(grd.Rows - 2)
         ' Marks that the grid now holds imported lines.
         invImp = True
     End Sub
