@@ -1,11 +1,6 @@
 ' Bare windows for the forms whose own issue has not landed yet: each has the members its
 ' callers use and nothing behind them. The issue named on each replaces it with the real form.
 
-' Issue 6 (Purchase) fills this form.
-Public Class frmInvoiceImport
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' Issue 8 (Reports) fills this form.
 Public Class frmReports
     Inherits System.Windows.Forms.Form
