@@ -13,8 +13,8 @@ Public Class PurchaseTests
         Dim id As Integer = Db.GetMaxID("[ItemID]", "[tblItemMaster]")
         Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[MRP],[SRate],[PRate],[CRate],[IGST],[CGST],[SGST],[Cess],[SIncl],[PIncl],[ItemType],[Unit],[SaleUnit],[CRatio],[Expiry],[MnfID],[Active]) VALUES(" &
                         id & ",'" & code & "','" & code & " ITEM'," & rate & "," & rate & "," & rate * 0.8 & "," & rate * 0.8 & "," & gst & "," & gst / 2 & "," & gst / 2 & ",0,'False','False','STOCK ITEM','NOS','NOS',1,'True',1,'True')")
-        Db.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[CRatio],[Active]) VALUES(" &
-                        Db.GetMaxID("[BatchId]", "[tblBatch]") & ",'MB','" & code & "'," & id & ",'" & code & "','" & code & " ITEM'," & rate * 0.8 & "," & rate * 0.8 & "," & rate & "," & rate & ",1,'True')")
+        Db.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[ExpDate],[CRatio],[Active]) VALUES(" &
+                        Db.GetMaxID("[BatchId]", "[tblBatch]") & ",'MB','" & code & "'," & id & ",'" & code & "','" & code & " ITEM'," & rate * 0.8 & "," & rate * 0.8 & "," & rate & "," & rate & ",'2030-12-31',1,'True')")
     End Sub
 
     Private Function SeedSupplier(ByVal name As String) As Integer
@@ -72,13 +72,14 @@ Public Class PurchaseTests
         Return Db.GetID("SELECT MAX([VchID]) FROM [tblPurchase] WHERE [VchType]='" & vchType & "'")
     End Function
 
-    ' Runs job while the file dialog it opens is answered with the given path.
+    ' Runs job while the file dialog it opens is answered with the path, and the input box a
+    ' first sales bill asks its starting number in with the "1" offered.
     Private Function WithFile(ByVal path As String, ByVal job As Action) As List(Of String)
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If d.Visible AndAlso d.GetType() Is GetType(Form) AndAlso d.Modal Then d.DialogResult = DialogResult.OK
                                     If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
-                                        tm.Stop()
                                         d.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType() Is GetType(ComboBox)).ElementAt(1).Text = path
                                         d.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                                     End If
@@ -91,6 +92,26 @@ Public Class PurchaseTests
             tm.Stop()
             tm.Dispose()
         End Try
+    End Function
+
+    ' A cash sales bill of qty of the item's batch, saved, reopened and exported as XML through
+    ' the sales window's Export button; returns the file and the bill's number.
+    Private Function ExportSalesBill(ByVal code As String, ByVal qty As Integer) As String()
+        Session.Main.TransactionsToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Name = "Sales").PerformClick()
+        Dim s As frmSales = Session.Main.MdiChildren.OfType(Of frmSales).Last()
+        Pump.Until(Function() s.cboSalesMan.Items.Count > 0 AndAlso s.cboDoctor.Items.Count > 0)
+        s.grd.Cell(1, frmSales.BCo).SetFocus()
+        s.grd.Cell(1, frmSales.BCo).Text = code
+        s.grd.Cell(1, frmSales.Qty).SetFocus()
+        s.grd.Cell(1, frmSales.Qty).Text = qty
+        Press(s.grd, Keys.Return, True)
+        WithFile("", Sub() s.SaveToolStripButton.PerformClick())
+        s.btnPrev.PerformClick()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), code & "-" & Guid.NewGuid().ToString("N") & ".xml")
+        Assert.Empty(WithFile(path, Sub() s.ExportToolStripButton.PerformClick()))
+        Dim no As String = s.txtInvNo.Text
+        s.Close()
+        Return {path, no}
     End Function
 
     <Fact>
@@ -241,5 +262,50 @@ Public Class PurchaseTests
         Finally
             GNoteProcessing = False
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Invoice_import_fills_a_purchase_from_the_supplier_with_an_exported_sales_bill()
+        SeedItem("II-GHEE", 200, 12)
+        Dim lid As Integer = SeedSupplier("II SUPPLIER")
+        Dim bill As String() = ExportSalesBill("II-GHEE", 3)
+        Session.Main.InvoiceImportToolStripMenuItem.PerformClick()
+        Dim w As frmInvoiceImport = Trader.My.MyProject.Forms.frmInvoiceImport
+        Assert.Empty(WithFile(bill(0), Sub() w.btnOpen.PerformClick()))
+        Assert.Equal({"II-GHEE", "3.00", "31-Dec-2030"}, {w.grd.Cell(1, frmInvoiceImport.BCo).Text, Format(Val(w.grd.Cell(1, frmInvoiceImport.Qty).Text), "0.00"), w.grd.Cell(1, frmInvoiceImport.EXD).Text})
+        w.cboSupplier.Text = "II SUPPLIER"
+        w.btnImport.PerformClick()
+        Dim f As frmPurchase = Session.Main.MdiChildren.OfType(Of frmPurchase).Last()
+        Assert.Equal({"II SUPPLIER", bill(1), "II-GHEE", "600.00"}, {f.txtParty.Text, f.txtInvNo.Text, f.grd.Cell(1, frmPurchase.ICo).Text, f.lblTaxableAmt.Text})
+        Pump.Until(Function() f.cboSalesMan.Items.Count > 0)
+        Assert.Empty(MessageBoxes.Answer(Sub() Press(f, Keys.F2)))
+        Dim id As Integer = LastVch("Purchase")
+        Assert.Equal(lid, Db.GetID("SELECT [LedgerID] FROM [tblPurchase] WHERE [VchID]=" & id))
+        Assert.Equal(Db.getItemID("II-GHEE"), Db.GetID("SELECT [ItemID] FROM [tblPurchaseDetails] WHERE [VchID]=" & id))
+        Assert.Equal(3.0, Db.GetAmount("SELECT SUM([QtyIN]) FROM [tblStockHistory] WHERE [VchType]='Purchase' AND [RefId]=" & id))
+        f.Close()
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub The_purchase_windows_own_import_reads_an_exported_sales_bill()
+        SeedItem("IE-JAM", 80, 12)
+        Dim bill As String() = ExportSalesBill("IE-JAM", 2)
+        Dim f As frmPurchase = OpenVoucher("Purchase")
+        Assert.Empty(WithFile(bill(0), Sub() f.ImportToolStripButton.PerformClick()))
+        Assert.Equal({bill(1), "IE-JAM", "2.00"}, {f.txtInvNo.Text, f.grd.Cell(1, frmPurchase.BCo).Text, f.grd.Cell(1, frmPurchase.Qty).Text})
+        Assert.Empty(MessageBoxes.Answer(Sub() Press(f, Keys.F2)))
+        Assert.Equal(2.0, Db.GetAmount("SELECT SUM([Qty]) FROM [tblPurchaseDetails] WHERE [VchID]=" & LastVch("Purchase")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Print_without_a_printer_shows_the_printers_error_and_keeps_the_window()
+        SeedItem("PP-PEN", 10, 0)
+        Dim f As frmPurchase = OpenVoucher("Purchase")
+        AddLine(f, "PP-PEN", "PP-PEN", "31-12-2030", 1, 0, 8)
+        Assert.Single(MessageBoxes.Answer(Sub() f.PrintToolStripButton.PerformClick()))
+        Assert.False(f.IsDisposed)
+        MessageBoxes.Answer(Sub() f.Close(), DialogResult.Yes)
     End Sub
 End Class
