@@ -92,6 +92,7 @@ Partial Class frmInvoiceImport
         Me.grd.BackColorBkg = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(220, Byte), Integer), CType(CType(130, Byte), Integer))
         Me.grd.DefaultFont = New System.Drawing.Font("Tahoma", 9.0!)
         Me.grd.DefaultRowHeight = CType(21, Short)
+        Me.grd.DisplayRowNumber = True
         Me.grd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.grd.GridColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.grd.Location = New System.Drawing.Point(0, 37)

@@ -50,6 +50,7 @@ Public Class frmInvoiceImport
                 .Column(ICo).Width = 100
                 .Column(INa).Width = 200
                 .Column(BCo).Width = 100
+                .Column(EXD).Width = 90
                 For c As Integer = 1 To 15
                     .Column(c).Locked = True
                     If c >= Qty And c <= TPer Then .Column(c).Alignment = FlexCell.AlignmentEnum.RightCenter
