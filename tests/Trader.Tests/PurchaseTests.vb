@@ -47,7 +47,7 @@ Public Class PurchaseTests
         Type(f.txtParty, name(0))
         Dim s As frmPartySearch = Trader.My.MyProject.Forms.frmPartySearch
         s.txtSearch.Text = name
-        Press(s, Keys.Return)
+        Assert.Empty(MessageBoxes.Answer(Sub() Press(s, Keys.Return)))
     End Sub
 
     ' The item found through the item search from the entry row's code column, then its batch,
@@ -165,6 +165,7 @@ Public Class PurchaseTests
         GFree = True
         Try
             Dim f As frmPurchase = OpenVoucher("Purchase")
+            PickSupplier(f, "GENERAL SUPPLIER")
             f.txtInvNo.Text = "SU-1"
             AddLine(f, "SU-TEA", "SU-TEA", "31-12-2030", 5, 1, 90)
             AddLine(f, "SU-SUGAR", "SU-SUGAR", "31-12-2030", 10, 0, 30)
