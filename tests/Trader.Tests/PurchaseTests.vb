@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Reflection
 
 ' Purchases, purchase orders and receipt notes entered through Transactions, and the invoice
@@ -7,7 +6,7 @@ Imports System.Reflection
 Public Class PurchaseTests
     Private ReadOnly Db As New clsdbConnect("")
 
-    ' An item (18 % or 5 % GST, expiry kept) with one batch whose code is the item code.
+    ' An item at gst % GST that keeps expiry, with one batch whose code is the item code.
     Private Sub SeedItem(ByVal code As String, ByVal rate As Double, ByVal gst As Double)
         Session.EnsureAdmin()
         Dim id As Integer = Db.GetMaxID("[ItemID]", "[tblItemMaster]")
