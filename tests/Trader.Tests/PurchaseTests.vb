@@ -285,6 +285,7 @@ Public Class PurchaseTests
         Assert.Equal(3.0, Db.GetAmount("SELECT SUM([QtyIN]) FROM [tblStockHistory] WHERE [VchType]='Purchase' AND [RefId]=" & id))
         f.Close()
         w.Close()
+        IO.File.Delete(bill(0))
     End Sub
 
     <Fact>
@@ -297,6 +298,7 @@ Public Class PurchaseTests
         Assert.Empty(MessageBoxes.Answer(Sub() Press(f, Keys.F2)))
         Assert.Equal(2.0, Db.GetAmount("SELECT SUM([Qty]) FROM [tblPurchaseDetails] WHERE [VchID]=" & LastVch("Purchase")))
         f.Close()
+        IO.File.Delete(bill(0))
     End Sub
 
     <Fact>
