@@ -33,7 +33,27 @@ Public Class frmLabelPreview
     End Sub
 
     ''' <summary>
-    ''' The bar code of a batch code: Code 128, with its quiet zone, one module 2 pixels wide.
+    ''' The labels of a label grid (columns BatchCode, ItemName, MRP, Copies): each row with an item
+    ''' as many times as its copies, at least once.
+    ''' </summary>
+    Public Shared Function LabelTable(ByVal dgv As DataGridView) As DataTable
+        Dim dt As New DataTable("Label")
+        dt.Columns.Add("ItemName")
+        dt.Columns.Add("BatchCode")
+        dt.Columns.Add("MRP")
+        For Each r As DataGridViewRow In dgv.Rows
+            If Not r.IsNewRow AndAlso r.Cells("ItemName").Value & "" <> "" Then
+                For i As Integer = 1 To Math.Max(CInt(Val(r.Cells("Copies").Value & "")), 1)
+                    dt.Rows.Add(r.Cells("ItemName").Value & "", r.Cells("BatchCode").Value & "", r.Cells("MRP").Value & "")
+                Next
+            End If
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' The bar code of a code: Code 128 with its quiet zone, at least Width pixels wide (a whole
+    ''' number of pixels a bar, so Width 1 gives one pixel for the narrowest bar).
     ''' </summary>
     Public Shared Function BarcodeImage(ByVal Code As String, ByVal Width As Integer, ByVal Height As Integer) As Bitmap
         Dim bw As New ZXing.BarcodeWriter
@@ -50,10 +70,13 @@ Public Class frmLabelPreview
         y = y + fntName.GetHeight(g) + 2
         Dim Code As String = dr("BatchCode").ToString
         If Code <> "" Then
-            Using bmp As Bitmap = BarcodeImage(Code, b.Width - 20, 55)
-                ' Drawn pixel for pixel, so no bar is blurred into its neighbour.
+            Using bmp As Bitmap = BarcodeImage(Code, 1, 55)
+                ' A bar of the narrowest width is two hundredths of an inch where the label has room
+                ' for it, else one; drawn pixel for pixel, so no bar is blurred into its neighbour.
+                Dim w As Integer = If(bmp.Width * 2 <= b.Width - 8, bmp.Width * 2, bmp.Width)
                 g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
-                g.DrawImage(bmp, New Rectangle(b.Left + (b.Width - bmp.Width) \ 2, CInt(y), bmp.Width, bmp.Height))
+                g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
+                g.DrawImage(bmp, New Rectangle(b.Left + (b.Width - w) \ 2, CInt(y), w, bmp.Height))
                 y = y + bmp.Height + 1
             End Using
         End If
