@@ -129,16 +129,6 @@ Public Class frmMigrationReport
 End Class
 
 ' Issue 12 (Utilities) fills this form.
-Public Class frmLabelPrint
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 12 (Utilities) fills this form.
-Public Class frmBarcodeManager
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 12 (Utilities) fills this form.
 Public Class frmMsg
     Inherits System.Windows.Forms.Form
 End Class

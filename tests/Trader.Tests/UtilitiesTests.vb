@@ -22,7 +22,8 @@ Public Class UtilitiesTests
     End Sub
 
     ' Runs job and, while the label preview it opens is shown, reads the bar codes and the texts of
-    ' its first page, then closes it. Returns the codes read, in order, and the texts joined by |.
+    ' its first page, then closes it. Returns the codes read, left to right (a code shown twice may
+    ' be read once), and the texts joined by |.
     Private Function Preview(ByVal job As Action) As Tuple(Of List(Of String), String)
         Dim codes As New List(Of String)
         Dim drawn As String = ""
@@ -82,6 +83,44 @@ Public Class UtilitiesTests
         Assert.Contains("|GREEN TEA|LB1001|MRP : 120.00|HONEY|LB1002|MRP : 250.00|", p.Item2)
         Assert.Equal({"LB1001", "LB1002"}, p.Item1)
         Assert.Contains("|GREEN TEA|LB1001|MRP : 120.00|HONEY|LB1002|MRP : 250.00|", p.Item2)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Label_print_previews_a_label_for_each_unit_of_a_purchase_bill()
+        SeedBatch("LP2001", "BASMATI RICE", 90)
+        SeedBatch("LP2002", "SUGAR", 45)
+        Dim vid As Integer = Db.GetMaxID("[VchID]", "[tblPurchase]")
+        Db.ExecuteQuery("INSERT INTO [tblPurchase]([VchID],[VchNo],[VchType],[ParentVoucher],[VchDate],[Party]) VALUES(" & vid & ",'LP-7','Purchase','Purchase','" & Today.ToString("yyyy-MM-dd") & "','LABEL SUPPLIER')")
+        Db.ExecuteQuery("INSERT INTO [tblPurchaseDetails]([VchID],[SlNo],[BatchCode],[ItemName],[MRP],[Qty]) VALUES(" & vid & ",1,'LP2001','BASMATI RICE',90,2),(" & vid & ",2,'LP2002','SUGAR',45,1)")
+        GLabelPrinting = True
+        Try
+            Session.Main.mnuMain.Enabled = False
+            Session.Main.mnuMain.Enabled = True
+            Assert.True(Session.Main.LabelPrintToolStripMenuItem.Available)
+            Session.Main.LabelPrintToolStripMenuItem.PerformClick()
+            Dim f As frmLabelPrint = Trader.My.MyProject.Forms.frmLabelPrint
+            Assert.StartsWith("LP-7 - LABEL SUPPLIER", f.cboPurchase.Text)
+            f.btnShow.PerformClick()
+            Dim p = Preview(Sub() f.btnPreview.PerformClick())
+            Assert.Equal({"LP2001", "LP2002"}, p.Item1.Distinct())
+            Assert.Contains("|BASMATI RICE|LP2001|MRP : 90.00|BASMATI RICE|LP2001|MRP : 90.00|SUGAR|LP2002|MRP : 45.00|", p.Item2)
+            f.Close()
+        Finally
+            GLabelPrinting = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Barcode_manager_finds_a_batch_and_shows_its_code_as_a_bar_code()
+        SeedBatch("BM3001", "COCONUT OIL", 180)
+        Session.Main.BarcodeManagerToolStripMenuItem.PerformClick()
+        Dim f As frmBarcodeManager = Trader.My.MyProject.Forms.frmBarcodeManager
+        f.txtSearch.Text = "coconut"
+        Assert.Equal(1, f.dgvBatch.Rows.Count)
+        Assert.Equal("BM3001", f.dgvBatch.Rows(0).Cells("Batch Code").Value)
+        Assert.Equal("BM3001", f.lblCode.Text)
+        Assert.Equal("BM3001", New ZXing.BarcodeReader().Decode(CType(f.picBarcode.Image, Drawing.Bitmap)).Text)
         f.Close()
     End Sub
 End Class
