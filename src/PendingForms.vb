@@ -129,11 +129,6 @@ Public Class frmMigrationReport
 End Class
 
 ' Issue 12 (Utilities) fills this form.
-Public Class frmMsg
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 12 (Utilities) fills this form.
 Public Class frmWebAPI
     Inherits System.Windows.Forms.Form
 End Class

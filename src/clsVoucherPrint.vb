@@ -19,6 +19,8 @@ Public Class clsVoucherPrint
     Public PrintedText As New List(Of String)
 
     Dim Company, CompanyAddress, CompanyGSTIN As String
+    ' The bill message of Utilities > Message, printed under the bill while Print Message is on.
+    Dim Message As String = ""
     Dim Cols As New List(Of Object())
     Dim Row, PageNo As Integer
     Dim fntTitle, fntHead, fntBody, fntBold As Font
@@ -43,6 +45,7 @@ Public Class clsVoucherPrint
             Next
         Catch ex As Exception
         End Try
+        If GPrintMessage Then Message = GetSettings("Message")
         LoadLayout()
     End Sub
 
@@ -236,7 +239,8 @@ Public Class clsVoucherPrint
         Return Rule(g, b, y)
     End Function
 
-    ' Totals, the total in words and the signature line under the last line of the bill.
+    ' Totals, the total in words, the bill message and the signature line under the last line of
+    ' the bill.
     Private Function Foot(ByVal g As Graphics, ByVal b As Rectangle, ByVal y As Single) As Single
         y = Rule(g, b, y)
         Dim h As Single = fntBody.GetHeight(g) + 2
@@ -250,6 +254,9 @@ Public Class clsVoucherPrint
         y = Rule(g, b, y)
         y = Line(g, InWords(Val(Field("lblTotal"))), fntBody, b, y, StringAlignment.Near)
         If Field("txtNarration") <> "" Then y = Line(g, Field("txtNarration"), fntBody, b, y, StringAlignment.Near)
+        For Each s As String In MessageLines()
+            y = Line(g, s, fntBody, b, y, StringAlignment.Center)
+        Next
         y = y + h
         Return Line(g, "For " & Company, fntBold, b, y, StringAlignment.Far)
     End Function
@@ -264,7 +271,7 @@ Public Class clsVoucherPrint
         If PageNo = 1 Then y = Head(g, b, y)
         Dim Last As Integer = Caller.grd.Rows - 2
         Dim RowH As Single = fntBody.GetHeight(g) + 3
-        Dim FootH As Single = (Totals().Count + 6) * (fntHead.GetHeight(g) + 2)
+        Dim FootH As Single = (Totals().Count + 6 + MessageLines().Length) * (fntHead.GetHeight(g) + 2)
         Dim Printed As Integer = 0
         If Row <= Last Then y = GridLine(g, b, y, 0)
         Do While Row <= Last
@@ -318,7 +325,14 @@ Public Class clsVoucherPrint
         l.Add(New String("-"c, Width))
         l.Add(InWords(Val(Field("lblTotal"))))
         If Field("txtNarration") <> "" Then l.Add(Field("txtNarration"))
+        For Each s As String In MessageLines()
+            If s <> "" Then l.Add(Centre(s))
+        Next
         Return l
+    End Function
+
+    Private Function MessageLines() As String()
+        Return Message.Replace(vbCr, "").Split(vbLf)
     End Function
 
     Private Function HeadCol(ByVal Header As String) As Integer

@@ -28,9 +28,9 @@ Public Class frmPrintManager
         End Try
     End Sub
 
-    ' The stored templates, with the size of each.
+    ' The stored templates.
     Private Sub LoadSchemes()
-        dgvScheme.DataSource = obj.GetDataTable("SELECT [VchType],[Scheme],LEN([Template]) AS [Size] FROM [tblPrintScheme] ORDER BY [VchType],[Scheme]", False)
+        dgvScheme.DataSource = obj.GetDataTable("SELECT [VchType],[Scheme] FROM [tblPrintScheme] ORDER BY [VchType],[Scheme]", False)
     End Sub
 
     ' The file frmSales unpacks the template into; Thermal Print has its fixed name.

@@ -21,33 +21,62 @@ Public Class UtilitiesTests
         dgv.Rows(dgv.Rows.Add()).Cells("BatchCode").Value = code
     End Sub
 
-    ' Runs job and, while the label preview it opens is shown, reads the bar codes and the texts of
-    ' its first page, then closes it. Returns the codes read, left to right (a code shown twice may
-    ' be read once), and the texts joined by |.
-    Private Function Preview(ByVal job As Action) As Tuple(Of List(Of String), String)
-        Dim codes As New List(Of String)
-        Dim drawn As String = ""
+    ' Runs job; each window it waits in is handed to act, except an input box (its offer is taken)
+    ' and a message box (answered with reply). Returns the texts of the message boxes.
+    Private Function Answer(ByVal job As Action, ByVal act As Action(Of Form), Optional ByVal reply As DialogResult = DialogResult.OK) As List(Of String)
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
-                                For Each w As frmLabelPreview In Application.OpenForms.OfType(Of frmLabelPreview).ToList()
-                                    If w.Visible Then
-                                        Dim reader As New ZXing.BarcodeReader
-                                        reader.Options.TryHarder = True
-                                        Dim found = reader.DecodeMultiple(w.Pages(0))
-                                        If found IsNot Nothing Then codes.AddRange(found.OrderBy(Function(r) r.ResultPoints(0).X).Select(Function(r) r.Text))
-                                        drawn = "|" & String.Join("|", w.PrintedText) & "|"
-                                        w.Close()
-                                    End If
+                                For Each w As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If Not w.Visible OrElse Not w.Modal OrElse w.GetType().Name = "MessageBoxForm" Then Continue For
+                                    If w.GetType() Is GetType(Form) Then w.DialogResult = DialogResult.OK Else act(w)
                                 Next
                             End Sub
         tm.Start()
         Try
-            Assert.Empty(MessageBoxes.Answer(job))
+            Return MessageBoxes.Answer(job, reply)
         Finally
             tm.Stop()
             tm.Dispose()
         End Try
+    End Function
+
+    ' Runs job and reads the bar codes and the texts of the first page of the label preview it
+    ' opens. Returns the codes read, left to right (a code shown twice may be read once), and the
+    ' texts joined by |.
+    Private Function Preview(ByVal job As Action) As Tuple(Of List(Of String), String)
+        Dim codes As New List(Of String)
+        Dim drawn As String = ""
+        Assert.Empty(Answer(job, Sub(w)
+                                     Dim p As frmLabelPreview = w
+                                     Dim reader As New ZXing.BarcodeReader
+                                     reader.Options.TryHarder = True
+                                     Dim found = reader.DecodeMultiple(p.Pages(0))
+                                     If found IsNot Nothing Then codes.AddRange(found.OrderBy(Function(r) r.ResultPoints(0).X).Select(Function(r) r.Text))
+                                     drawn = "|" & String.Join("|", p.PrintedText) & "|"
+                                     p.Close()
+                                 End Sub))
         Return Tuple.Create(codes, drawn)
+    End Function
+
+    ' Transactions > Sales: a bill of the batch code saved (the print it may offer refused), shown
+    ' again and print-previewed in the scheme the window opens with (Thermal Print); returns the
+    ' texts drawn, joined by |.
+    Private Function PrintedBill(ByVal code As String) As String
+        Session.Main.TransactionsToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Name = "Sales").PerformClick()
+        Dim f As frmSales = Session.Main.MdiChildren.OfType(Of frmSales).Last()
+        Pump.Until(Function() f.cboSalesMan.Items.Count > 0 AndAlso f.cboDoctor.Items.Count > 0)
+        f.grd.Cell(f.grd.Rows - 1, frmSales.BCo).SetFocus()
+        f.grd.Cell(f.grd.Rows - 1, frmSales.BCo).Text = code
+        Answer(Sub() f.SaveToolStripButton.PerformClick(), Nothing, DialogResult.No)
+        f.btnPrev.PerformClick()
+        Dim drawn As String = ""
+        Assert.Empty(Answer(Sub() f.PrintPreviewToolStripButton.PerformClick(),
+                            Sub(w)
+                                drawn = "|" & String.Join("|", CType(w, frmRollPrint).Voucher.PrintedText) & "|"
+                                w.Close()
+                            End Sub))
+        f.Close()
+        Return drawn
     End Function
 
     <Fact>
@@ -122,5 +151,51 @@ Public Class UtilitiesTests
         Assert.Equal("BM3001", f.lblCode.Text)
         Assert.Equal("BM3001", New ZXing.BarcodeReader().Decode(CType(f.picBarcode.Image, Drawing.Bitmap)).Text)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub A_template_stored_by_the_print_manager_changes_the_printed_bill()
+        SeedBatch("PM4001", "GINGER TEA", 60)
+        Dim template As String = Path.Combine(Path.GetTempPath(), "pm-thermal.xml")
+        Dim ds As New DataSet("Layout")
+        Dim dt As DataTable = ds.Tables.Add("Column")
+        dt.Columns.Add("Field") : dt.Columns.Add("Caption") : dt.Columns.Add("Width")
+        dt.Rows.Add("Item Name", "Particulars", 50)
+        dt.Rows.Add("Net Amount", "Value", 20)
+        ds.WriteXml(template)
+        Session.Main.PrintManagerToolStripMenuItem.PerformClick()
+        Dim m As frmPrintManager = Trader.My.MyProject.Forms.frmPrintManager
+        m.cboVchType.SelectedItem = "Sales"
+        m.cboScheme.SelectedItem = "Thermal Print"
+        m.txtFile.Text = template
+        Dim cached As String = Application.StartupPath & "\Resources\DEMO\Sales_ThermalWSPrint.xml"
+        Try
+            Assert.Empty(MessageBoxes.Answer(Sub() m.btnSave.PerformClick()))
+            Assert.Equal("Sales", m.dgvScheme.Rows(0).Cells("VchType").Value)
+            Assert.Equal("Thermal Print", m.dgvScheme.Rows(0).Cells("Scheme").Value)
+            m.Close()
+            Dim drawn As String = PrintedBill("PM4001")
+            Assert.Contains("|Particulars|Value|GINGER TEA|60.00|", drawn)
+            Assert.True(File.Exists(cached))
+        Finally
+            Db.ExecuteQuery("DELETE FROM [tblPrintScheme]")
+            File.Delete(cached)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_message_saved_in_the_message_window_is_printed_on_the_bill()
+        SeedBatch("MS5001", "LEMON SODA", 20)
+        Session.Main.MessageToolStripMenuItem.PerformClick()
+        Dim m As frmMsg = Trader.My.MyProject.Forms.frmMsg
+        m.txtMessage.Text = "Thank you, visit again"
+        Assert.Equal({"Message Saved"}, MessageBoxes.Answer(Sub() m.btnSave.PerformClick()))
+        m.Close()
+        GPrintMessage = True
+        Try
+            Assert.Contains("|Thank you, visit again|For ", PrintedBill("MS5001"))
+        Finally
+            GPrintMessage = False
+        End Try
     End Sub
 End Class
