@@ -127,13 +127,3 @@ End Class
 Public Class frmMigrationReport
     Inherits System.Windows.Forms.Form
 End Class
-
-' Issue 12 (Utilities) fills this form.
-Public Class frmWebAPI
-    Inherits System.Windows.Forms.Form
-End Class
-
-' Issue 12 (Utilities) fills this form.
-Public Class frmEwayBill
-    Inherits System.Windows.Forms.Form
-End Class

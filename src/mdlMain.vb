@@ -699,29 +699,30 @@ Module mdlMain
             qry = " SELECT [UserId],[UserGroupId],[DisplayName],[UserName],[Password],[Active] FROM [tblUser] ORDER BY [UserID]"
             Dim ds As DataSet = obj.ExcuteSelectQuery(qry, False)
             ds.WriteXml(Application.StartupPath + "/User.xml", XmlWriteMode.WriteSchema)
-            My.Computer.Network.UploadFile(Application.StartupPath + "/User.xml", "ftp://" & GLiveAppUrl & "/User.xml", "<FTP_USER>", "<FTP_PASSWORD>")
+            My.Computer.Network.UploadFile(Application.StartupPath + "/User.xml", "ftp://" & GLiveAppUrl & "/User.xml", GFTPUser, GFTPPassword)
 
             qry = "SELECT [CompanyCode],[CompanyName],[Address],[State],[FyStartDate],[FyEndDate],[GSTIN] FROM [tblCompanyMaster]"
             ds = obj.ExcuteSelectQuery(qry, False)
             ds.WriteXml(Application.StartupPath + "/Company.xml", XmlWriteMode.WriteSchema)
-            My.Computer.Network.UploadFile(Application.StartupPath + "/Company.xml", "ftp://" & GLiveAppUrl & "/Company.xml", "<FTP_USER>", "<FTP_PASSWORD>")
+            My.Computer.Network.UploadFile(Application.StartupPath + "/Company.xml", "ftp://" & GLiveAppUrl & "/Company.xml", GFTPUser, GFTPPassword)
 
             qry = "SELECT [InvDate] AS [Date],[InvNo],[MOP],[Party] AS [Customer],[Qty],[iDiscount] AS [Item Discount],[Taxable] AS [Taxable],[NonTaxable] AS [Non Taxable],[TaxAmt] AS [Tax Amt],[NetAmt] AS [Net Amt],[SalesMan],[BillAmt] AS [Bill Amt] FROM [tblSales] WHERE [Cancelled]='False' ORDER BY [InvId]"
             ds = obj.ExcuteSelectQuery(qry, False)
             ds.WriteXml(Application.StartupPath + "/Sales.xml", XmlWriteMode.WriteSchema)
-            My.Computer.Network.UploadFile(Application.StartupPath + "/Sales.xml", "ftp://" & GLiveAppUrl & "/Sales.xml", "<FTP_USER>", "<FTP_PASSWORD>")
+            My.Computer.Network.UploadFile(Application.StartupPath + "/Sales.xml", "ftp://" & GLiveAppUrl & "/Sales.xml", GFTPUser, GFTPPassword)
 
             qry = "SELECT DISTINCT [tblItemMaster].[ItemName] AS [Item Name],tblItemMaster.ItemCode AS [Item Code],SUM(tblStockHistory.QtyIN-tblStockHistory.QtyOut) AS [Qty],[tblItemMaster].[Unit],AVG([tblStockHistory].[PRate]) AS Cost,(SUM(tblStockHistory.QtyIN-tblStockHistory.QtyOut)* AVG([tblStockHistory].[PRate])) AS Value  FROM tblItemMaster,tblStockHistory WHERE tblStockHistory.ItemID=tblItemMaster.ItemID  GROUP BY tblItemMaster.[ItemName],tblItemMaster.[ItemCode],[tblItemMaster].[Unit]"
             ds = obj.ExcuteSelectQuery(qry, False)
             ds.WriteXml(Application.StartupPath + "/Stock.xml", XmlWriteMode.WriteSchema)
-            My.Computer.Network.UploadFile(Application.StartupPath + "/Stock.xml", "ftp://" & GLiveAppUrl & "/Stock.xml", "<FTP_USER>", "<FTP_PASSWORD>")
+            My.Computer.Network.UploadFile(Application.StartupPath + "/Stock.xml", "ftp://" & GLiveAppUrl & "/Stock.xml", GFTPUser, GFTPPassword)
 
             qry = "SELECT [VchDate] AS [Date],[VchNo],[MOP],[Party] AS [Supplier],[Qty],[iDiscount],[Taxable] AS [Taxable],[NonTaxable] AS [Non Taxable],[TaxAmt] AS [Tax Amt],[NetAmt] As [Net Amt],[SalesMan],[BillAmt] AS [Bill Amt] FROM [tblPurchase] ORDER BY [VchID]"
             ds = obj.ExcuteSelectQuery(qry, False)
             ds.WriteXml(Application.StartupPath + "/Purchase.xml", XmlWriteMode.WriteSchema)
-            My.Computer.Network.UploadFile(Application.StartupPath + "/Purchase.xml", "ftp://" & GLiveAppUrl & "/Purchase.xml", "<FTP_USER>", "<FTP_PASSWORD>")
+            My.Computer.Network.UploadFile(Application.StartupPath + "/Purchase.xml", "ftp://" & GLiveAppUrl & "/Purchase.xml", GFTPUser, GFTPPassword)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -58,16 +58,22 @@ Public Class UtilitiesTests
         Return Tuple.Create(codes, drawn)
     End Function
 
-    ' Transactions > Sales: a bill of the batch code saved (the print it may offer refused), shown
-    ' again and print-previewed in the scheme the window opens with (Thermal Print); returns the
-    ' texts drawn, joined by |.
-    Private Function PrintedBill(ByVal code As String) As String
+    ' Transactions > Sales: a bill of the batch code saved (the print it may offer refused); the
+    ' window stays open.
+    Private Function SaveBill(ByVal code As String) As frmSales
         Session.Main.TransactionsToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Name = "Sales").PerformClick()
         Dim f As frmSales = Session.Main.MdiChildren.OfType(Of frmSales).Last()
         Pump.Until(Function() f.cboSalesMan.Items.Count > 0 AndAlso f.cboDoctor.Items.Count > 0)
         f.grd.Cell(f.grd.Rows - 1, frmSales.BCo).SetFocus()
         f.grd.Cell(f.grd.Rows - 1, frmSales.BCo).Text = code
         Answer(Sub() f.SaveToolStripButton.PerformClick(), Nothing, DialogResult.No)
+        Return f
+    End Function
+
+    ' The bill saved, shown again and print-previewed in the scheme the window opens with (Thermal
+    ' Print); returns the texts drawn, joined by |.
+    Private Function PrintedBill(ByVal code As String) As String
+        Dim f As frmSales = SaveBill(code)
         f.btnPrev.PerformClick()
         Dim drawn As String = ""
         Assert.Empty(Answer(Sub() f.PrintPreviewToolStripButton.PerformClick(),
@@ -197,5 +203,49 @@ Public Class UtilitiesTests
         Finally
             GPrintMessage = False
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Live_app_sync_writes_the_users_file_and_shows_the_error_of_the_failed_upload()
+        Session.EnsureAdmin()
+        Dim users As String = Path.Combine(Application.StartupPath, "User.xml")
+        File.Delete(users)
+        Session.Main.WebAPIToolStripMenuItem.PerformClick()
+        Dim f As frmWebAPI = Trader.My.MyProject.Forms.frmWebAPI
+        f.txtFTPUser.Text = "shop"
+        f.txtFTPPassword.Text = "secret"
+        ' A closed port of this machine: no remote host is reached.
+        f.txtLiveAppUrl.Text = "127.0.0.1:1"
+        Assert.Equal({"Settings Saved"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
+        Assert.Equal("127.0.0.1:1", Db.GetValue("SELECT [KeyValue] FROM [tblSettings] WHERE [KeyName]='LiveAppUrl'"))
+        Assert.Equal({"Unable to connect to the remote server"}, MessageBoxes.Answer(Sub() f.btnSync.PerformClick()))
+        Dim ds As New DataSet
+        ds.ReadXml(users)
+        Assert.Contains("dealer", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("UserName").ToString))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub E_way_bill_saves_the_party_and_items_of_a_sales_bill_as_json()
+        SeedBatch("EW6001", "GREEN CHILLI", 40)
+        SaveBill("EW6001").Close()
+        Dim no As String = Db.GetValue("SELECT [InvNo] FROM [tblSales] WHERE [InvId]=" & Db.GetID("SELECT MAX([InvId]) FROM [tblSales]"))
+        Session.Main.EWayBillToolStripMenuItem.PerformClick()
+        Dim f As frmEwayBill = Trader.My.MyProject.Forms.frmEwayBill
+        Assert.StartsWith(no & " - ", f.cboBill.Text)
+        f.btnShow.PerformClick()
+        Dim json As String = Path.Combine(Path.GetTempPath(), "ewb-" & Guid.NewGuid().ToString("N") & ".json")
+        f.txtFile.Text = json
+        Assert.Equal({"E-Way Bill saved as " & json}, MessageBoxes.Answer(Sub() f.btnExport.PerformClick()))
+        Dim bill As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(File.ReadAllText(json))
+        Assert.Equal(no, bill("docNo").ToString)
+        Assert.Equal("URP", bill("toGstin").ToString)
+        Assert.Equal(40.0, CDbl(bill("totInvValue")))
+        Dim item = Assert.Single(bill("itemList"))
+        Assert.Equal("GREEN CHILLI", item("productName").ToString)
+        Assert.Equal("0902", item("hsnCode").ToString)
+        Assert.Equal(1.0, CDbl(item("quantity")))
+        f.Close()
+        File.Delete(json)
     End Sub
 End Class
