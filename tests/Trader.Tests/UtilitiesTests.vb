@@ -28,7 +28,7 @@ Public Class UtilitiesTests
         AddHandler tm.Tick, Sub()
                                 For Each w As Form In Application.OpenForms.Cast(Of Form).ToList()
                                     If Not w.Visible OrElse Not w.Modal OrElse w.GetType().Name = "MessageBoxForm" Then Continue For
-                                    If w.GetType() Is GetType(Form) Then w.DialogResult = DialogResult.OK Else act(w)
+                                    If w.GetType() Is GetType(Form) Then w.DialogResult = DialogResult.OK Else If act IsNot Nothing Then act(w)
                                 Next
                             End Sub
         tm.Start()
