@@ -848,13 +848,20 @@ Namespace Global.FlexCell
                     e.Handled = True
                     AutoCompleteCell()
                 End If
-            ElseIf mEditor Is Nothing AndAlso Not Char.IsControl(e.KeyChar) AndAlso IsEditable(mActRow, mActCol) Then
+            ElseIf mEditor Is Nothing AndAlso Not Char.IsControl(e.KeyChar) AndAlso IsEditable(mActRow, mActCol) AndAlso Not OtherWindowActivated() Then
                 Dim gc = mColumns(mActCol)
                 If gc.CellType = CellTypeEnum.CheckBox OrElse Not MaskAllows(gc, e.KeyChar, "", 0, 0) Then Return
                 e.Handled = True
                 BeginEdit(If(gc.CellType = CellTypeEnum.DateTime OrElse gc.CellType = CellTypeEnum.Calendar, Nothing, e.KeyChar.ToString()))
             End If
         End Sub
+
+        ''' <summary>A KeyPress handler that opened another window for the key (a search) leaves the key
+        ''' to that window: the cell does not start editing and take the focus back.</summary>
+        Private Function OtherWindowActivated() As Boolean
+            Dim f = FindForm()
+            Return f IsNot Nothing AndAlso f.IsMdiChild AndAlso f.MdiParent.ActiveMdiChild IsNot Nothing AndAlso f.MdiParent.ActiveMdiChild IsNot f
+        End Function
 
         Private Function NextCol(c As Integer, dir As Integer) As Integer
             c += dir

@@ -149,6 +149,7 @@ Public Class SalesTests
         f.grd.Cell(1, 3).SetFocus()
         Typing.Type(f.grd, "S")
         Dim s As frmItemSearch = Trader.My.MyProject.Forms.frmItemSearch
+        Assert.Equal({"S", ""}, {s.txtSearch.Text, f.grd.Cell(1, 3).Text})
         s.txtSearch.Text = "SRCH"
         Assert.Equal({"SRCHA", "ZED"}, s.dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ItemCode").Value.ToString).OrderBy(Function(c) c))
         s.dgv.CurrentCell = s.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("ItemCode").Value.ToString = "ZED").Cells("ItemCode")
