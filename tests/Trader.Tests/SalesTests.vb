@@ -166,7 +166,8 @@ Public Class SalesTests
             Dim f As frmSales = OpenBill()
             Dim id As Integer = SeedItem("MBRA", 45, 0, "MBA")
             SeedStock(id, Db.GetID("SELECT [BatchId] FROM [tblBatch] WHERE [BatchCode]='MBA'"), "MBA", 55, 66)
-            AddByCode(f, "MBA", "1")
+            f.grd.Cell(1, 5).SetFocus()
+            f.grd.Cell(1, 5).Text = "MBA"
             Dim p As frmBatchRate = Trader.My.MyProject.Forms.frmBatchRate
             Assert.Equal({"54.00", "66.00"}, p.dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("MRP").Value.ToString))
             p.dgv.CurrentCell = p.dgv.Rows(1).Cells("MRP")
@@ -175,6 +176,7 @@ Public Class SalesTests
             Assert.Equal("55.00", f.lblTotal.Text)
         Finally
             SetSettings("MultiBatchRate", "False")
+            Session.Login("admin", "admin")
         End Try
     End Sub
 
@@ -260,6 +262,7 @@ Public Class SalesTests
             Assert.Equal(80.0, Db.GetAmount("SELECT [Rate] FROM [tblSalesDetails] WHERE [InvID]=" & LastBill()))
         Finally
             SetSettings("Scheme", "False")
+            Session.Login("admin", "admin")
         End Try
     End Sub
 
