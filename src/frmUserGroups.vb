@@ -21,7 +21,7 @@ Public Class frmUserGroups
     Public Const PPrint As Integer = 7
     ' The names the forms pass to CheckPermission besides the voucher types (frmParty passes its
     ' Customer/Supplier mode).
-    Shared ReadOnly FormItems() As String = {"Customer", "Supplier", "Daybook", "Doctor", "GraphicalReport", "OrderReport", "PriceList", "SalesReport", "Scheme", "StockReport", "Agent", "Area", "Category", "CostCenter", "Counter", "Employee", "HSN", "LoyaltyCard", "Manufacturer", "Offer", "SalesMan", "Unit", "VoucherType", "AccountGroup", "Ledger"}
+    Shared ReadOnly FormItems() As String = {"Customer", "Supplier", "Daybook", "Doctor", "GraphicalReport", "OrderReport", "PriceList", "SalesReport", "Scheme", "StockReport", "Agent", "Area", "Category", "CostCenter", "Counter", "Employee", "HSN", "Item", "LoyaltyCard", "Manufacturer", "Offer", "SalesMan", "Unit", "VoucherType", "AccountGroup", "Ledger"}
     ' Column of grd for each permission column of tblUserPermissions.
     Shared ReadOnly PerCols() As String = {"VIEW", "CREATE", "UPDATE", "DELETE", "CANCEL", "PRINT"}
 
