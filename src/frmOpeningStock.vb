@@ -180,14 +180,14 @@ Public Class frmOpeningStock
                             BatchId = NewBatchId
                             BatchType = "MB"
                             NewBatchId = NewBatchId + 1
-                            obj.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[ExpDate],[Active]) VALUES(@BatchId,@BatchType,@BatchCode,@ItemID,@ItemCode,@ItemName,@PRate,@PRate,@SRate,@MRP,@ExpDate,'True')", _
+                            obj.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[ExpDate],[Active],[CRatio],[SURate],[SUMRP]) VALUES(@BatchId,@BatchType,@BatchCode,@ItemID,@ItemCode,@ItemName,@PRate,@PRate,@SRate,@MRP,@ExpDate,'True',1,@SRate,@MRP)", _
                                              New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), _
                                              New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), New SqlParameter("@ItemCode", grd.Cell(i, ICo).Text.Trim), New SqlParameter("@ItemName", grd.Cell(i, INa).Text), _
                                              New SqlParameter("@PRate", Val(grd.Cell(i, PRat).Text)), New SqlParameter("@SRate", Val(grd.Cell(i, SRat).Text)), New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), New SqlParameter("@ExpDate", ExpDate))
                         End If
                     End If
-                    obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue]) " & _
-                                     "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@Qty,0,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue)", _
+                    obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack]) " & _
+                                     "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@Qty,0,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,1)", _
                                      New SqlParameter("@StockHisId", StkHisId), New SqlParameter("@VchTypeID", VchTypeID), New SqlParameter("@VchType", VchType), New SqlParameter("@ParentVoucher", ParentVoucher), _
                                      New SqlParameter("@VchDate", dtpDate.Value.Date), New SqlParameter("@RefId", VchNo), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), _
                                      New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ExpDate", ExpDate), _

@@ -193,8 +193,8 @@ Public Class frmStockTransfer
                     Dim Q As Double = Val(grd.Cell(i, Qty).Text)
                     ' Out of the From cost centre, then the same quantity into the To cost centre.
                     For Each Side As Integer In New Integer() {-1, 1}
-                        obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue]) " & _
-                                         "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@QtyIN,@QtyOut,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue)", _
+                        obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack]) " & _
+                                         "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@QtyIN,@QtyOut,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,1)", _
                                          New SqlParameter("@StockHisId", StkHisId), New SqlParameter("@VchTypeID", VchTypeID), New SqlParameter("@VchType", VchType), New SqlParameter("@ParentVoucher", ParentVoucher), _
                                          New SqlParameter("@VchDate", dtpDate.Value.Date), New SqlParameter("@RefId", VchNo), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), _
                                          New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ExpDate", ExpDate), _

@@ -134,11 +134,11 @@ Public Class YearEndTests
         f.grd.Cell(1, frmOpeningStock.BCo).Text = "OS-B1"
         Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
         f.Close()
-        Dim h As DataRow = db.GetDataTable("SELECT SUM([QtyIN])-SUM([QtyOut]) AS SOH,MIN([VchDate]) AS D,SUM([PValue]) AS V FROM [tblStockHistory] WHERE [ItemID]=601", False).Rows(0)
+        Dim h As DataRow = db.GetDataTable("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS SOH,MIN([VchDate]) AS D,SUM([PValue]) AS V FROM [tblStockHistory] WHERE [ItemID]=601", False).Rows(0)
         Assert.Equal(12.0, CDbl(h("SOH")))
         Assert.Equal(FyStartDate, CDate(h("D")))
         Assert.Equal(240.0, CDbl(h("V")))
-        Assert.Equal(1, db.GetCount("SELECT COUNT(*) FROM [tblBatch] WHERE [BatchCode]='OS-B1' AND [ItemID]=601"))
+        Assert.Equal(1, db.GetCount("SELECT COUNT(*) FROM [tblBatch] WHERE [BatchCode]='OS-B1' AND [ItemID]=601 AND [CRatio]=1"))
     End Sub
 
     <Fact>
@@ -155,7 +155,7 @@ Public Class YearEndTests
         Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
         f.Close()
         Assert.Equal(5.0, db.GetAmount(StockOf & " AND [CostCenterId]=1"))
-        Assert.Equal(2.0, db.GetAmount(StockOf & " AND [CostCenterId]=2"))
+        Assert.Equal(2.0, db.GetAmount("SELECT SUM(([QtyIN]-[QtyOut])*[Pack]) FROM [tblStockHistory] WHERE [CostCenterId]=2"))
         Assert.Equal(7.0, db.GetAmount(StockOf))
     End Sub
 End Class
