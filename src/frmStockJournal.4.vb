@@ -385,11 +385,11 @@ Partial Public Class frmStockJournal
         LedgerLoad(SID, SNa)
         grd.Cell(grd.Rows - 1, 2).Text = ItemID
         ItemLoad1(ItemID, grd.Rows - 1)
-        grd.Cell(grd.Rows - 1, BCT).Text = "MB"
+        grd.Cell(grd.Rows - 2, BCT).Text = "MB"
         iLoad = True
         ' iLoad is True only while the batch code is written and is cleared on the same line.
         grd.Cell(grd.Rows - 2, 5).Text = BatchCode : iLoad = False
-        BatchListLoad1(ItemID, BatchCode, grd.Rows - 1)
+        BatchListLoad1(ItemID, BatchCode, grd.Rows - 2)
         ' The stock is rounded to GQtyRound before writing, for example 12.347 with two places
         ' gives 12.35, and the line is recalculated.
         grd.Cell(grd.Rows - 2, Qty).Text = Math.Round(SOH, GQtyRound).ToString(FixQFormat) : Calculation(grd.Rows - 2)
