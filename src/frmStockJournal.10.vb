@@ -150,6 +150,8 @@ Partial Public Class frmStockJournal
                 .Cell(LoopCnt, NetAmt).Text = Math.Round(Val(dr("NetAmt")), GCurrencyRound).ToString(FixCFormat)
                 .Cell(LoopCnt, TaxInc).Text = dr("blnTaxInc").ToString()
                 .Cell(LoopCnt, Exp).Text = dr("blnExp").ToString()
+                .Cell(LoopCnt, ItTp).Text = dr("ItemType").ToString()
+                .Cell(LoopCnt, Unt).Text = dr("Unit").ToString()
 
                 LoopCnt = LoopCnt + 1
             End With
@@ -157,6 +159,8 @@ Partial Public Class frmStockJournal
         Next
 
         iLoad = False
+        ' The totals bar SaveVoucher reads is summed from the loaded lines.
+        Summation()
 
     End Sub
 
