@@ -124,7 +124,12 @@ Partial Public Class frmStockJournal
         End If
     End Sub
     Private Sub Print(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripButton.Click
-        Print()
+        ' A printer's error is shown here; after a save SaveVoucher lets it pass.
+        Try
+            Print()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     Sub Print()
         If ParentVoucher = "SalesReturn" Or ParentVoucher = "PurchaseReturn" Then

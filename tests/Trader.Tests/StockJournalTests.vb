@@ -87,6 +87,8 @@ Public Class StockJournalTests
         f.btnPrev.PerformClick()
         Assert.Equal("RETURN CUSTOMER", f.txtParty.Text)
         Assert.Equal("SR-OIL", f.grd.Cell(1, 3).Text)
+        ' No printer here: Print shows the printer's error and the program goes on.
+        Assert.Single(MessageBoxes.Answer(Sub() f.PrintToolStripButton.PerformClick()))
         f.Close()
     End Sub
 
