@@ -236,8 +236,8 @@ Partial Public Class frmStockJournal
             AccID = AccID + 1
         End If
         If stxerrtamt > 0 Then
-            If ParentVoucher = "SalesReturn" Then TPLID = 67
-            If ParentVoucher = "PurchaseReturn" Then Party = 70
+            If ParentVoucher = "SalesReturn" Then TPLID = 68
+            If ParentVoucher = "PurchaseReturn" Then Party = 71
             strSql = strSql & "INSERT INTO [tblAccounts] ([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[Particulars],[Particulars1],[AmountD],[SalesManID],[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) " & _
                "VALUES(" & AccID & "," & ID & ",'" & txtInvNo.Text.Replace("'", "''") & "'," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "','" & dtpDate.Value & "'," & TPLID & ",'" & "Dr" & "'," & Party & ",'" & Particulars & "','" & Particulars1 & "'," & stxerrtamt & "," & CType(cboSalesMan.SelectedItem, mdlMain.ValueDescriptionPair).Value & ",'" & txtNarration.Text.Replace("'", "''") & "',1," & CCId & "," & ID & ",'" & Particulars2 & "')" & vbNewLine
             AccID = AccID + 1

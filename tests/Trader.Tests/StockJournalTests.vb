@@ -94,17 +94,20 @@ Public Class StockJournalTests
 
     <Fact>
     Public Sub A_purchase_return_takes_stock_out_and_debits_the_supplier()
-        Dim item As Integer = SeedItem("PR-RICE", 50, 18)
+        Dim item As Integer = SeedItem("PR-RICE", 50, 3)
         Dim supp As Integer = SeedParty("RETURN SUPPLIER", "SUPPLIER")
         Dim f As frmStockJournal = Open("PurchaseReturn")
         f.cboMOP.Text = "Credit"
         PickParty(f, "RETURN SUPPLIER")
         AddLine(f, "PR-RICE", frmStockJournal.QtyOut, "3")
-        Assert.Equal("141.60", f.lblTotal.Text)
+        Assert.Equal("123.60", f.lblTotal.Text)
         Assert.Empty(MessageBoxes.Answer(Sub() Press(f, Keys.F2)))
         Assert.Equal(7.0, Stock(item))
-        Assert.Equal(141.6, Posted("D", supp), 2)
+        Assert.Equal(123.6, Posted("D", supp), 2)
         Assert.Equal(120.0, Posted("C", LI.PurchaseReturn))
+        ' CGST and SGST at 1.5%, no rate of their own, go to the CGST and SGST ledgers.
+        Assert.Equal(1.8, Posted("C", LI.PURCHASECGST), 2)
+        Assert.Equal(1.8, Posted("C", LI.PURCHASESGST), 2)
         f.btnPrev.PerformClick()
         Assert.Equal("RETURN SUPPLIER", f.txtParty.Text)
         Assert.Equal("3.00", f.grd.Cell(1, frmStockJournal.QtyOut).Text)
