@@ -271,39 +271,23 @@ Public Class frmReports
     End Sub
 
     ''' <summary>
-    ''' Shows the pages as they print, landscape A4 at 100 dots an inch, one picture a page, in a
-    ''' window of their own. The pages are drawn here rather than through PrintPreviewDialog, which
-    ''' needs an installed printer.
+    ''' Shows the pages as they print, landscape A4 at 100 dots an inch, in frmReportPreview. The
+    ''' pages are drawn here rather than through PrintPreviewDialog, which needs an installed printer.
     ''' </summary>
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Try
-            Dim frm As New Form
+            Dim frm As New frmReportPreview
             frm.Text = "Print Preview - " & Me.Text
             frm.ClientSize = New Size(1210, Math.Min(870, Screen.PrimaryScreen.WorkingArea.Height - 40))
-            frm.StartPosition = FormStartPosition.CenterScreen
-            frm.KeyPreview = True
-            AddHandler frm.KeyDown, Sub(s As Object, ev As KeyEventArgs) If ev.KeyCode = Keys.Escape Then frm.Close()
-            Dim pnlPage As New Panel
-            pnlPage.Dock = DockStyle.Fill
-            pnlPage.AutoScroll = True
-            pnlPage.BackColor = Color.Gray
-            frm.Controls.Add(pnlPage)
             PrintRow = 1
             Dim More As Boolean = True
-            Dim y As Integer = 10
             Do While More
                 Dim bmp As New Bitmap(1169, 827)
                 Using g As Graphics = Graphics.FromImage(bmp)
                     g.Clear(Color.White)
                     More = DrawPage(g, New Rectangle(50, 50, 1069, 727))
                 End Using
-                Dim pic As New PictureBox
-                pic.Image = bmp
-                pic.SizeMode = PictureBoxSizeMode.AutoSize
-                pic.BorderStyle = BorderStyle.FixedSingle
-                pic.Location = New Point(10, y)
-                pnlPage.Controls.Add(pic)
-                y = y + bmp.Height + 10
+                frm.AddPage(bmp)
             Loop
             frm.ShowDialog()
         Catch ex As Exception

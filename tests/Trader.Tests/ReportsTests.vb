@@ -1,6 +1,7 @@
 ' Issue 8: the report viewer and the report windows, fed with vouchers saved through the
 ' program. Each test works on its own day of the year and its own items, so the reports it
-' reads hold only its vouchers.
+' reads hold only its vouchers; a test that saves bills logs in afresh, so the feature flags
+' are as the settings say.
 <Collection("Server")>
 Public Class ReportsTests
     Private ReadOnly Db As New clsdbConnect("")
@@ -15,32 +16,24 @@ Public Class ReportsTests
     End Sub
 
     ' A new voucher of the type from the Transactions menu, dated Day, one line per batch code typed
-    ' into its grid, saved with F2 as a cash bill; returns its id. The first bill of a type asks
-    ' for the starting number, which is answered with the offered 1.
+    ' into its grid, saved with F2 as a cash bill with printing after the save turned off as a user
+    ' would; returns its id. The first bill of a type asks for the starting number, which is
+    ' answered with the offered 1.
     Private Function SaveBill(ByVal vchType As String, ByVal day As Date, ByVal ParamArray batches() As String) As Integer
         Pump.Until(Function() dtIM IsNot Nothing)
         Session.Main.TransactionsToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Name = vchType).PerformClick()
         Dim f As frmSales = Application.OpenForms.OfType(Of frmSales).Last()
         ' As a user would, wait until the window has loaded its salesman, counter and doctor lists.
         Pump.Until(Function() f.cboSalesMan.SelectedItem IsNot Nothing AndAlso f.cboCounter.SelectedItem IsNot Nothing AndAlso f.cboDoctor.SelectedItem IsNot Nothing)
+        f.chkAutoPrint.Checked = False
+        f.chkPrintPreview.Checked = False
         f.dtpDate.Value = day
         ' A sales order needs its party, which the party search hands over through LedgerLoad.
         If vchType = "SalesOrder" Then f.LedgerLoad(8401, "ORDER CUSTOMER")
         For Each b As String In batches
             f.grd.Cell(f.grd.Rows - 1, 5).Text = b
         Next
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each ib As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                    If ib.GetType() Is GetType(Form) AndAlso ib.Visible Then ib.DialogResult = DialogResult.OK
-                                Next
-                            End Sub
-        tm.Start()
-        Try
-            Assert.Empty(MessageBoxes.Answer(Sub() Press(f, Keys.F2)))
-        Finally
-            tm.Stop()
-        End Try
+        Assert.Empty(MessageBoxes.Answer(Sub() Typing.Press(f, Keys.F2)))
         f.Close()
         Return Db.GetID("SELECT MAX([InvId]) FROM [tblSales]")
     End Function
@@ -69,11 +62,6 @@ Public Class ReportsTests
                         Db.GetMaxID("[StockHisId]", "[tblStockHistory]") & "," & If(parent = "SalesReturn", 10, 11) & ",'" & parent & "','" & parent & "','" & day & "'," & id & "," & itemId & "," & qin & "," & qout & ",0,0,1,1)")
     End Sub
 
-    ' A key pressed on a window: its KeyDown handlers run as when the user presses it.
-    Private Sub Press(ByVal f As Form, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(f, {New KeyEventArgs(key)})
-    End Sub
-
     ' The report window that Show opens (no message may come up on the way).
     Private Function Report(ByVal show As Action) As frmReports
         Dim before As List(Of frmReports) = Application.OpenForms.OfType(Of frmReports).ToList()
@@ -87,7 +75,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Sales_report_lists_the_day_s_bills_with_their_total_and_a_double_click_opens_the_bill()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8101, "SR-A", 50)
         SeedItem(8102, "SR-B", 30)
         Dim day As Date = #5/4/2026#
@@ -150,7 +138,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Stock_report_shows_opening_sales_and_balance_per_category_and_per_item_of_a_category()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         Db.ExecuteQuery("INSERT INTO [tblCategories]([CategoryID],[Category],[Active],[ParentID]) VALUES(8201,'ST CATEGORY','True',0)")
         SeedItem(8201, "ST-A", 20, 8201, "ST CATEGORY")
         SeedItem(8202, "ST-B", 40, 8201, "ST CATEGORY")
@@ -173,38 +161,40 @@ Public Class ReportsTests
         f.Close()
     End Sub
     <Fact>
-    Public Sub Stock_value_report_values_the_item_left_after_a_bill_and_the_expiry_report_keeps_the_batches_expiring_in_the_period()
-        Session.EnsureAdmin()
-        SeedItem(8301, "SV-A", 25)
-        SaveBill("Sales", #5/7/2026#, "SV-A1", "SV-A1", "SV-A1")
+    Public Sub Stock_value_report_values_what_a_category_has_left_after_a_bill_and_the_expiry_report_keeps_the_batches_expiring_in_the_period()
+        Session.Login("admin", "admin")
+        Db.ExecuteQuery("INSERT INTO [tblCategories]([CategoryID],[Category],[Active],[ParentID]) VALUES(8301,'SV CATEGORY','True',0)")
+        SeedItem(8301, "SV-A", 25, 8301, "SV CATEGORY")
+        SeedItem(8302, "SV-B", 40, 8301, "SV CATEGORY")
+        SaveBill("Sales", #5/7/2026#, "SV-A1", "SV-A1", "SV-A1", "SV-B1")
         Session.Main.StockReportsToolStripMenuItem.PerformClick()
         Dim f As frmStockReports = Trader.My.MyProject.Forms.frmStockReports
-        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.clbCostCenter.Items.Count > 0)
-        Press(f, Keys.F6) ' reloads the item list, which was read before the item was made
-        f.trvMain.SelectedNode = f.trvMain.Nodes("StockValue").Nodes("StockValueItem")
-        f.cboItem.SelectedIndex = f.cboItem.FindStringExact("SV-A")
+        Pump.Until(Function() Not f.bw.IsBusy AndAlso f.cboCategory.Items.Count > 1)
+        f.trvMain.SelectedNode = f.trvMain.Nodes("StockValue").Nodes("StockValueCategory")
+        f.cboCategory.SelectedIndex = f.cboCategory.FindStringExact("SV CATEGORY")
         f.cboStockValue.SelectedIndex = f.cboStockValue.FindStringExact("S.Rate")
         Dim r As frmReports = Report(Sub() f.btnShow.PerformClick())
-        Assert.Equal(3, r.grd.Rows)
-        Assert.Equal({"7.00", "175.00"}, {r.grd.Cell(2, Col(r, "Qty")).Text, r.grd.Cell(2, Col(r, "Value")).Text})
+        Assert.Equal(4, r.grd.Rows)
+        Assert.Equal({"Item SV-A", "7.00", "175.00"}, {r.grd.Cell(1, 1).Text, r.grd.Cell(1, Col(r, "Qty")).Text, r.grd.Cell(1, Col(r, "Value")).Text})
+        Assert.Equal({"Total", "16.00", "535.00"}, {r.grd.Cell(3, 1).Text, r.grd.Cell(3, Col(r, "Qty")).Text, r.grd.Cell(3, Col(r, "Value")).Text})
 
         ' Batch expiry: of two batches of an expiry item, only the one expiring by To is listed.
         Db.ExecuteQuery("UPDATE [tblItemMaster] SET [Expiry]='True' WHERE [ItemID]=8301")
         Db.ExecuteQuery("UPDATE [tblStockHistory] SET [ExpDate]='30-Jun-2026' WHERE [ItemID]=8301")
         Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[FreeQtyIN],[FreeQtyOut],[PRate],[SRate],[CostCenterId],[Pack]) VALUES(" & Db.GetMaxID("[StockHisId]", "[tblStockHistory]") & ",1,'OpeningStock','OpeningStock','01-Apr-2026',0,8301,'MNF','SV-A2','31-Jan-2027',4,0,0,0,15,25,1,1)")
         f.trvMain.SelectedNode = f.trvMain.Nodes("StockValue").Nodes("StockValueExpiry")
-        f.cboItem.SelectedIndex = f.cboItem.FindStringExact("SV-A")
+        f.cboItem.Text = "<ALL>"
+        f.cboUnit.SelectedIndex = f.cboUnit.FindStringExact("Main Unit")
         f.dtpTo.Value = #7/31/2026#
         r = Report(Sub() f.btnShow.PerformClick())
-        Assert.Equal(3, r.grd.Rows)
-        Assert.Equal("SV-A1", r.grd.Cell(1, Col(r, "Batch Code")).Text)
-        Assert.Equal("7.00", r.grd.Cell(2, Col(r, "Qty")).Text)
+        Dim rows As List(Of Integer) = Enumerable.Range(1, r.grd.Rows - 1).Where(Function(i) r.grd.Cell(i, 1).Text = "SV-A").ToList()
+        Assert.Equal({"SV-A1", "7.00"}, {r.grd.Cell(rows.Single(), Col(r, "Batch Code")).Text, r.grd.Cell(rows.Single(), Col(r, "Qty")).Text})
         f.Close()
     End Sub
 
     <Fact>
     Public Sub Order_report_lists_the_open_sales_orders_with_their_total()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8401, "OR-A", 70)
         Db.ExecuteQuery("INSERT INTO [tblLedger]([LedgerID],[LedgerName],[AliasName],[AccountGroup],[Type],[OpBalance],[State],[CreditLimit],[CreditDays],[DiscountPer],[AccountGroupID],[PriceList],[RewardPoints],[Active]) VALUES(8401,'ORDER CUSTOMER','ORDER CUSTOMER','CUSTOMER','Dr',0,'" & GCompanyState & "',0,0,0,10,'<NONE>','False','True')")
         SaveBill("SalesOrder", #5/8/2026#, "OR-A1", "OR-A1")
@@ -272,7 +262,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Voucher_report_lists_the_bills_of_the_chosen_type_and_period()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8701, "VR-A", 45)
         SaveBill("Sales", #5/11/2026#, "VR-A1")
         SaveBill("Sales", #5/11/2026#, "VR-A1", "VR-A1")
@@ -290,7 +280,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Analysis_window_lists_the_bills_of_the_period_with_their_total()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8801, "AW-A", 35)
         SaveBill("Sales", #5/12/2026#, "AW-A1", "AW-A1")
         SaveBill("Sales", #5/12/2026#, "AW-A1")
@@ -308,7 +298,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Stock_history_shows_the_item_s_movements_with_the_running_balance()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8901, "SH-A", 15)
         SaveBill("Sales", #5/13/2026#, "SH-A1", "SH-A1")
         SeedPurchase(8901, "14-May-2026", 8901, 5, 10)
@@ -326,7 +316,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Stock_movement_shows_opening_in_out_and_closing_of_the_items_moved_in_the_period()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8911, "SM-A", 15)
         SeedItem(8912, "SM-B", 15)
         SaveBill("Sales", #5/15/2026#, "SM-A1", "SM-A1", "SM-B1")
@@ -344,7 +334,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Log_window_lists_the_bills_saved_today()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8921, "LW-A", 15)
         Dim id As Integer = SaveBill("Sales", #5/16/2026#, "LW-A1")
         Dim no As String = Db.GetValue("SELECT [InvNo] FROM [tblSales] WHERE [InvId]=" & id)
@@ -364,7 +354,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub GST_reports_split_the_sales_and_purchase_tax_by_rate()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8931, "GS-A", 100, taxPer:=12)
         SeedItem(8932, "GS-B", 50, taxPer:=5)
         SaveBill("Sales", #5/17/2026#, "GS-A1", "GS-A1", "GS-B1")
@@ -421,7 +411,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Graphical_report_totals_the_sales_of_each_month()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8941, "GR-A", 55)
         SaveBill("Sales", #7/3/2026#, "GR-A1")
         SaveBill("Sales", #7/20/2026#, "GR-A1", "GR-A1")
@@ -438,7 +428,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub Migration_report_counts_the_rows_of_each_table()
-        Session.EnsureAdmin()
+        Session.Login("admin", "admin")
         SeedItem(8951, "MR-A", 10)
         SaveBill("Sales", #5/19/2026#, "MR-A1")
         Session.Main.MigrationReportToolStripMenuItem.PerformClick()
@@ -502,12 +492,10 @@ Public Class ReportsTests
         Dim pages As Integer = 0
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
-                                For Each p As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                    If p.Text.StartsWith("Print Preview") AndAlso p.Visible Then
-                                        tm.Stop()
-                                        pages = p.Controls(0).Controls.OfType(Of PictureBox).Count()
-                                        p.Close()
-                                    End If
+                                For Each p As frmReportPreview In Application.OpenForms.OfType(Of frmReportPreview).ToList()
+                                    tm.Stop()
+                                    pages = p.pnlPage.Controls.OfType(Of PictureBox).Count()
+                                    p.Close()
                                 Next
                             End Sub
         tm.Start()
