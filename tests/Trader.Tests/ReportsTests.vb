@@ -38,8 +38,8 @@ Public Class ReportsTests
         Return Db.GetID("SELECT MAX([InvId]) FROM [tblSales]")
     End Function
 
-    ' A purchase bill (id Id) as frmPurchase saves it: header, one line of Qty at Rate plus TaxPer %
-    ' GST split into CGST and SGST, its stock row.
+    ' A purchase bill (id Id) in the columns the reports read, as frmPurchase writes them: header,
+    ' one line of Qty at Rate plus TaxPer % GST split into CGST and SGST, its stock row.
     Private Sub SeedPurchase(ByVal id As Integer, ByVal day As String, ByVal itemId As Integer, ByVal qty As Double, ByVal rate As Double, Optional ByVal taxPer As Double = 0)
         Dim taxable As Double = qty * rate, tax As Double = taxable * taxPer / 100
         Db.ExecuteQuery("INSERT INTO [tblPurchase]([VchID],[VchNo],[AN],[RefNo],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[StockDate],[LedgerID],[Party],[Qty],[Free],[GrossAmt],[OtherExpense],[Amount],[MOP],[CGSTAmt],[SGSTAmt],[IGSTAmt],[CessAmt],[TaxAmt],[TaxType],[CostCenterId],[CostCenter],[Discount],[Taxable],[NonTaxable],[iDiscount],[NetAmt],[RoundOff],[BillAmt],[Cancelled],[UserId]) VALUES(" & _
@@ -50,8 +50,9 @@ Public Class ReportsTests
                         Db.GetMaxID("[StockHisId]", "[tblStockHistory]") & ",7,'Purchase','Purchase','" & day & "'," & id & "," & itemId & ",'MNF','',"  & qty & ",0,0,0," & rate & ",1,1)")
     End Sub
 
-    ' A sales return (ParentVoucher SalesReturn, stock in) or purchase return (stock out) as
-    ' frmStockJournal saves it: header, one line of Qty at Rate, its stock row.
+    ' A sales return (ParentVoucher SalesReturn, stock in) or purchase return (stock out) in the
+    ' columns the reports read, as frmStockJournal writes them: header, one line of Qty at Rate,
+    ' its stock row.
     Private Sub SeedReturn(ByVal id As Integer, ByVal parent As String, ByVal day As String, ByVal itemId As Integer, ByVal qty As Double, ByVal rate As Double)
         Dim qin As Double = If(parent = "SalesReturn", qty, 0), qout As Double = qty - qin, amt As Double = qty * rate
         Db.ExecuteQuery("INSERT INTO [tblStockJournal]([VchID],[VchNo],[AN],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[StockDate],[LedgerID],[Party],[QtyIN],[QtyOut],[FreeIN],[FreeOut],[GrossAmt],[OtherExpense],[Amount],[MOP],[TaxAmt],[CostCenterId],[Taxable],[NonTaxable],[NetAmt],[RoundOff],[BillAmt],[Cancelled],[UserId]) VALUES(" & _
