@@ -38,14 +38,12 @@ Public Class SalesDeskTests
         GetType(Control).GetMethod(If(up, "OnKeyUp", "OnKeyDown"), BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w, {New KeyEventArgs(k)})
     End Sub
 
-    ' Runs job; while it waits in a window of type T, act fills that window in and closes it. The
-    ' first bill of a voucher type asks its starting number in an input box: the "1" offered is taken.
+    ' Runs job; while it waits in a window of type T, act fills that window in and closes it.
     Private Function Answer(Of T As Form)(ByVal job As Action, ByVal act As Action(Of T)) As List(Of String)
         Dim done As Boolean = False
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each w As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                    If w.Visible AndAlso w.GetType() Is GetType(Form) AndAlso w.Modal Then w.DialogResult = DialogResult.OK
                                     If w.Visible AndAlso TypeOf w Is T AndAlso act IsNot Nothing AndAlso Not done Then
                                         done = True
                                         act(CType(w, T))
