@@ -14,6 +14,8 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
 fi
 # The program's C:\ paths land in its working folder, the stand-in's TRADER_DRIVE_C (README, Paths).
 mkdir -p "$HOME/.trader/C/C:/TSDATA/Temp"
+# Mono's file dialogs open in the Desktop folder and refuse to open where it is missing.
+mkdir -p "$HOME/Desktop"
 export MONO_IOMAP=all
 cd "$HOME/.trader/C"
 exec mono "$OLDPWD/src/bin/Debug/net48/Trader.exe"

@@ -25,6 +25,13 @@ Public Class ServerFixture
         Dim driveC As String = Path.Combine(DataFolder, "C")
         Directory.CreateDirectory(driveC & "/C:/TSDATA/Temp")
         Environment.CurrentDirectory = driveC
+        ' Mono's file dialogs open in the Desktop folder and refuse to open where it is missing, and
+        ' they fail on their settings and recent-files lists when an earlier run left them half
+        ' rewritten.
+        Dim home As String = Environment.GetEnvironmentVariable("HOME")
+        Directory.CreateDirectory(Path.Combine(home, "Desktop"))
+        File.Delete(Path.Combine(home, ".mono", "mwf_config"))
+        File.Delete(Path.Combine(home, ".recently-used"))
         psi.EnvironmentVariables("TRADER_DRIVE_C") = driveC
         Server = Process.Start(psi)
         Dim line As String
