@@ -12,6 +12,9 @@ Public Class ServerFixture
     Private ReadOnly Server As Process
 
     Public Sub New()
+        ' Mono keeps the machine registry (the program's window settings under HKLM) in one
+        ' machine-wide folder; this run keeps its own, empty at the start, in its data folder.
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(DataFolder, "registry"))
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
