@@ -9,15 +9,21 @@ Public Class StockJournalTests
     ' An item whose one batch code is its item code, with 10 in stock at MAIN.
     Private Function SeedItem(ByVal code As String, ByVal rate As Double, ByVal gst As Double, Optional ByVal expiry As String = "NULL") As Integer
         Session.EnsureAdmin()
-        Dim id As Integer = Db.GetMaxID("[ItemID]", "[tblItemMaster]"), bid As Integer = Db.GetMaxID("[BatchId]", "[tblBatch]")
+        Dim id As Integer = Db.GetMaxID("[ItemID]", "[tblItemMaster]")
         Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[MRP],[SRate],[PRate],[CRate],[IGST],[CGST],[SGST],[Cess],[SIncl],[PIncl],[ItemType],[Unit],[SaleUnit],[CRatio],[Expiry],[MnfID],[Active]) VALUES(" &
                         id & ",'" & code & "','" & code & " NAME'," & rate & "," & rate & "," & rate * 0.8 & "," & rate * 0.8 & "," & gst & "," & gst / 2 & "," & gst / 2 & ",0,'False','False','STOCK ITEM','NOS','NOS',1,'" & (expiry <> "NULL").ToString & "',1,'True')")
-        Db.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[CRatio],[ExpDate],[LID],[VchNo],[VchDate],[Active]) VALUES(" &
-                        bid & ",'MNF','" & code & "'," & id & ",'" & code & "','" & code & " NAME'," & rate * 0.8 & "," & rate * 0.8 & "," & rate & "," & rate & ",1," & expiry & ",101,'1','2026-04-01','True')")
-        Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[FreeQtyIN],[FreeQtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[Pack]) VALUES(" &
-                        Db.GetMaxID("[StockHisId]", "[tblStockHistory]") & ",'OpeningStock','OpeningStock','2026-04-01',0," & id & "," & bid & ",'MNF','" & code & "'," & expiry & ",10,0,0,0," & rate * 0.8 & "," & rate & "," & rate * 0.8 & "," & rate & ",1,1)")
+        SeedBatch(id, code, code, rate, expiry, 101, "1", 10)
         Return id
     End Function
+
+    ' A batch of the item bought from the supplier in the voucher, with its stock at MAIN.
+    Private Sub SeedBatch(ByVal id As Integer, ByVal code As String, ByVal batch As String, ByVal rate As Double, ByVal expiry As String, ByVal supplier As Integer, ByVal vchNo As String, ByVal qty As Double)
+        Dim bid As Integer = Db.GetMaxID("[BatchId]", "[tblBatch]")
+        Db.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[CRatio],[ExpDate],[LID],[VchNo],[VchDate],[Active]) VALUES(" &
+                        bid & ",'MNF','" & batch & "'," & id & ",'" & code & "','" & code & " NAME'," & rate * 0.8 & "," & rate * 0.8 & "," & rate & "," & rate & ",1," & expiry & "," & supplier & ",'" & vchNo & "','2026-04-01','True')")
+        Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[FreeQtyIN],[FreeQtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[Pack]) VALUES(" &
+                        Db.GetMaxID("[StockHisId]", "[tblStockHistory]") & ",'OpeningStock','OpeningStock','2026-04-01',0," & id & "," & bid & ",'MNF','" & batch & "'," & expiry & "," & qty & ",0,0,0," & rate * 0.8 & "," & rate & "," & rate * 0.8 & "," & rate & ",1,1)")
+    End Sub
 
     Private Function SeedParty(ByVal name As String, ByVal group As String) As Integer
         Dim lid As Integer = Db.GetMaxID("[LedgerID]", "[tblLedger]")
@@ -130,6 +136,7 @@ Public Class StockJournalTests
     <Fact>
     Public Sub The_expiry_list_sends_expired_batches_into_a_purchase_return()
         Dim item As Integer = SeedItem("EX-SYRUP", 60, 0, "'2026-11-30'")
+        SeedBatch(item, "EX-SYRUP", "EX-SYRUP2", 60, "'2026-11-30'", SeedParty("EXPIRY SUPPLIER", "SUPPLIER"), "PINV1", 4)
         Pump.Until(Function() lstSUPP.Count > 0)
         Session.Main.ExpiryListToolStripMenuItem.PerformClick()
         Dim x As frmExpiryList = Trader.My.MyProject.Forms.frmExpiryList
@@ -137,15 +144,19 @@ Public Class StockJournalTests
         x.dtpFrom.Value = #11/1/2026#
         x.btnShow.PerformClick()
         Assert.Equal("EX-SYRUP NAME", x.grd.Cell(1, 2).Text)
+        ' Each batch once, with its own stock, supplier and voucher.
+        Assert.Equal({"EX-SYRUP|10|<GENERAL SUPPLIER>|1", "EX-SYRUP2|4|EXPIRY SUPPLIER|PINV1"}, Enumerable.Range(1, x.grd.Rows - 2).Select(Function(r) String.Join("|", x.grd.Cell(r, 3).Text, x.grd.Cell(r, 5).Text, x.grd.Cell(r, 7).Text, x.grd.Cell(r, 8).Text)).OrderBy(Function(l) l))
+        ' Picked as from its list, not typed: Mono's autocomplete appends to a focused box's text.
+        x.btnReturn.Select()
         x.cboSupplier.SelectedIndex = x.cboSupplier.FindStringExact("<GENERAL SUPPLIER>")
         x.btnReturn.PerformClick()
         Dim f As frmStockJournal = Session.Main.MdiChildren.OfType(Of frmStockJournal).Last()
         Pump.Until(Function() f.cboSalesMan.Items.Count > 0)
-        Assert.Equal("10.00", f.grd.Cell(1, frmStockJournal.QtyOut).Text)
+        Assert.Equal("14.00", f.lblQtyOut.Text)
         f.cboMOP.Text = "Credit"
         Assert.Empty(MessageBoxes.Answer(Sub() f.SaveToolStripButton.PerformClick()))
         Assert.Equal(0.0, Stock(item))
-        Assert.Equal(480.0, Posted("D", 101))
+        Assert.Equal(672.0, Posted("D", 101))
         f.btnPrev.PerformClick()
         Assert.Equal("EX-SYRUP", f.grd.Cell(1, 3).Text)
         f.Close()
