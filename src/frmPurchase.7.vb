@@ -95,10 +95,13 @@ Partial Public Class frmPurchase
             If My.Computer.Screen.Bounds.Width > 1024 And GHideSideMenu = False Then
                 ExpandLeft = 120
             End If
-            If My.Computer.Screen.Bounds.Height > 768 Then
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Pak - ExpandLeft, My.Computer.Screen.Bounds.Height - 120)
-            Else
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Pak - ExpandLeft, My.Computer.Screen.Bounds.Height - 120)
+            ' A maximised window keeps its size: under Mono setting it raises Resize again.
+            If WindowState = FormWindowState.Normal Then
+                If My.Computer.Screen.Bounds.Height > 768 Then
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Pak - ExpandLeft, My.Computer.Screen.Bounds.Height - 120)
+                Else
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Pak - ExpandLeft, My.Computer.Screen.Bounds.Height - 120)
+                End If
             End If
             grd.Size = New System.Drawing.Size(Me.Width - GroAmt, grd.Size.Height)
             tabFooter.Size = New System.Drawing.Size(Me.Width - SUR, tabFooter.Height)

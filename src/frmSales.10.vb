@@ -328,10 +328,13 @@ Partial Public Class frmSales
             ' 120 pixels are reserved for the side menu on screens wider than 1024 when it is
             ' shown.
             If My.Computer.Screen.Bounds.Width > 1024 And Not GHideSideMenu Then sbar = 120
-            If My.Computer.Screen.Bounds.Height > 768 Then
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Unt - sbar, My.Computer.Screen.Bounds.Height - 120)
-            Else
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Unt - sbar, My.Computer.Screen.Bounds.Height - 120)
+            ' A maximised window keeps its size: under Mono setting it raises Resize again.
+            If WindowState = FormWindowState.Normal Then
+                If My.Computer.Screen.Bounds.Height > 768 Then
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Unt - sbar, My.Computer.Screen.Bounds.Height - 120)
+                Else
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - Unt - sbar, My.Computer.Screen.Bounds.Height - 120)
+                End If
             End If
 
             Me.grd.Size = New System.Drawing.Size(Me.Width - CPer, Me.grd.Size.Height)

@@ -114,10 +114,13 @@ Partial Public Class frmStockJournal
             Dim MenSid As Integer = 0
             ' 120 px is kept for the side menu on screens wider than 1024 unless it is hidden.
             If My.Computer.Screen.Bounds.Width > 1024 And Not GHideSideMenu Then MenSid = 120
-            If My.Computer.Screen.Bounds.Height > 768 Then
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - FreOut - MenSid, My.Computer.Screen.Bounds.Height - 120)
-            Else
-                Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - FreOut - MenSid, My.Computer.Screen.Bounds.Height - 120)
+            ' A maximised window keeps its size: under Mono setting it raises Resize again.
+            If WindowState = FormWindowState.Normal Then
+                If My.Computer.Screen.Bounds.Height > 768 Then
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - FreOut - MenSid, My.Computer.Screen.Bounds.Height - 120)
+                Else
+                    Me.Size = New System.Drawing.Size(My.Computer.Screen.Bounds.Width - FreOut - MenSid, My.Computer.Screen.Bounds.Height - 120)
+                End If
             End If
             Me.grd.Size = New System.Drawing.Size(Me.Width - DisAmt, Me.grd.Size.Height)
             txtParty.Width = Me.Width - txtParty.Location.X - SRat

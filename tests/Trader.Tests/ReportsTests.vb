@@ -94,7 +94,9 @@ Public Class ReportsTests
         Assert.Equal("Total", r.grd.Cell(3, Col(r, "Customer")).Text)
         Assert.Equal("130.00", r.grd.Cell(3, Col(r, "Bill Amount")).Text)
 
-        ' A double-click on the first bill opens it in the Sales window in edit mode.
+        ' A double-click on the first bill of the maximised viewer opens it, maximised too, in the
+        ' Sales window in edit mode.
+        r.WindowState = FormWindowState.Maximized
         Dim g As FlexCell.Grid = r.grd
         Dim rc As Drawing.Rectangle = g.GetType().GetMethod("CellRect", Hidden).Invoke(g, {1, 4})
         Dim click As New MouseEventArgs(MouseButtons.Left, 2, rc.X + 5, rc.Y + 5, 0)
@@ -103,6 +105,7 @@ Public Class ReportsTests
         g.GetType().GetMethod("OnMouseDoubleClick", Hidden).Invoke(g, {click})
         Dim bill As frmSales = Application.OpenForms.OfType(Of frmSales).Single(Function(b) Not bills.Contains(b))
         Assert.True(bill.EditMode)
+        Assert.Equal(FormWindowState.Maximized, bill.WindowState)
         Assert.Equal(Db.GetValue("SELECT [InvNo] FROM [tblSales] WHERE [InvId]=" & first), bill.txtInvNo.Text)
         Assert.Equal(4, bill.grd.Rows)
         bill.Close()
