@@ -131,7 +131,7 @@ Public Class frmAccounts
             Next
             If e.Row = grd.Rows - 1 And grd.Cell(e.Row, LName).Text <> "" Then grd.Rows += 1
         End If
-        If e.Col = Amt Then Summation()
+        If e.Col = Amt Or e.Col = LName Then Summation()
     End Sub
 
     Private Sub grd_KeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyDown
@@ -161,6 +161,7 @@ Public Class frmAccounts
                 Exit Sub
             End If
         Next
+        Summation()
 
         Try
             Dim AccLID As Integer = CInt(CType(cboCashBank.SelectedItem, ValueDescriptionPair).Value)

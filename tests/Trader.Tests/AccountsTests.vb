@@ -69,11 +69,17 @@ Public Class AccountsTests
         Dim f As frmAccounts = Opened(Of frmAccounts)(Sub() Session.Main.btnReceipt.PerformClick())
         Assert.Equal("CASH", f.cboCashBank.Text)
         Assert.Equal({"Please Enter Ledgers to Save"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
-        Line(f.grd, 1, "<GENERAL CUSTOMER>", "500")
+        ' Each line's amount typed before its ledger: the total follows the lines.
+        For Each amt As String In {"100", "50"}
+            f.grd.Cell(f.grd.Rows - 1, frmAccounts.Amt).Text = amt
+            f.grd.Cell(f.grd.Rows - 1, 2).Text = "<GENERAL CUSTOMER>"
+        Next
+        Assert.Equal("150.00", f.lblTotal.Text)
         Dim no As String = f.txtVchNo.Text
         Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
-        Assert.Equal({"3 500", "100 -500"}, Posted("Receipt", no))
-        Assert.Equal(500.0, Db.GetAmount("SELECT [Amount] FROM [tblAccountsVoucher] WHERE [VchType]='Receipt' AND [VchNo]=" & no))
+        Assert.Equal({"3 100", "100 -100", "3 50", "100 -50"}, Posted("Receipt", no))
+        Assert.Equal(150.0, Db.GetAmount("SELECT [Amount] FROM [tblAccountsVoucher] WHERE [VchType]='Receipt' AND [VchNo]=" & no))
+        Assert.True(Db.isExist("SELECT [Description] FROM [tblLog] WHERE [Description] LIKE 'Receipt VchNo : " & no & ",%Amount : 150.00'"))
         Assert.Equal(CStr(Val(no) + 1), f.txtVchNo.Text)
         f.Close()
     End Sub
