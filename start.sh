@@ -17,5 +17,7 @@ mkdir -p "$HOME/.trader/C/C:/TSDATA/Temp"
 # Mono's file dialogs open in the Desktop folder and refuse to open where it is missing.
 mkdir -p "$HOME/Desktop"
 export MONO_IOMAP=all
+# The designers' font, Microsoft Sans Serif, is drawn with Liberation Sans of the same widths.
+export FONTCONFIG_FILE="$PWD/fonts.conf"
 cd "$HOME/.trader/C"
 exec mono "$OLDPWD/src/bin/Debug/net48/Trader.exe"
