@@ -33,6 +33,13 @@ Public Class frmBarcodePrint
         End Try
     End Sub
 
+    ' Under Mono a code typed into the new row reaches its cell only after CellValueChanged has
+    ' fired: a row left with a code and no item yet is looked up then.
+    Private Sub dgvLabels_RowLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvLabels.RowLeave
+        Dim r As DataGridViewRow = dgvLabels.Rows(e.RowIndex)
+        If (r.Cells("ItemName").Value & "") = "" AndAlso (r.Cells("BatchCode").Value & "") <> "" Then dgvLabels_CellValueChanged(sender, New DataGridViewCellEventArgs(r.Cells("BatchCode").ColumnIndex, e.RowIndex))
+    End Sub
+
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Try
             dgvLabels.EndEdit()

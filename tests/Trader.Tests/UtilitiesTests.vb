@@ -16,9 +16,14 @@ Public Class UtilitiesTests
                         Db.GetMaxID("[BatchId]", "[tblBatch]") & ",'MNF','" & code & "'," & id & ",'" & code & "','" & name & "'," & mrp * 0.8 & "," & mrp * 0.8 & "," & mrp & "," & mrp & ",1,'True')")
     End Sub
 
-    ' A code typed into the Batch Code cell of a new row of a label grid.
+    ' A code typed into the Batch Code cell of the grid's new row as the keyboard does: the cell's
+    ' editor takes the text and marks the cell changed, then Return ends the edit and leaves the row.
     Private Sub TypeCode(ByVal dgv As DataGridView, ByVal code As String)
-        dgv.Rows(dgv.Rows.Add()).Cells("BatchCode").Value = code
+        dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells("BatchCode")
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = code
+        dgv.NotifyCurrentCellDirty(True)
+        dgv.EndEdit()
     End Sub
 
     ' Runs job; each window it waits in is handed to act, except an input box (its offer is taken)
@@ -114,6 +119,7 @@ Public Class UtilitiesTests
         TypeCode(f.dgvLabels, "LB1001")
         TypeCode(f.dgvLabels, "LB1002")
         Assert.Equal("HONEY", f.dgvLabels.Rows(1).Cells("ItemName").Value)
+        Assert.Equal({"Invalid Batch Code"}, MessageBoxes.Answer(Sub() TypeCode(f.dgvLabels, "LB9999")))
         Dim p = Preview(Sub() f.btnPreview.PerformClick())
         Assert.Contains("|GREEN TEA|LB1001|MRP : 120.00|HONEY|LB1002|MRP : 250.00|", p.Item2)
         Assert.Equal({"LB1001", "LB1002"}, p.Item1)
