@@ -99,9 +99,9 @@ Public Class frmCompany
                 Exit Sub
             End Try
             UpdateDB(False, DestDB)
-            ' The template's one company row becomes the new company's.
+            ' The new company's one row (the template holds none).
             Dim obj As New clsdbConnect(DestDB)
-            obj.ExecuteQuery("UPDATE [tblCompanyMaster] SET [CompanyCode]=@Code,[CompanyName]=@Name,[State]=@State,[FyStartDate]=@FyStartDate,[FyEndDate]=@FyEndDate", _
+            obj.ExecuteQuery("INSERT INTO [tblCompanyMaster]([CompanyCode],[CompanyName],[Address],[State],[GSTIN],[FyStartDate],[FyEndDate],[EOFCompany],[EOFCompanyCode]) VALUES(@Code,@Name,'',@State,'',@FyStartDate,@FyEndDate,'False','')", _
                              New SqlParameter("@Code", Code), New SqlParameter("@Name", CName), New SqlParameter("@State", cboState.Text), _
                              New SqlParameter("@FyStartDate", dtpFyStartDate.Value.Date), New SqlParameter("@FyEndDate", dtpFyEndDate.Value.Date))
             oconnect.ExecuteQuery("INSERT INTO [tblCompany]([CompanyCode],[CompanyName],[Lock],[Active],[ClientID]) VALUES(@Code,@Name,'False','True',@ClientID)", _

@@ -797,9 +797,6 @@ GO
 INSERT INTO [tblVersion] ([Build]) VALUES
 (0)
 GO
-INSERT INTO [tblCompanyMaster] ([CompanyCode],[CompanyName],[Address],[State],[GSTIN],[FyStartDate],[FyEndDate],[EOFCompany],[EOFCompanyCode]) VALUES
-('DEMO','DEMO COMPANY','','Kerala - 32','','2026-04-01','2027-03-31',0,'')
-GO
 INSERT INTO [tblUserGroup] ([UserGroupId],[UserGroup]) VALUES
 (1,'ADMIN')
 GO

@@ -40,22 +40,25 @@ Public Module Program
         Return Path.Combine(Directory.GetCurrentDirectory(), "src", "Database")
     End Function
 
-    ' A new data folder: TPPSETUP from TPPSETUP.sql, TPPDEMO and TPPTEMP from Company.sql.
+    ' A new data folder: TPPSETUP from TPPSETUP.sql, TPPDEMO from Company.sql and Demo.sql (its
+    ' company row), the template TPPTEMP from Company.sql.
     Private Sub Setup(scripts As String)
-        For Each pair In {({"TPPSETUP", "TPPSETUP.sql"}), ({"TPPDEMO", "Company.sql"}), ({"TPPTEMP", "Company.sql"})}
+        For Each pair In {({"TPPSETUP", "TPPSETUP.sql"}), ({"TPPDEMO", "Company.sql", "Demo.sql"}), ({"TPPTEMP", "Company.sql"})}
             Dim file = Path.Combine(DataDir, pair(0) & ".db")
             If IO.File.Exists(file) Then IO.File.Delete(file)
             IO.File.WriteAllBytes(file, Array.Empty(Of Byte)())
             Dbs(pair(0)) = New DbEntry With {.Name = pair(0), .Path = file}
-            Dim script = Path.Combine(scripts, pair(1))
-            If Not IO.File.Exists(script) Then
-                Console.Error.WriteLine("warning: " & script & " not found; " & pair(0) & " is empty")
-                Continue For
-            End If
-            Using e As New Engine(pair(0))
-                Dim n = e.RunScript(IO.File.ReadAllText(script), pair(1) & " → " & pair(0))
-                If n > 0 Then Console.Error.WriteLine("warning: " & n & " statement(s) of " & pair(1) & " failed")
-            End Using
+            For Each name In pair.Skip(1)
+                Dim script = Path.Combine(scripts, name)
+                If Not IO.File.Exists(script) Then
+                    Console.Error.WriteLine("warning: " & script & " not found; " & pair(0) & " is empty")
+                    Continue For
+                End If
+                Using e As New Engine(pair(0))
+                    Dim n = e.RunScript(IO.File.ReadAllText(script), name & " → " & pair(0))
+                    If n > 0 Then Console.Error.WriteLine("warning: " & n & " statement(s) of " & name & " failed")
+                End Using
+            Next
         Next
         Save()
     End Sub

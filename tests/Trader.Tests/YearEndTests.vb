@@ -56,7 +56,9 @@ Public Class YearEndTests
         Assert.Equal(240.0, Balance(db, 3))
         Assert.Equal(-500.0, Balance(db, 101))
         Assert.Equal("Year End Item", db.GetValue("SELECT [ItemName] FROM [tblItemMaster] WHERE [ItemID]=501"))
-        Assert.Equal("YE", db.GetValue("SELECT [EOFCompanyCode] FROM [tblCompanyMaster]"))
+        ' One company row: the created company's name under the new code, the old code as EOFCompanyCode.
+        Assert.Equal({"YE STORES|YE_NEXT|YE"}, db.GetDataTable("SELECT [CompanyName],[CompanyCode],[EOFCompanyCode] FROM [tblCompanyMaster]", False).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        Assert.Equal("YE STORES", GCompanyName)
         Session.Login("admin", "admin")
         Session.Main.EndOfYearToolStripMenuItem.PerformClick()
         f = Trader.My.MyProject.Forms.frmEOY
