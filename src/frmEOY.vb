@@ -393,6 +393,9 @@ Public Class frmEOY
                     pb2.Value = pb2.Value + 1
                 Next
             End If
+            ' The opening rows count in sales units by their item's pack, as the vouchers' rows do.
+            sql = "UPDATE SH SET SH.[Pack]=IM.[CRatio] FROM [" & DestDB & "].[dbo].[tblStockHistory] SH INNER JOIN [" & DestDB & "].[dbo].[tblItemMaster] IM ON SH.[ItemID]=IM.[ItemID] WHERE SH.[Pack] IS NULL"
+            oConnect.ExecuteQuery(sql)
             pb2.Visible = False
             pbar.Value = pbar.Value + 1
             'tblEmployeeMaster-----------------------------------------------------------------------------------------

@@ -170,29 +170,32 @@ Public Class frmOpeningStock
                     Dim ExpDate As Object = If(IsDate(grd.Cell(i, EXD).Text), CType(CDate(grd.Cell(i, EXD).Text), Object), DBNull.Value)
                     Dim BatchId As Integer = 0
                     Dim BatchType As String = ""
+                    ' A stock row counts in sales units by its batch's pack; a new batch takes its item's.
+                    Dim Pack As Double = Val(obj.GetDataTable("SELECT [CRatio] FROM [tblItemMaster] WHERE [ItemID]=@ItemID", False, New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text))).Rows(0)("CRatio").ToString)
                     If BarCode = True Then
-                        Dim b As DataTable = obj.GetDataTable("SELECT [BatchId],[BatchType] FROM [tblBatch] WHERE [BatchCode]=@BatchCode AND [ItemID]=@ItemID", False, _
+                        Dim b As DataTable = obj.GetDataTable("SELECT [BatchId],[BatchType],[CRatio] FROM [tblBatch] WHERE [BatchCode]=@BatchCode AND [ItemID]=@ItemID", False, _
                                                               New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)))
                         If b.Rows.Count > 0 Then
                             BatchId = b.Rows(0)("BatchId")
                             BatchType = b.Rows(0)("BatchType").ToString
+                            Pack = Val(b.Rows(0)("CRatio").ToString)
                         Else
                             BatchId = NewBatchId
                             BatchType = "MB"
                             NewBatchId = NewBatchId + 1
-                            obj.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[ExpDate],[Active],[CRatio],[SURate],[SUMRP]) VALUES(@BatchId,@BatchType,@BatchCode,@ItemID,@ItemCode,@ItemName,@PRate,@PRate,@SRate,@MRP,@ExpDate,'True',1,@SRate,@MRP)", _
+                            obj.ExecuteQuery("INSERT INTO [tblBatch]([BatchId],[BatchType],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[ExpDate],[Active],[CRatio],[SURate],[SUMRP]) VALUES(@BatchId,@BatchType,@BatchCode,@ItemID,@ItemCode,@ItemName,@PRate,@PRate,@SRate,@MRP,@ExpDate,'True',@Pack,@SRate/@Pack,@MRP/@Pack)", _
                                              New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), _
                                              New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), New SqlParameter("@ItemCode", grd.Cell(i, ICo).Text.Trim), New SqlParameter("@ItemName", grd.Cell(i, INa).Text), _
-                                             New SqlParameter("@PRate", Val(grd.Cell(i, PRat).Text)), New SqlParameter("@SRate", Val(grd.Cell(i, SRat).Text)), New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), New SqlParameter("@ExpDate", ExpDate))
+                                             New SqlParameter("@PRate", Val(grd.Cell(i, PRat).Text)), New SqlParameter("@SRate", Val(grd.Cell(i, SRat).Text)), New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), New SqlParameter("@ExpDate", ExpDate), New SqlParameter("@Pack", Pack))
                         End If
                     End If
                     obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack]) " & _
-                                     "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@Qty,0,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,1)", _
+                                     "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@Qty,0,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,@Pack)", _
                                      New SqlParameter("@StockHisId", StkHisId), New SqlParameter("@VchTypeID", VchTypeID), New SqlParameter("@VchType", VchType), New SqlParameter("@ParentVoucher", ParentVoucher), _
                                      New SqlParameter("@VchDate", dtpDate.Value.Date), New SqlParameter("@RefId", VchNo), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), _
                                      New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ExpDate", ExpDate), _
                                      New SqlParameter("@Qty", Val(grd.Cell(i, Qty).Text)), New SqlParameter("@PRate", Val(grd.Cell(i, PRat).Text)), New SqlParameter("@SRate", Val(grd.Cell(i, SRat).Text)), _
-                                     New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), New SqlParameter("@CostCenterId", CCId), New SqlParameter("@PValue", Val(grd.Cell(i, Amt).Text)))
+                                     New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), New SqlParameter("@CostCenterId", CCId), New SqlParameter("@PValue", Val(grd.Cell(i, Amt).Text)), New SqlParameter("@Pack", Pack))
                     StkHisId = StkHisId + 1
                 Next
                 Trans.Commit()

@@ -183,24 +183,27 @@ Public Class frmStockTransfer
                     Dim BatchId As Integer = 0
                     Dim BatchType As String = ""
                     Dim ExpDate As Object = DBNull.Value
-                    Dim b As DataTable = obj.GetDataTable("SELECT [BatchId],[BatchType],[ExpDate] FROM [tblBatch] WHERE [BatchCode]=@BatchCode AND [ItemID]=@ItemID", False, _
+                    ' A stock row counts in sales units by its batch's pack, or its item's without a batch.
+                    Dim Pack As Double = Val(obj.GetDataTable("SELECT [CRatio] FROM [tblItemMaster] WHERE [ItemID]=@ItemID", False, New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text))).Rows(0)("CRatio").ToString)
+                    Dim b As DataTable = obj.GetDataTable("SELECT [BatchId],[BatchType],[ExpDate],[CRatio] FROM [tblBatch] WHERE [BatchCode]=@BatchCode AND [ItemID]=@ItemID", False, _
                                                           New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)))
                     If b.Rows.Count > 0 Then
                         BatchId = Val(b.Rows(0)("BatchId").ToString)
                         BatchType = b.Rows(0)("BatchType").ToString
                         ExpDate = b.Rows(0)("ExpDate")
+                        Pack = Val(b.Rows(0)("CRatio").ToString)
                     End If
                     Dim Q As Double = Val(grd.Cell(i, Qty).Text)
                     ' Out of the From cost centre, then the same quantity into the To cost centre.
                     For Each Side As Integer In New Integer() {-1, 1}
                         obj.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[ExpDate],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack]) " & _
-                                         "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@QtyIN,@QtyOut,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,1)", _
+                                         "VALUES(@StockHisId,@VchTypeID,@VchType,@ParentVoucher,@VchDate,@RefId,@ItemID,@BatchId,@BatchType,@BatchCode,@ExpDate,@QtyIN,@QtyOut,@PRate,@SRate,@PRate,@MRP,@CostCenterId,@PValue,@Pack)", _
                                          New SqlParameter("@StockHisId", StkHisId), New SqlParameter("@VchTypeID", VchTypeID), New SqlParameter("@VchType", VchType), New SqlParameter("@ParentVoucher", ParentVoucher), _
                                          New SqlParameter("@VchDate", dtpDate.Value.Date), New SqlParameter("@RefId", VchNo), New SqlParameter("@ItemID", Val(grd.Cell(i, IId).Text)), _
                                          New SqlParameter("@BatchId", BatchId), New SqlParameter("@BatchType", BatchType), New SqlParameter("@BatchCode", grd.Cell(i, BCo).Text.Trim), New SqlParameter("@ExpDate", ExpDate), _
                                          New SqlParameter("@QtyIN", If(Side > 0, Q, 0)), New SqlParameter("@QtyOut", If(Side < 0, Q, 0)), New SqlParameter("@PRate", Val(grd.Cell(i, PRat).Text)), _
                                          New SqlParameter("@SRate", Val(grd.Cell(i, SRat).Text)), New SqlParameter("@MRP", Val(grd.Cell(i, MRP).Text)), _
-                                         New SqlParameter("@CostCenterId", If(Side < 0, FromId, ToId)), New SqlParameter("@PValue", Side * Q * Val(grd.Cell(i, PRat).Text)))
+                                         New SqlParameter("@CostCenterId", If(Side < 0, FromId, ToId)), New SqlParameter("@PValue", Side * Q * Val(grd.Cell(i, PRat).Text)), New SqlParameter("@Pack", Pack))
                         StkHisId = StkHisId + 1
                     Next
                 Next
