@@ -393,7 +393,10 @@ Public Class frmEOY
                     pb2.Value = pb2.Value + 1
                 Next
             End If
-            ' The opening rows count in sales units by their item's pack, as the vouchers' rows do.
+            ' The opening rows count in sales units by their batch's pack, or by their item's when
+            ' they have no batch, as the vouchers' rows do.
+            sql = "UPDATE SH SET SH.[Pack]=BC.[CRatio] FROM [" & DestDB & "].[dbo].[tblStockHistory] SH INNER JOIN [" & DestDB & "].[dbo].[tblBatch] BC ON SH.[BatchId]=BC.[BatchId] WHERE SH.[Pack] IS NULL"
+            oConnect.ExecuteQuery(sql)
             sql = "UPDATE SH SET SH.[Pack]=IM.[CRatio] FROM [" & DestDB & "].[dbo].[tblStockHistory] SH INNER JOIN [" & DestDB & "].[dbo].[tblItemMaster] IM ON SH.[ItemID]=IM.[ItemID] WHERE SH.[Pack] IS NULL"
             oConnect.ExecuteQuery(sql)
             pb2.Visible = False

@@ -20,18 +20,18 @@ Public Class YearEndTests
         Assert.Empty(Session.Login("admin", "admin", code))
     End Sub
 
-    ' An item with batch YE-B1 (C.Ratio 10), a purchase of 10 at 50 on credit and a cash bill of 3 at 80, as
+    ' An item (C.Ratio 10) with batch YE-B1 (C.Ratio 5), a purchase of 10 at 50 on credit and a cash bill of 3 at 80, as
     ' frmPurchase and frmSales write them (header, line, stock and accounts rows).
     Private Sub SeedBills()
         Dim db As New clsdbConnect(""), d As New SqlParameter("@d", LoginDate.Date)
         db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[HSNCode],[PRate],[SRate],[MRP],[ItemType],[Active],[CRatio]) VALUES(501,'YE-A','Year End Item','3004',50,80,90,'STOCK ITEM','True',10);" &
-                        "INSERT INTO [tblBatch]([BatchId],[BatchType],[AN],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[Active],[CRatio]) VALUES(1,'System',1,'YE-B1',501,'YE-A','Year End Item',50,50,80,90,'True',10);" &
+                        "INSERT INTO [tblBatch]([BatchId],[BatchType],[AN],[BatchCode],[ItemID],[ItemCode],[ItemName],[PRate],[CRate],[SRate],[MRP],[Active],[CRatio]) VALUES(1,'System',1,'YE-B1',501,'YE-A','Year End Item',50,50,80,90,'True',5);" &
                         "INSERT INTO [tblPurchase]([VchID],[VchNo],[AN],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[LedgerID],[Party],[MOP],[TaxMode],[Qty],[NetAmt],[OtherExpense],[Discount],[RoundOff],[BillAmt],[CostCenterId],[Cancelled]) VALUES(1,'P1',1,7,'Purchase','Purchase',@d,101,'<GENERAL SUPPLIER>','Credit','EXCL',10,500,0,0,0,500,1,'False');" &
                         "INSERT INTO [tblPurchaseDetails]([VchID],[SlNo],[ItemID],[ItemCode],[ItemName],[HSNCode],[BatchId],[BatchType],[BatchCode],[Qty],[PRate],[SRate],[MRP],[Amount],[NetAmt]) VALUES(1,1,501,'YE-A','Year End Item','3004',1,'System','YE-B1',10,50,80,90,500,500);" &
                         "INSERT INTO [tblSales]([InvId],[InvNo],[AN],[InvDate],[VchTypeID],[VchType],[ParentVoucher],[MOP],[TaxMode],[LedgerId],[Party],[Qty],[NetAmt],[OtherExpense],[Discount],[RoundOff],[BillAmt],[CostCenterId],[Cancelled]) VALUES(1,'1',1,@d,2,'Sales','Sales','Cash','EXCL',100,'<GENERAL CUSTOMER>',3,240,0,0,0,240,1,'False');" &
                         "INSERT INTO [tblSalesDetails]([InvID],[SlNo],[BatchId],[BatchType],[BatchCode],[ItemId],[ItemCode],[ItemName],[HSNCode],[Qty],[Rate],[PRate],[MRP],[GrossAmt],[Amount],[NetAmt],[blnTaxInc]) VALUES(1,1,1,'System','YE-B1',501,'YE-A','Year End Item','3004',3,80,50,90,240,240,240,'False');" &
                         "INSERT INTO [tblStockHistory]([StockHisId],[VchTypeID],[VchType],[ParentVoucher],[VchDate],[RefId],[ItemID],[BatchId],[BatchType],[BatchCode],[QtyIN],[QtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack]) VALUES" &
-                        "(1,7,'Purchase','Purchase',@d,1,501,1,'System','YE-B1',10,0,50,80,50,90,1,500,10),(2,2,'Sales','Sales',@d,1,501,1,'System','YE-B1',0,3,50,80,50,90,1,150,10);" &
+                        "(1,7,'Purchase','Purchase',@d,1,501,1,'System','YE-B1',10,0,50,80,50,90,1,500,5),(2,2,'Sales','Sales',@d,1,501,1,'System','YE-B1',0,3,50,80,50,90,1,150,5);" &
                         "INSERT INTO [tblAccounts]([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID],[AmountD],[AmountC],[CostCenterId]) VALUES" &
                         "(1,1,'P1',7,'Purchase','Purchase',@d,6,'Dr',101,500,0,1),(2,1,'P1',7,'Purchase','Purchase',@d,101,'Cr',6,0,500,1)," &
                         "(3,1,'1',2,'Sales','Sales',@d,3,'Dr',5,240,0,1),(4,1,'1',2,'Sales','Sales',@d,5,'Cr',3,0,240,1)", d)
@@ -55,7 +55,7 @@ Public Class YearEndTests
         Assert.Empty(Session.Login("admin", "admin", "YE_NEXT"))
         Dim db As New clsdbConnect("")
         Assert.Equal(7.0, db.GetAmount(StockOf))
-        Assert.Equal(70.0, db.GetAmount(SalesUnitsOf))
+        Assert.Equal(35.0, db.GetAmount(SalesUnitsOf))
         Assert.Equal(240.0, Balance(db, 3))
         Assert.Equal(-500.0, Balance(db, 101))
         Assert.Equal("Year End Item", db.GetValue("SELECT [ItemName] FROM [tblItemMaster] WHERE [ItemID]=501"))
@@ -160,7 +160,7 @@ Public Class YearEndTests
         Assert.Empty(MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
         f.Close()
         Assert.Equal(5.0, db.GetAmount(StockOf & " AND [CostCenterId]=1"))
-        Assert.Equal(20.0, db.GetAmount("SELECT SUM(([QtyIN]-[QtyOut])*[Pack]) FROM [tblStockHistory] WHERE [CostCenterId]=2"))
+        Assert.Equal(10.0, db.GetAmount("SELECT SUM(([QtyIN]-[QtyOut])*[Pack]) FROM [tblStockHistory] WHERE [CostCenterId]=2"))
         Assert.Equal(7.0, db.GetAmount(StockOf))
     End Sub
 End Class
