@@ -66,9 +66,12 @@ Public Class frmBatchList
         Try
             ' iLoad stays True only while the batch code is written and BatchListLoad runs.
             frm.iLoad = True
-            frm.grd.Cell(index, frm.BCo).Text = dgv.Rows(i).Cells("BatchCode").Value
-            frm.BatchListLoad(index)
-            frm.iLoad = False
+            Try
+                frm.grd.Cell(index, frm.BCo).Text = dgv.Rows(i).Cells("BatchCode").Value
+                frm.BatchListLoad(index)
+            Finally
+                frm.iLoad = False
+            End Try
             System.Windows.Forms.Application.DoEvents()
             Me.Close()
         Catch ex As Exception
