@@ -33,12 +33,14 @@ Public Class frmCounterManger
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
+        If cboCounter.SelectedItem Is Nothing Then Exit Sub
         obj.ExecuteQuery("UPDATE [tblCounter] SET [Status] = 1  WHERE [CounterId]=" & DirectCast(cboCounter.SelectedItem, ValueDescriptionPair).Value)
         MsgBox("Counter Open")
 
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        If cboCounter.SelectedItem Is Nothing Then Exit Sub
         obj.ExecuteQuery("UPDATE [tblCounter] SET [Status] = 2 WHERE [CounterId]=" & DirectCast(cboCounter.SelectedItem, ValueDescriptionPair).Value)
         MsgBox("Counter Closed")
 
