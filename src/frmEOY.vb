@@ -6,12 +6,12 @@ Public Class frmEOY
     End Sub
 
     Private Sub frmEOY_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F2 Then
+        If e.KeyCode = Keys.F2 AndAlso btnApply.Enabled Then
             ' KeyPreview is set on the form, so F2 reaches here from any control and runs the same
             ' handler as the Year End button.
             Apply(sender, e)
         End If
-        If e.KeyCode = Keys.Escape Then
+        If e.KeyCode = Keys.Escape AndAlso btnClose.Enabled Then
             Me.Close()
         End If
     End Sub
@@ -51,19 +51,18 @@ Public Class frmEOY
             ' This runs after the database exists and before any data is copied into it.
             UpdateDB(False, DestDB, False)
 
-            MigrateData(Source, DestDB)
+            Dim failed As Boolean = MigrateData(Source, DestDB)
             ' MigrateData has already cut balances at the day before the split date. SplitData
             ' only adds the rows dated from that day on.
-            If chkSplitData.Checked = True Then
-                SplitData(Source, DestDB)
+            If failed = False AndAlso chkSplitData.Checked = True Then
+                failed = SplitData(Source, DestDB)
             End If
-            ' success is never assigned before this point, so the new company is always registered
-            ' once the data steps return.
-            If success = False Then
+            ' The new company is registered only when the data steps report no error.
+            If failed = False Then
                 oconnect = New clsdbConnect("TPPSETUP")
                 sql = "INSERT INTO [tblCompany]([CompanyCode],[CompanyName],[Lock],[Active],[ClientID]) VALUES('" & txtNewCompanyCode.Text.Replace("'", "''") & "','" & txtCompanyName.Text.Replace("'", "''") & "','False','True','" & ClientID & "')"
-                ' A return of 0 from ExecuteQuery is taken as success here.
-                If oconnect.ExecuteQuery(sql) = 0 Then
+                ' ExecuteQuery returns the rows written, so one row is success.
+                If oconnect.ExecuteQuery(sql) > 0 Then
                     success = True
                 End If
             End If
@@ -82,8 +81,8 @@ Public Class frmEOY
             Catch ex As Exception
 
             End Try
-            If success = False Then
-                Cursor = Cursors.Arrow
+            Cursor = Cursors.Arrow
+            If success = True Then
                 MsgBox("End of year completed", MsgBoxStyle.OkOnly)
             End If
         Catch ex As Exception
@@ -596,6 +595,9 @@ Public Class frmEOY
         Catch ex As Exception
             pbar.Visible = False
             pb2.Visible = False
+            btnApply.Enabled = True
+            btnClose.Enabled = True
+            MsgBox(ex.Message)
             Return True
         End Try
         btnApply.Enabled = True
@@ -657,6 +659,8 @@ Public Class frmEOY
                 oData.ExecuteQuery(sql)
             Next
             'tblJournal & tblJournalDetails -------------------------------------------------------------
+            sql = "INSERT INTO [" & DestDB & "].[dbo].[tblJournal] SELECT *  FROM [tblJournal] WHERE [VchDate]>='" & FyEndDate & "' ORDER BY [VchId]"
+            oData.ExecuteQuery(sql)
             sql = "SELECT [VchID]  FROM [tblJournal] WHERE [VchDate]>='" & FyEndDate & "' ORDER BY [VchId]"
             dt = oData.GetDataTable(sql, False)
             For Each draC As DataRow In dt.Rows
@@ -667,6 +671,9 @@ Public Class frmEOY
             sql = "INSERT INTO [" & DestDB & "].[dbo].[tblAccounts] SELECT *  FROM [tblAccounts] WHERE [TrDate]>='" & FyEndDate & "' ORDER BY [AccountID]"
             oData.ExecuteQuery(sql)
         Catch ex As Exception
+            btnApply.Enabled = True
+            btnClose.Enabled = True
+            MsgBox(ex.Message)
             Return True
         End Try
         btnApply.Enabled = True
