@@ -106,12 +106,15 @@ Public Class frmMBR
             ' Skips the header row and the trailing blank row. A ticked checkbox cell reads "1".
             For i As Integer = 1 To grd.Rows - 2
                 If grd.Cell(i, Act).Text = "1" Then
-                    ' Matches only on batch code and MRP, so every stock row sharing both is
-                    ' marked, whatever the item.
+                    ' Matches on item, batch code, MRP and the 'MNF' batch type, so only this
+                    ' row's stock is marked.
                     strSQL = "UPDATE [tblStockHistory] SET" & _
                              " [deActMBR] ='" & True & "'" & _
                              " WHERE [BatchCode]='" & grd.Cell(i, BCo).Text.Replace("'", "''") & "'" & _
-                             " AND [MRP]=" & grd.Cell(i, MRP).Text
+                             " AND [MRP]=" & grd.Cell(i, MRP).Text & _
+                             " AND [BatchType]='MNF'" & _
+                             " AND [ItemID] IN (SELECT [ItemID] FROM [tblItemMaster] WHERE [ItemCode]='" & _
+                             grd.Cell(i, ICo).Text.Replace("'", "''") & "')"
                     ' Each row is its own statement. A failure keeps the earlier updates and skips
                     ' the rest.
                     obj.ExecuteQuery(strSQL)

@@ -106,7 +106,7 @@ Public Class MasterFormTests
     End Sub
 
     <Fact>
-    Public Sub MBR_manager_deactivates_the_ticked_batch_at_its_MRP_and_leaves_other_batches()
+    Public Sub MBR_manager_deactivates_the_ticked_batch_at_its_MRP_and_leaves_other_batches_and_items()
         Session.EnsureAdmin()
         Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[Active]) VALUES(9011,'MBR-A','Item M','True')")
         Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[ItemID],[BatchType],[BatchCode],[QtyIN],[QtyOut],[MRP]) VALUES(9011,9011,'MNF','MB77',10,0,55),(9012,9011,'MNF','MB77',0,4,55),(9013,9011,'MNF','MB78',5,0,55)")
@@ -117,9 +117,10 @@ Public Class MasterFormTests
         Assert.Equal("MBR-A", f.grd.Cell(1, frmMBR.ICo).Text)
         Assert.Equal("6", f.grd.Cell(1, frmMBR.SOH).Text)
         f.grd.Cell(1, frmMBR.Act).Text = "1"
+        Db.ExecuteQuery("INSERT INTO [tblStockHistory]([StockHisId],[ItemID],[BatchType],[BatchCode],[QtyIN],[QtyOut],[MRP]) VALUES(9014,9012,'MNF','MB77',3,0,55)")
         Assert.Equal({"Updated"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
         Assert.Equal(2, Db.GetCount("SELECT COUNT(*) FROM [tblStockHistory] WHERE [BatchCode]='MB77' AND [deActMBR]='True'"))
-        Assert.Equal(0, Db.GetCount("SELECT COUNT(*) FROM [tblStockHistory] WHERE [BatchCode]='MB78' AND [deActMBR]='True'"))
+        Assert.Equal(0, Db.GetCount("SELECT COUNT(*) FROM [tblStockHistory] WHERE ([BatchCode]='MB78' OR [ItemID]=9012) AND [deActMBR]='True'"))
         f.Close()
     End Sub
 
