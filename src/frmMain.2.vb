@@ -305,14 +305,14 @@ gq1:    Try
         ' These values are written under the current user's Control Panel settings, so they affect
         ' more than this program. Any failure here, including a missing key, is ignored.
         Try
-            Dim regKey As RegistryKey
-            regKey = Registry.CurrentUser.OpenSubKey("Control Panel\International", True)
-            'format date as dd-MMM-yyyy
-            regKey.SetValue("sShortDate", "dd-MMM-yyyy")
-            regKey.SetValue("sLongDate", "dddd,dd,MMMM,yyyy")
-            regKey.SetValue("sTimeFormat", "hh:mm:ss tt")
-            regKey.SetValue("sShortTime", "hh:mm tt")
-            regKey.SetValue("sLongTime", "hh:mm:ss tt")
+            Using regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\International", True)
+                'format date as dd-MMM-yyyy
+                regKey.SetValue("sShortDate", "dd-MMM-yyyy")
+                regKey.SetValue("sLongDate", "dddd,dd,MMMM,yyyy")
+                regKey.SetValue("sTimeFormat", "hh:mm:ss tt")
+                regKey.SetValue("sShortTime", "hh:mm tt")
+                regKey.SetValue("sLongTime", "hh:mm:ss tt")
+            End Using
         Catch ex As Exception
 
         End Try
