@@ -420,6 +420,7 @@ Partial Public Class frmMain
         dtLM = SQL.GetDataTable("SELECT [LedgerID],[LedgerName],[AliasName],[AccountGroupID],[AccountGroup],[CS] FROM [tblLedger] WHERE [Active]='True'")
         ascLM = New AutoCompleteStringCollection()
         lstCUST.Clear()
+        lstSUPP.Clear()
         For Each dr As DataRow In dtLM.Rows
             If dr("AccountGroup").ToString = "CUSTOMER" Or dr("CS").ToString = "True" Then
                 lstCUST.Add(New KeyValuePair(Of String, String)(dr("LedgerID").ToString, dr("LedgerName").ToString))
