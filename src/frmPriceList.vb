@@ -12,6 +12,7 @@ Public Class frmPriceList
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim i As Integer
         Try
+            If CheckPermission("PriceList", Privilege.Modify, True) = False Then Exit Sub
             ' Row 0 is the header and the last row is always blank, so data sits in rows 1 to Rows
             ' - 2. Rows <= 2 means no items are loaded.
             If grd.Rows <= 2 Then
@@ -31,7 +32,7 @@ Public Class frmPriceList
                 ' row matches, both stay False and the save is refused.
                 For Each row In dset.Tables(0).Rows
                     minrate = row("FixedRate").ToString
-                    minprofit = row("CategoryPer").ToString
+                    If Not IsDBNull(row("CategoryPer")) Then minprofit = row("CategoryPer").ToString
                 Next
                 ' Item rates are saved only for Fixed Rate and Category (%) lists. A Rate (%) list
                 ' is turned away here.
