@@ -9,9 +9,9 @@ Partial Public Class frmPurchase
             Dim GrossAmt As Double = Val(lblGrossAmt.Text)
             ' Row 0 and the last grid row are never recalculated.
             For i As Integer = 1 To grd.Rows - 2
-                ' A gross of zero would make every share divide by zero, so the cost rate is set
-                ' to 0 instead.
-                If GrossAmt > 0 Then
+                ' A gross of zero would make every share divide by zero, and a zero quantity in
+                ' column 7 would do the same to the rate, so the cost rate is set to 0 instead.
+                If GrossAmt > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
                     ' Each charge is spread in proportion to the row's PRat against the gross
                     ' amount. For example, freight 50, gross 1000 and PRat 200 add 50 / 1000 × 200
                     ' = 10 to the cost rate.
@@ -26,8 +26,8 @@ Partial Public Class frmPurchase
                         ' the other branch, which adds TaxAmt divided by column 7 as tax per unit.
                         grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     Else
-                        ' A zero or blank in column 7 gives Infinity or NaN from Double division
-                        ' rather than an exception, so the Catch below does not stop it.
+                        ' A zero or blank in column 7 would give Infinity or NaN from Double
+                        ' division rather than an exception, so such rows are kept out above.
                         grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     End If
                 Else
@@ -38,15 +38,15 @@ Partial Public Class frmPurchase
         End Try
         ' This runs even when the loop above failed, because the Catch swallows every exception.
         lblTotal.Text = Val(lblNetAmt.Text) + Val(txtOtherExpense.Text) + Val(txtCustomsDuty.Text) - Val(txtDiscount.Text)
-        ' With GIncludeExpense set, other expense is added a second time, together with freight.
-        If GIncludeExpense Then lblTotal.Text = Val(lblTotal.Text) + Val(txtOtherExpense.Text) + Val(txtFreightCharge.Text)
+        ' With GIncludeExpense set, freight is added as well.
+        If GIncludeExpense Then lblTotal.Text = Val(lblTotal.Text) + Val(txtFreightCharge.Text)
     End Sub
 
     Private Sub txtCustomsDuty_TextChanged(sender As Object, e As EventArgs) Handles txtCustomsDuty.TextChanged
         Try
             Dim GrossAmt As Double = Val(lblGrossAmt.Text)
             For i As Integer = 1 To grd.Rows - 2
-                If GrossAmt > 0 Then
+                If GrossAmt > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
                     Dim OtherExp As Double = Val(txtOtherExpense.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     Dim Disc As Double = Val(txtDiscount.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     Dim Freight As Double = Val(txtFreightCharge.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
@@ -62,7 +62,7 @@ Partial Public Class frmPurchase
             Next
         Catch ex As Exception
         End Try
-        lblTotal.Text = Val(lblNetAmt.Text) + Val(txtOtherExpense.Text) - Val(txtDiscount.Text)
+        lblTotal.Text = Val(lblNetAmt.Text) + Val(txtOtherExpense.Text) + Val(txtCustomsDuty.Text) - Val(txtDiscount.Text)
     End Sub
 
     Private Sub txtFrieghtCharge_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFreightCharge.KeyDown

@@ -18,9 +18,10 @@ Partial Public Class frmPurchase
 
             ' Row 0 and the last row are never recalculated.
             For i As Integer = 1 To grd.Rows - 2
-                ' This guards the divisions by gross. When gross is zero or negative, every line's
-                ' CRat is set to 0.
-                If vGrossValue > 0 Then
+                ' This guards the divisions by gross and by the quantity in column 7. When gross
+                ' is zero or negative, every line's CRat is set to 0, and so is a zero-quantity
+                ' line's.
+                If vGrossValue > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
                     Dim vOhter As Double = ((Val(txtOtherExpense.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vDisc As Double = ((Val(txtDiscount.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vFrieght As Double = ((Val(txtFreightCharge.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
@@ -62,7 +63,7 @@ Partial Public Class frmPurchase
             Dim vGrossValue As Double = Val(lblGrossAmt.Text)
 
             For i As Integer = 1 To grd.Rows - 2
-                If vGrossValue > 0 Then
+                If vGrossValue > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
                     Dim vOhter As Double = ((Val(txtOtherExpense.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vDisc As Double = ((Val(txtDiscount.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vFrieght As Double = ((Val(txtFreightCharge.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
