@@ -97,14 +97,15 @@ Partial Public Class frmPurchase
         dtSalesMan = SQL.GetDataTable("SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'")
         Dim PkInstalledPrinters As String
         For Each PkInstalledPrinters In PrinterSettings.InstalledPrinters
-            cboPrinter.Items.Add(PkInstalledPrinters)
+            Dim PrinterName As String = PkInstalledPrinters
+            cboPrinter.Invoke(New MethodInvoker(Sub() cboPrinter.Items.Add(PrinterName)))
         Next
     End Sub
     Private Sub bw_RunWorkerCompleted(ByVal sender As Object, _
                                   ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) _
                               Handles bw.RunWorkerCompleted
         Try
-            Dim temp As String = e.Error.Message
+            If e.Error IsNot Nothing Then MsgBox(e.Error.Message)
         Catch ex As Exception
         End Try
     End Sub
@@ -135,7 +136,7 @@ Partial Public Class frmPurchase
                 Next
             End If
         End If
-        If dtSalesMan.Rows.Count > 0 Then
+        If Not flgSalesManLoad AndAlso dtSalesMan.Rows.Count > 0 Then
             flgSalesManLoad = True
             ' Edit mode keeps the salesman already shown. A new voucher falls back to the first
             ' entry unless a saved choice exists for this company.

@@ -124,6 +124,7 @@ Partial Public Class frmSales
         Next
     End Sub
     Private Sub bw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
+        If e.Error IsNot Nothing Then MsgBox(e.Error.Message)
     End Sub
     ''' <summary>
     ''' With VchSalesMan set, only "&lt;DEFAULT&gt;" (value "1") and employees listed in
