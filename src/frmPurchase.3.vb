@@ -377,9 +377,9 @@ Partial Public Class frmPurchase
                 Try
                     dtpDate.MinDate = FyStartDate
                     dtpDate.MaxDate = FyEndDate
-                    dtpDate.Value = LoginDate
                     dtpStockDate.MinDate = FyStartDate
                     dtpStockDate.MaxDate = FyEndDate
+                    dtpDate.Value = LoginDate
                     dtpStockDate.Value = LoginDate
                 Catch ex As Exception
 
