@@ -334,7 +334,7 @@ Partial Public Class frmPurchase
         For i As Integer = 1 To grd.Rows - 2
             TOTAmt += Val(grd.Cell(i, GroAmt).Text)
         Next
-        If TOTAmt > 0 Then
+        If TOTAmt > 0 And Val(grd.Cell(e, 7).Text) <> 0 Then
             ' Each bill-level charge is shared out as charge / total gross × this row's purchase
             ' rate, which gives a per-unit share. Example: other expense 100, total gross 10000
             ' and rate 50 give 0.5 per unit.
