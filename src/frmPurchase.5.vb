@@ -394,48 +394,46 @@ Partial Public Class frmPurchase
                 VoucherInsert(VchID, VchTypeID, AccountID, CCId)
             End If
             If BarCode = True Then
-                ' New bills always write batch rows. Edits do so only when the user chose to
-                ' update batch rates.
-                If EditMode = False Or RU = True Then
-                    Dim MaxNo As Integer, MaxID As Integer
-                    MaxID = obj.GetMaxID("BatchId", "tblBatch")
-                    MaxNo = obj.GetBatchID("AN", "tblBatch", "System")
-                    For i As Integer = 1 To grd.Rows - 2
-                        Dim exists As Boolean
-                        ' Here a batch counts as existing only when both the code and the item ID
-                        ' match, while the renumbering step checked the code alone.
-                        exists = CheckMBatchExist(grd.Cell(i, 5).Text, CInt(Val(grd.Cell(i, 1).Text)))
-                        If exists Then
-                            sqlSave = "UPDATE [tblBatch] " &
-                                " SET [PRate] = " & Val(grd.Cell(i, PRat).Text) & "," &
-                                "[CRate]=" & Val(grd.Cell(i, CRat).Text) & "," &
-                                "[SRate] = " & Val(grd.Cell(i, Rat).Text) & "," &
-                                "[MRP] = " & Val(grd.Cell(i, 16).Text) & "," &
-                                "[ExpDate]='" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," &
-                                "[CRatio]=" & Val(grd.Cell(i, Pak).Text) & "," &
-                                "[LID]=" & LedgerID & "," &
-                                "[VchNo]='" & Replace(txtInvNo.Text, "'", "''") & "'," &
-                                "[VchDate]='" & dtpDate.Value.Date & "'," &
-                                "[SURate]=" & Val(grd.Cell(i, SUR).Text) & "," &
-                                "[SUMRP]=" & Val(grd.Cell(i, SUM).Text) &
-                                " WHERE [BatchCode] ='" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'" &
-                                " AND [ItemID]=" & Val(grd.Cell(i, 1).Text)
-                            strSql += sqlSave & vbCrLf
-                        Else
-                            sqlSave = "INSERT INTO [tblBatch] " &
-                                "([BatchId],[BatchType],[AN],[BatchCode],[ItemID],[PRate],[CRate],[SRate],[MRP],[ExpDate]," &
-                                "[Active],[ItemCode],[ItemName],[Rack],[iActive],[CRatio],[LID],[VchNo],[VchDate],[SURate],[SUMRP])" &
-                                " VALUES " &
-                                "(" & MaxID & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "'," & MaxNo & ",'" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'," & Val(grd.Cell(i, 1).Text) & "," & Val(grd.Cell(i, PRat).Text) & "," & Val(grd.Cell(i, CRat).Text) & "," & Val(grd.Cell(i, Rat).Text) & "," & Val(grd.Cell(i, 16).Text) & ",'" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," &
-                                "'True',N'" & Replace(grd.Cell(i, 2).Text, "'", "''").Trim & "',N'" & Replace(grd.Cell(i, 3).Text, "'", "''").Trim & "','0','True'," & Val(grd.Cell(i, Pak).Text) & "," & LedgerID & ",'" & Replace(txtInvNo.Text, "'", "''") & "','" & dtpDate.Value.Date & "'," & Val(grd.Cell(i, SUR).Text) & "," & Val(grd.Cell(i, SUM).Text) & ")"
-                            strSql += sqlSave & vbCrLf
-                            ' MaxID advances for every inserted batch, but MaxNo advances only for
-                            ' System batches, so AN numbers stay in step with the System series.
-                            MaxID = MaxID + 1
-                            If grd.Cell(i, BCT).Text = "System" Then MaxNo = MaxNo + 1
-                        End If
-                    Next
-                End If
+                ' New batch rows are always written. Existing batches are updated on edits only
+                ' when the user chose to update batch rates.
+                Dim MaxNo As Integer, MaxID As Integer
+                MaxID = obj.GetMaxID("BatchId", "tblBatch")
+                MaxNo = obj.GetBatchID("AN", "tblBatch", "System")
+                For i As Integer = 1 To grd.Rows - 2
+                    Dim exists As Boolean
+                    ' Here a batch counts as existing only when both the code and the item ID
+                    ' match, while the renumbering step checked the code alone.
+                    exists = CheckMBatchExist(grd.Cell(i, 5).Text, CInt(Val(grd.Cell(i, 1).Text)))
+                    If exists Then
+                        sqlSave = "UPDATE [tblBatch] " &
+                            " SET [PRate] = " & Val(grd.Cell(i, PRat).Text) & "," &
+                            "[CRate]=" & Val(grd.Cell(i, CRat).Text) & "," &
+                            "[SRate] = " & Val(grd.Cell(i, Rat).Text) & "," &
+                            "[MRP] = " & Val(grd.Cell(i, 16).Text) & "," &
+                            "[ExpDate]='" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," &
+                            "[CRatio]=" & Val(grd.Cell(i, Pak).Text) & "," &
+                            "[LID]=" & LedgerID & "," &
+                            "[VchNo]='" & Replace(txtInvNo.Text, "'", "''") & "'," &
+                            "[VchDate]='" & dtpDate.Value.Date & "'," &
+                            "[SURate]=" & Val(grd.Cell(i, SUR).Text) & "," &
+                            "[SUMRP]=" & Val(grd.Cell(i, SUM).Text) &
+                            " WHERE [BatchCode] ='" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'" &
+                            " AND [ItemID]=" & Val(grd.Cell(i, 1).Text)
+                        If EditMode = False Or RU = True Then strSql += sqlSave & vbCrLf
+                    Else
+                        sqlSave = "INSERT INTO [tblBatch] " &
+                            "([BatchId],[BatchType],[AN],[BatchCode],[ItemID],[PRate],[CRate],[SRate],[MRP],[ExpDate]," &
+                            "[Active],[ItemCode],[ItemName],[Rack],[iActive],[CRatio],[LID],[VchNo],[VchDate],[SURate],[SUMRP])" &
+                            " VALUES " &
+                            "(" & MaxID & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "'," & MaxNo & ",'" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'," & Val(grd.Cell(i, 1).Text) & "," & Val(grd.Cell(i, PRat).Text) & "," & Val(grd.Cell(i, CRat).Text) & "," & Val(grd.Cell(i, Rat).Text) & "," & Val(grd.Cell(i, 16).Text) & ",'" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," &
+                            "'True',N'" & Replace(grd.Cell(i, 2).Text, "'", "''").Trim & "',N'" & Replace(grd.Cell(i, 3).Text, "'", "''").Trim & "','0','True'," & Val(grd.Cell(i, Pak).Text) & "," & LedgerID & ",'" & Replace(txtInvNo.Text, "'", "''") & "','" & dtpDate.Value.Date & "'," & Val(grd.Cell(i, SUR).Text) & "," & Val(grd.Cell(i, SUM).Text) & ")"
+                        strSql += sqlSave & vbCrLf
+                        ' MaxID advances for every inserted batch, but MaxNo advances only for
+                        ' System batches, so AN numbers stay in step with the System series.
+                        MaxID = MaxID + 1
+                        If grd.Cell(i, BCT).Text = "System" Then MaxNo = MaxNo + 1
+                    End If
+                Next
             End If
 
             ' Nothing above has touched the database yet. Stock, accounts and batch writes all
@@ -489,6 +487,8 @@ Partial Public Class frmPurchase
             Bind()
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            strSql = ""
             MsgBox(ex.Message, vbInformation)
         End Try
         ' Reached after both success and a caught error. The early exits clear Savings themselves.
