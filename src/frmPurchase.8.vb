@@ -117,9 +117,9 @@ Partial Public Class frmPurchase
                 End If
 
                 strInsert = "INSERT INTO [tblAccounts] " _
-                 & "([AccountID],[VchId],[VchNo],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
+                 & "([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
                  & "[Particulars],[Particulars1],[AmountD],[SalesManID],[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) " _
-                 & "VALUES (" & AccID & "," & ID & ",'" & strInvNo & "','" & strVchType & "','" & strParentVoucher & "','" & TrDate & "'," _
+                 & "VALUES (" & AccID & "," & ID & ",'" & strInvNo & "'," & VchTypeID & ",'" & strVchType & "','" & strParentVoucher & "','" & TrDate & "'," _
                  & ParticularId & ",'Dr'," & PartyId & ",'" & strRefId & "','" & Particulars2 & "'," & Val(txtOtherExpense.Text) & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value _
                  & ",'" & strNarration & "',1," & CCId & "," & ID & ",'By Purchase')"
                 strSql = strSql & strInsert & vbCrLf
@@ -127,9 +127,9 @@ Partial Public Class frmPurchase
                 AccID = AccID + 1
 
                 strInsert = "INSERT INTO [tblAccounts] " _
-                    & "([AccountID],[VchId],[VchNo],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
+                    & "([AccountID],[VchId],[VchNo],[VchTypeID],[TrType],[ParentVoucher],[TrDate],[DrLID],[DrCr],[CrLID]," _
                     & "[Particulars],[Particulars1],[AmountC],[SalesManID],[Narration],[Set],[CostCenterId],[RefId],[Particulars2]) " _
-                    & "VALUES (" & AccID & "," & ID & ",'" & strInvNo & "','" & strVchType & "','" & strParentVoucher & "','" & TrDate & "'," _
+                    & "VALUES (" & AccID & "," & ID & ",'" & strInvNo & "'," & VchTypeID & ",'" & strVchType & "','" & strParentVoucher & "','" & TrDate & "'," _
                     & PartyId & ",'Cr'," & ParticularId & ",'" & strRefId & "','" & SqlText(Particulars1) & "'," & Val(txtOtherExpense.Text) & "," & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value _
                     & ",'" & strNarration & "'," & CashTag & "," & CCId & "," & ID & ",'By Purchase')"
 
