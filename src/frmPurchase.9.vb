@@ -233,174 +233,177 @@ Partial Public Class frmPurchase
         Dim FileName As String = Application.StartupPath & "\Resources\Barcode" & GBCodeTemplate & ".ini"
         If Not Directory.Exists("C:\TSDATA\Data") Then Directory.CreateDirectory("C:\TSDATA\Data")
         Dim Writer As StreamWriter = New StreamWriter("C:\TSDATA\Data\BarcodePrint.txt")
-        If File.Exists(FileName) Then
-            Dim BLines As String() = File.ReadAllLines(FileName)
-            ' This skips row 0 and the last grid row. Only rows whose BCT cell reads "System" are
-            ' printed, unless GPrintMNFBarcode is set.
-            For RowIndex As Integer = 1 To grd.Rows - 2
-                If grd.Cell(RowIndex, BCT).Text = "System" Or GPrintMNFBarcode = True Then
-                    Dim Parts As Integer = 0
-                    Dim PrintParts As Boolean = False
-                    For Each BLine As String In BLines
-                        Dim xStr As String = ""
-                        Dim ISCol As Boolean = False
-                        Dim IECol As Boolean = False
-                        Dim isalph() As Char
-                        isalph = BLine.ToCharArray
-                        Dim mystring As String = ""
-                        Dim StartIndex As Integer = 0
-                        Dim StopIndex As Integer = 0
+        Try
+            If File.Exists(FileName) Then
+                Dim BLines As String() = File.ReadAllLines(FileName)
+                ' This skips row 0 and the last grid row. Only rows whose BCT cell reads "System" are
+                ' printed, unless GPrintMNFBarcode is set.
+                For RowIndex As Integer = 1 To grd.Rows - 2
+                    If grd.Cell(RowIndex, BCT).Text = "System" Or GPrintMNFBarcode = True Then
+                        Dim Parts As Integer = 0
+                        Dim PrintParts As Boolean = False
+                        For Each BLine As String In BLines
+                            Dim xStr As String = ""
+                            Dim ISCol As Boolean = False
+                            Dim IECol As Boolean = False
+                            Dim isalph() As Char
+                            isalph = BLine.ToCharArray
+                            Dim mystring As String = ""
+                            Dim StartIndex As Integer = 0
+                            Dim StopIndex As Integer = 0
 
-                        ' xIndex counts characters in the template line, so StartIndex is a column
-                        ' in the template, not a position in mystring. Each value is placed at the
-                        ' column where its tag's "<" stood, whatever earlier substitutions
-                        ' produced.
-                        Dim xIndex As Integer = 0
-                        For Each X As Char In isalph
-                            If X = "<" Then
-                                ISCol = True
-                                StartIndex = xIndex
-                            End If
-                            If X = ">" Then
-                                If ISCol = True Then
-                                    IECol = True
+                            ' xIndex counts characters in the template line, so StartIndex is a column
+                            ' in the template, not a position in mystring. Each value is placed at the
+                            ' column where its tag's "<" stood, whatever earlier substitutions
+                            ' produced.
+                            Dim xIndex As Integer = 0
+                            For Each X As Char In isalph
+                                If X = "<" Then
+                                    ISCol = True
+                                    StartIndex = xIndex
                                 End If
-                                StopIndex = xIndex
-                            End If
+                                If X = ">" Then
+                                    If ISCol = True Then
+                                        IECol = True
+                                    End If
+                                    StopIndex = xIndex
+                                End If
 
-                            ' Characters from "<" up to but not including ">" collect in xStr, so
-                            ' tags are compared with their leading "<", as in "<ItemName". Text
-                            ' outside tags is copied unchanged. A ">" with no open "<" is copied
-                            ' as plain text.
-                            If ISCol = True And IECol = False Then
-                                xStr = xStr & X
-                            ElseIf ISCol = True And IECol = True Then
-                                If xStr = "<Split" Then
-                                    Parts = Parts + 1
-                                    PrintParts = True
-                                End If
-                                If xStr = "<ItemName" Then
-                                    ' Padding and cutting mystring to StartIndex + 1 means earlier
-                                    ' text past the tag column is dropped. The value then goes in
-                                    ' at StartIndex, with one character after it. For example, a
-                                    ' tag at column 10 after "AB" gives "AB", 8 spaces, the value,
-                                    ' then a space.
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, INa).Text)
-                                End If
-                                If xStr = "<ItemCode" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, ICo).Text)
-                                End If
-                                If xStr = "<BCODE" Then
-                                    ' Unlike the other tags, this cuts mystring to exactly
-                                    ' StartIndex, so nothing follows the barcode value.
-                                    mystring = mystring.PadRight(StartIndex)
-                                    mystring = mystring.Substring(0, StartIndex)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, BCo).Text)
-                                End If
-                                If xStr = "<PRICE" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, Rat).Text)
-                                End If
-                                If xStr = "<MRP" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, MRP).Text)
-                                End If
-                                ' The quantity is split only by <Split tags that appear earlier in
-                                ' the template for this row, since Parts counts up as lines are
-                                ' scanned and restarts at zero for each row. PrintParts is only
-                                ' set when Parts is incremented, so Parts is at least 1 whenever
-                                ' the Mod and the division run.
-                                If xStr = "<N" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    Dim BarCodeQty As String = grd.Cell(RowIndex, Qty).Text
-                                    If PrintParts Then
-                                        Dim QtyPart As Integer = 1
-                                        ' This rounds the quantity up when it divides into parts.
-                                        ' For example, Qty 10 with 3 parts gives (10 + 2) / 3 = 4,
-                                        ' and Qty 9 with 3 parts gives 3. When Qty is no more than
-                                        ' Parts, such as 2 with 3 parts, each part stays 1.
-                                        If Val(grd.Cell(RowIndex, Qty).Text) > Parts Then
-                                            If Val(grd.Cell(RowIndex, Qty).Text) Mod Parts = 0 Then
-                                                QtyPart = Val(grd.Cell(RowIndex, Qty).Text) / Parts
-                                            Else
-                                                QtyPart = (Val(grd.Cell(RowIndex, Qty).Text) + (Parts - 1)) / Parts
+                                ' Characters from "<" up to but not including ">" collect in xStr, so
+                                ' tags are compared with their leading "<", as in "<ItemName". Text
+                                ' outside tags is copied unchanged. A ">" with no open "<" is copied
+                                ' as plain text.
+                                If ISCol = True And IECol = False Then
+                                    xStr = xStr & X
+                                ElseIf ISCol = True And IECol = True Then
+                                    If xStr = "<Split" Then
+                                        Parts = Parts + 1
+                                        PrintParts = True
+                                    End If
+                                    If xStr = "<ItemName" Then
+                                        ' Padding and cutting mystring to StartIndex + 1 means earlier
+                                        ' text past the tag column is dropped. The value then goes in
+                                        ' at StartIndex, with one character after it. For example, a
+                                        ' tag at column 10 after "AB" gives "AB", 8 spaces, the value,
+                                        ' then a space.
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, INa).Text)
+                                    End If
+                                    If xStr = "<ItemCode" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, ICo).Text)
+                                    End If
+                                    If xStr = "<BCODE" Then
+                                        ' Unlike the other tags, this cuts mystring to exactly
+                                        ' StartIndex, so nothing follows the barcode value.
+                                        mystring = mystring.PadRight(StartIndex)
+                                        mystring = mystring.Substring(0, StartIndex)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, BCo).Text)
+                                    End If
+                                    If xStr = "<PRICE" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, Rat).Text)
+                                    End If
+                                    If xStr = "<MRP" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, MRP).Text)
+                                    End If
+                                    ' The quantity is split only by <Split tags that appear earlier in
+                                    ' the template for this row, since Parts counts up as lines are
+                                    ' scanned and restarts at zero for each row. PrintParts is only
+                                    ' set when Parts is incremented, so Parts is at least 1 whenever
+                                    ' the Mod and the division run.
+                                    If xStr = "<N" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        Dim BarCodeQty As String = grd.Cell(RowIndex, Qty).Text
+                                        If PrintParts Then
+                                            Dim QtyPart As Integer = 1
+                                            ' This rounds the quantity up when it divides into parts.
+                                            ' For example, Qty 10 with 3 parts gives (10 + 2) \ 3 = 4,
+                                            ' and Qty 9 with 3 parts gives 3. When Qty is no more than
+                                            ' Parts, such as 2 with 3 parts, each part stays 1.
+                                            If Val(grd.Cell(RowIndex, Qty).Text) > Parts Then
+                                                If Val(grd.Cell(RowIndex, Qty).Text) Mod Parts = 0 Then
+                                                    QtyPart = Val(grd.Cell(RowIndex, Qty).Text) / Parts
+                                                Else
+                                                    QtyPart = (Val(grd.Cell(RowIndex, Qty).Text) + (Parts - 1)) \ Parts
+                                                End If
+
                                             End If
 
+                                            BarCodeQty = QtyPart
                                         End If
 
-                                        BarCodeQty = QtyPart
+                                        mystring = mystring.Insert(StartIndex, BarCodeQty)
                                     End If
+                                    If xStr = "<Exp" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, EXD).Text)
+                                    End If
+                                    ' Each digit of the purchase rate text picks the character at that
+                                    ' index in GBarCodeENC, and "." is kept as it is. For example,
+                                    ' "12.5" becomes map(1) map(2) "." map(5). Any other character,
+                                    ' such as a minus sign or a comma, makes CInt throw.
+                                    If xStr = "<PRateENC" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        Dim NMap As String = GBarCodeENC
+                                        Dim Sourcces As String = grd.Cell(RowIndex, PRat).Text
+                                        Dim Destination As String = ""
+                                        For BIndex As Integer = 0 To Sourcces.Length - 1
+                                            If Sourcces.Substring(BIndex, 1) = "." Then
+                                                Destination = Destination & "."
+                                            Else
+                                                Dim mIndex As Integer = CInt(Sourcces.Substring(BIndex, 1))
+                                                Destination = Destination & NMap.Substring(mIndex, 1)
+                                            End If
 
-                                    mystring = mystring.Insert(StartIndex, BarCodeQty)
+                                        Next
+
+                                        mystring = mystring.Insert(StartIndex, Destination)
+                                    End If
+                                    If xStr = "<CRateENC" Then
+                                        mystring = mystring.PadRight(StartIndex + 1)
+                                        mystring = mystring.Substring(0, StartIndex + 1)
+                                        Dim NMap As String = GBarCodeENC
+                                        Dim Sourcces As String = grd.Cell(RowIndex, CRat).Text
+                                        Dim Destination As String = ""
+                                        For BIndex As Integer = 0 To Sourcces.Length - 1
+                                            If Sourcces.Substring(BIndex, 1) = "." Then
+                                                Destination = Destination & "."
+                                            Else
+                                                Dim mIndex As Integer = CInt(Sourcces.Substring(BIndex, 1))
+                                                Destination = Destination & NMap.Substring(mIndex, 1)
+                                            End If
+
+                                        Next
+
+                                        mystring = mystring.Insert(StartIndex, Destination)
+                                    End If
+                                    xStr = ""
+                                    ISCol = False
+                                    IECol = False
+                                Else
+                                    mystring = mystring & X
                                 End If
-                                If xStr = "<Exp" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    mystring = mystring.Insert(StartIndex, grd.Cell(RowIndex, EXD).Text)
-                                End If
-                                ' Each digit of the purchase rate text picks the character at that
-                                ' index in GBarCodeENC, and "." is kept as it is. For example,
-                                ' "12.5" becomes map(1) map(2) "." map(5). Any other character,
-                                ' such as a minus sign or a comma, makes CInt throw.
-                                If xStr = "<PRateENC" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    Dim NMap As String = GBarCodeENC
-                                    Dim Sourcces As String = grd.Cell(RowIndex, PRat).Text
-                                    Dim Destination As String = ""
-                                    For BIndex As Integer = 0 To Sourcces.Length - 1
-                                        If Sourcces.Substring(BIndex, 1) = "." Then
-                                            Destination = Destination & "."
-                                        Else
-                                            Dim mIndex As Integer = CInt(Sourcces.Substring(BIndex, 1))
-                                            Destination = Destination & NMap.Substring(mIndex, 1)
-                                        End If
+                                xIndex += 1
 
-                                    Next
-
-                                    mystring = mystring.Insert(StartIndex, Destination)
-                                End If
-                                If xStr = "<CRateENC" Then
-                                    mystring = mystring.PadRight(StartIndex + 1)
-                                    mystring = mystring.Substring(0, StartIndex + 1)
-                                    Dim NMap As String = GBarCodeENC
-                                    Dim Sourcces As String = grd.Cell(RowIndex, CRat).Text
-                                    Dim Destination As String = ""
-                                    For BIndex As Integer = 0 To Sourcces.Length - 1
-                                        If Sourcces.Substring(BIndex, 1) = "." Then
-                                            Destination = Destination & "."
-                                        Else
-                                            Dim mIndex As Integer = CInt(Sourcces.Substring(BIndex, 1))
-                                            Destination = Destination & NMap.Substring(mIndex, 1)
-                                        End If
-
-                                    Next
-
-                                    mystring = mystring.Insert(StartIndex, Destination)
-                                End If
-                                xStr = ""
-                                ISCol = False
-                                IECol = False
-                            Else
-                                mystring = mystring & X
-                            End If
-                            xIndex += 1
-
+                            Next
+                            Writer.WriteLine(mystring)
                         Next
-                        Writer.WriteLine(mystring)
-                    Next
-                End If
-            Next
-        End If
-        Writer.Close()
-        Writer.Dispose()
+                    End If
+                Next
+            End If
+        Finally
+            Writer.Close()
+            Writer.Dispose()
+        End Try
     End Sub
 
     Private Sub txtFrieghtCharge_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFreightCharge.KeyPress
