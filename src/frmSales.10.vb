@@ -67,9 +67,9 @@ Partial Public Class frmSales
             Dim dt As DataTable = obj.GetDataTable(sql, False)
             For Each dr As DataRow In dt.Rows
                 Try
-                    ' The aggregate gives one row. The absolute value is used, so a net debit also
-                    ' counts as an outstanding balance.
-                    If Not IsDBNull(dr("Balance")) Then TotalBalance += Math.Abs(Val(dr("Balance")))
+                    ' The aggregate gives one row. A negative balance is an advance and lowers the
+                    ' outstanding balance.
+                    If Not IsDBNull(dr("Balance")) Then TotalBalance += Val(dr("Balance"))
                 Catch ex As Exception
                 End Try
             Next
@@ -89,8 +89,11 @@ Partial Public Class frmSales
                 Dim FirstInvDate As Date
                 Dim Found As Boolean
                 For Each dr As DataRow In dt.Rows
-                    If Not IsDBNull(dr("InvDate")) Then FirstInvDate = Convert.ToDateTime(dr("InvDate"))
                     Found = True
+                    If Not IsDBNull(dr("InvDate")) Then
+                        FirstInvDate = Convert.ToDateTime(dr("InvDate"))
+                        Exit For
+                    End If
                 Next
                 If Found Then
                     ' Days are counted to the login date, not the invoice date on screen. A gap
@@ -156,7 +159,7 @@ Partial Public Class frmSales
     End Sub
     Public Sub Scheme()
         'GET DATA
-        Dim Sql As String = "SELECT [VchId],[BillAmt],[DiscountPer],[SchemeType] FROM [tblScheme] WHERE [Active]='True' AND [FromDate]<='" & dtpDate.Value.Date & "' AND [ToDate]>='" & dtpDate.Value & "'"
+        Dim Sql As String = "SELECT [VchId],[BillAmt],[DiscountPer],[SchemeType] FROM [tblScheme] WHERE [Active]='True' AND [FromDate]<='" & dtpDate.Value.Date & "' AND [ToDate]>='" & dtpDate.Value.Date & "'"
         Dim dt As DataTable = obj.GetDataTable(Sql, False)
         Dim dr As DataRow
         Dim BillAmt, DiscountPer As Double

@@ -120,11 +120,15 @@ Public Class SalesTests
     End Sub
 
     <Fact>
-    Public Sub Credit_bill_to_a_customer_chosen_through_the_party_search_posts_the_bill_to_the_customer()
+    Public Sub Credit_bill_to_a_customer_chosen_through_the_party_search_posts_the_bill_to_the_customer_within_the_credit_limit()
+        SetSettings("CreditManager", "True")
         Dim f As frmSales = OpenBill()
         SeedItem("CREDA", 200, 0, "CRA")
         Dim lid As Integer = Db.GetMaxID("[LedgerID]", "[tblLedger]")
-        Db.ExecuteQuery("INSERT INTO [tblLedger]([LedgerID],[LedgerName],[AliasName],[AccountGroup],[AccountGroupID],[Type],[State],[CreditLimit],[CreditDays],[DiscountPer],[Active]) VALUES(" & lid & ",'SHAH TRADERS','SHAH TRADERS','CUSTOMER',10,'Dr','Kerala - 32',0,0,0,'True')")
+        Db.ExecuteQuery("INSERT INTO [tblLedger]([LedgerID],[LedgerName],[AliasName],[AccountGroup],[AccountGroupID],[Type],[State],[CreditLimit],[CreditDays],[DiscountPer],[Active]) VALUES(" & lid & ",'SHAH TRADERS','SHAH TRADERS','CUSTOMER',10,'Dr','Kerala - 32',500,0,0,'True')")
+        ' An advance of 300 from the customer leaves room for this bill of 400 under the
+        ' limit of 500.
+        Db.ExecuteQuery("INSERT INTO [tblAccounts]([AccountID],[TrType],[DrLID],[CrLID],[AmountC],[AmountD]) VALUES(" & Db.GetMaxID("[AccountID]", "[tblAccounts]") & ",'Receipt',3," & lid & ",0,300)")
         Typing.Type(f.txtParty, "S")
         Dim s As frmPartySearch = Trader.My.MyProject.Forms.frmPartySearch
         s.txtSearch.Text = "SHAH"
@@ -137,6 +141,7 @@ Public Class SalesTests
         Assert.Equal(lid, Db.GetID("SELECT [LedgerId] FROM [tblSales] WHERE [MOP]='Credit' AND [InvId]=" & id))
         Assert.Equal(400.0, Posted(id, "[DrLID]=" & lid))
         Assert.Equal(-400.0, Posted(id, "[DrLID]=5"))
+        SetSettings("CreditManager", "False")
     End Sub
 
     <Fact>
