@@ -50,12 +50,16 @@ Partial Public Class frmSales
         For Each Drow In DsLedger.Tables(0).Rows
             cboState.Text = Drow.Item("State").ToString
             PartyGSTIN = Drow.Item("GSTIN").ToString
-            ' A zero discount leaves the current discount fields as they were rather than clearing
-            ' them.
+            ' A zero discount clears the discount a previous party set, and keeps one that was
+            ' typed.
             If Val(Drow.Item("DiscountPer")) <> 0 Then
                 txtDisPer.Text = Val(Drow.Item("DiscountPer"))
                 chkPartyDiscount.Checked = True
                 lblPartyDisPer.Text = Val(Drow.Item("DiscountPer"))
+            Else
+                If chkPartyDiscount.Checked Then txtDisPer.Text = 0
+                chkPartyDiscount.Checked = False
+                lblPartyDisPer.Text = 0
             End If
             cboPriceList.Text = Drow.Item("PriceList").ToString
             txtAddress.Text = Drow.Item("Address").ToString
@@ -171,7 +175,11 @@ Partial Public Class frmSales
         Dim _RowCount As Integer
         ' The amount is converted to a percentage of gross. For example, 50 on a gross of 1000
         ' gives 5.00. That percentage then replaces every row's own discount.
-        DiscountPerc = Math.Round(Val(txtInvDiscount.Text) * 100 / Val(lblGrossAmt.Text), 2).ToString("0.00")
+        If Val(lblGrossAmt.Text) = 0 Then
+            DiscountPerc = 0
+        Else
+            DiscountPerc = Math.Round(Val(txtInvDiscount.Text) * 100 / Val(lblGrossAmt.Text), 2).ToString("0.00")
+        End If
         txtInvDisPer.Text = DiscountPerc
         _RowCount = grd.Rows - 2
         Dim i As Integer

@@ -183,8 +183,9 @@ Partial Public Class frmStockJournal
     End Sub
     Private Sub txtInvDiscount_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInvDiscount.KeyUp
         ' An amount becomes a percent of gross, e.g. 50 on 1000 gives 5.00. A zero or blank gross
-        ' is divided in Double, giving no finite percent rather than an exception.
-        Dim invDisper As Double = Math.Round(Val(txtInvDiscount.Text) * 100 / Val(lblGrossAmt.Text), 2).ToString("0.00")
+        ' gives 0.
+        Dim invDisper As Double = 0
+        If Val(lblGrossAmt.Text) <> 0 Then invDisper = Math.Round(Val(txtInvDiscount.Text) * 100 / Val(lblGrossAmt.Text), 2).ToString("0.00")
         txtInvDisPer.Text = invDisper
         ' Row 0 and the last grid row are left untouched.
         For i = 1 To grd.Rows - 2
