@@ -74,7 +74,9 @@ Partial Public Class frmPurchase
     End Sub
 
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+        Dim Moved As Boolean = False
         If RowIndex < dtVoucher.Rows.Count - 1 Then
+            Moved = True
             RowIndex += 1
             txt.Text = dtVoucher.Rows(RowIndex)(1).ToString
             txt.Tag = dtVoucher.Rows(RowIndex)(0).ToString
@@ -83,10 +85,10 @@ Partial Public Class frmPurchase
             blnBind = True
         End If
         ' Reaching the last voucher row clears the screen for a new bill, after that row has been
-        ' loaded.
+        ' loaded. Next on the new bill itself keeps what was entered.
         If RowIndex = dtVoucher.Rows.Count - 1 Then
             EditMode = False
-            NewEntry()
+            If Moved Then NewEntry()
         Else
             EditMode = True
         End If

@@ -232,7 +232,9 @@ Partial Public Class frmSales
         SOP = False
     End Sub
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
+        Dim Moved As Boolean = False
         If RowIndex < dtVoucher.Rows.Count - 1 Then
+            Moved = True
             RowIndex += 1
             txt.Text = dtVoucher.Rows(RowIndex).Item(1).ToString
             txt.Tag = dtVoucher.Rows(RowIndex).Item(0).ToString
@@ -243,7 +245,7 @@ Partial Public Class frmSales
         ' NewEntry and leaves EditMode false; every other index is an edit of a saved voucher.
         If RowIndex = dtVoucher.Rows.Count - 1 Then
             EditMode = False
-            NewEntry()
+            If Moved Then NewEntry()
         Else
             EditMode = True
         End If

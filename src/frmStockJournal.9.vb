@@ -255,7 +255,9 @@ Partial Public Class frmStockJournal
     ''' Column 1 of dtVoucher is the voucher number and column 0 is its id.
     ''' </summary>
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+        Dim Moved As Boolean = False
         If RowIndex < dtVoucher.Rows.Count - 1 Then
+            Moved = True
             RowIndex = RowIndex + 1
             txt.Text = dtVoucher.Rows(RowIndex).Item(1).ToString
             txt.Tag = dtVoucher.Rows(RowIndex).Item(0).ToString
@@ -263,10 +265,10 @@ Partial Public Class frmStockJournal
             LoadData(txt.Tag)
         End If
         ' Reaching the last index clears the screen for a new entry; every other index is opened
-        ' for editing.
+        ' for editing. Next on the new entry itself keeps what was entered.
         If RowIndex = dtVoucher.Rows.Count - 1 Then
             EditMode = False
-            NewEntry()
+            If Moved Then NewEntry()
         Else
             EditMode = True
         End If
