@@ -120,7 +120,7 @@ Partial Public Class frmSales
         dtBankList = SQL.GetDataTable("SELECT [LedgerID],[LedgerName] FROM [tblLedger] WHERE [AccountGroupID]=16")
         AccessControl()
         For Each prt As String In PrinterSettings.InstalledPrinters
-            cboPrinter.Items.Add(prt)
+            Me.Invoke(New MethodInvoker(Sub() cboPrinter.Items.Add(prt)))
         Next
     End Sub
     Private Sub bw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
