@@ -78,12 +78,14 @@ Partial Public Class frmSales
                     MsgBox("Network failure !!!; Check your network cable or Wi-Fi", MsgBoxStyle.Exclamation)
                     Me.Close()
                     Me.Dispose()
+                    Exit Sub
                 End If
                 Dim CT As New CT
                 If CT.ServerTest() = False Then
                     MsgBox("Server is not Responding !!!" & vbNewLine & "1.Check your Network (Cable or Wi-Fi)" & vbNewLine & "2.Check your Server Computer is Active" & vbNewLine & "3.Make sure SQL Server is running", MsgBoxStyle.Information)
                     Me.Close()
                     Me.Dispose()
+                    Exit Sub
                 End If
             End If
 
