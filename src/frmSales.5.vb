@@ -326,7 +326,7 @@ Partial Public Class frmSales
 
     ''' <summary>
     ''' Fills a grid row after a combo pick: the item for column 3, prices and stock for a batch
-    ''' (column 5) or unit change. Exceptions end the handler silently, and cells written before the
+    ''' (column 5) or unit change. Exceptions end the handler with a message, and cells written before the
     ''' failure keep their values.
     ''' </summary>
     Public Sub grd_ComboClick(Sender As Object, e As FlexCell.Grid.ComboClickEventArgs) Handles grd.ComboClick
@@ -335,7 +335,7 @@ Partial Public Class frmSales
                 Dim ItemId As Integer
                 With grd
                     ' Reads the item id from the picked ValueDescriptionPair. A pick with no
-                    ' selected index throws and is swallowed by the outer catch.
+                    ' selected index throws and is caught by the outer catch.
                     ItemId = CType(.ComboBox(3).Items(.ComboBox(3).SelectedIndex), ValueDescriptionPair).Value
                     ItemLoad(ItemId)
                 End With
@@ -392,13 +392,13 @@ Partial Public Class frmSales
                 grd.Cell(R, 8).SetFocus()
             End If
 
-            ' A unit change reprices the row like a batch pick, but it does not apply SURate or
-            ' SUMRP, refresh the expiry date or move focus.
+            ' A unit change reprices the row like a batch pick, but it does not refresh the
+            ' expiry date or move focus.
             If grd.ActiveCell.Col = Unt Then
                 Dim R As Integer
                 R = grd.ActiveCell.Row
                 Dim SqlStr As String
-                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'"
+                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit],[tblBatch].[SURate],[tblBatch].[SUMRP] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'"
                 Dim Ds As DataSet
                 Ds = obj.ExcuteSelectQuery(SqlStr, False)
                 For Each dr As DataRow In Ds.Tables(0).Rows
@@ -415,13 +415,17 @@ Partial Public Class frmSales
                         grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 11).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 12).Text = Math.Round(Val(dr.Item("CRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
+                        If GSalesUnitPrice Then
+                            If Val(dr.Item("SURate")) <> 0 Then grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SURate")), GPriceRound).ToString(FixPFormat)
+                            If Val(dr.Item("SUMRP")) <> 0 Then grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("SUMRP")), GPriceRound).ToString(FixPFormat)
+                        End If
                         lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
                     End If
                     Calculation(R)
                 Next
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
 
     End Sub
