@@ -11,7 +11,7 @@ Partial Public Class frmSales
         Dim dtableDataList As DataSet
         Dim objRow, ItemRow, DataListRow, TaxTypeRow As DataRow
         Try
-            sSql = "SELECT [ItemCode],[ItemName],[HSNCode],[Unit],[MRP],[SRate],[PRate],[CRate],[SIncl],[PIncl],[IGST],[SGST],[CGST],[Cess],[Expiry],[ItemType],[SaleUnit],[CRatio],[CommPer],[MinRate],[PRS],[DiscountPer],[Mnf],[SURate],[SUMRP],[Bundle],[Composition] FROM [tblItemMaster] WHERE [tblItemMaster].[ItemID]=" & ItemID
+            sSql = "SELECT [ItemCode],[ItemName],[HSNCode],[Unit],[MRP],[SRate],[PRate],[CRate],[SIncl],[PIncl],[IGST],[SGST],[CGST],[Cess],[Expiry],[ItemType],[SaleUnit],[CRatio],[CommPer],[MinRate],[PRS],[DiscountPer],[Mnf],[MnfID],[SURate],[SUMRP],[Bundle],[Composition] FROM [tblItemMaster] WHERE [tblItemMaster].[ItemID]=" & ItemID
             dtableSales = obj.GetDataTable(sSql, False)
             For Each objRow In dtableSales.Rows
                 grd.Cell(index, 2).Text = ItemID.ToString
@@ -44,6 +44,7 @@ Partial Public Class frmSales
                 grd.Cell(index, 20).Text = 0
                 grd.Cell(index, 22).Text = 0
                 grd.Cell(index, 34).Text = 0
+                grd.Cell(index, 26).Text = 0
                 If chkTax.Checked = True Then
                     grd.Cell(index, 34).Text = objRow("IGST").ToString
                     ' A party in the company's own state gets CGST plus SGST. Any other state gets
@@ -139,7 +140,7 @@ Partial Public Class frmSales
                 If GMnfDiscount = True Then
                     Dim dsCombo As DataSet
                     Dim ComboRow As DataRow
-                    dsCombo = obj.ExcuteSelectQuery("SELECT [DisPer] FROM [tblMnfDiscount] WHERE [MnfID]=" & objRow("MnfID").ToString & " AND [LID]=" & Val(txtParty.Tag), False)
+                    dsCombo = obj.ExcuteSelectQuery("SELECT [DisPer] FROM [tblMnfDiscount] WHERE [MnfID]=" & Val(objRow("MnfID").ToString) & " AND [LID]=" & Val(txtParty.Tag), False)
                     For Each ComboRow In dsCombo.Tables(0).Rows
                         grd.Cell(index, 15).Text = ComboRow("DisPer").ToString
                     Next
@@ -155,7 +156,7 @@ Partial Public Class frmSales
                 End If
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
