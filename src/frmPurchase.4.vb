@@ -286,9 +286,10 @@ Partial Public Class frmPurchase
         grd.Cell(e, DisAmt).Text = Round(Val(grd.Cell(e, GroAmt).Text) * (Val(grd.Cell(e, DisPer).Text) / 100), GCurrencyRound).ToString("0.00")
     End Sub
     ''' <summary>
-    ''' Example: 50 off a gross of 1000 gives 5.00. A zero gross gives Infinity or NaN.
+    ''' Example: 50 off a gross of 1000 gives 5.00. A zero gross leaves the percent as it is.
     ''' </summary>
     Sub CalculateRevDis(ByVal e As Integer)
+        If Val(grd.Cell(e, GroAmt).Text) = 0 Then Exit Sub
         grd.Cell(e, DisPer).Text = Round(Val(grd.Cell(e, DisAmt).Text) * 100 / Val(grd.Cell(e, GroAmt).Text), GCurrencyRound).ToString("0.00")
     End Sub
     Sub Calculation(ByVal e As Integer)

@@ -132,6 +132,7 @@ Partial Public Class frmSales
     End Sub
     Public Sub CalculateRevDis(ByVal e As Integer)
         ' Inverse of CalculateDisPer: a discount of 50 on a gross of 1000 gives 5.00.
+        If Val(grd.Cell(e, groAmt).Text) = 0 Then Exit Sub
         grd.Cell(e, DisPer).Text = Math.Round(Val(grd.Cell(e, 16).Text) * 100 / Val(grd.Cell(e, groAmt).Text), mdlMain.GCurrencyRound).ToString("0.00")
     End Sub
     Public Sub Calculation(ByVal e As Integer)
