@@ -333,7 +333,7 @@ Partial Public Class frmSales
                 BillDate = BillDate.AddMinutes(Now.Minute)
                 BillDate = BillDate.AddSeconds(Now.Second)
                 Query = "UPDATE [tblSales] SET " & _
-                            "[InvDate] ='" & BillDate & "'," & _
+                            "[InvDate] ='" & BillDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'," & _
                             "[MOP] ='" & Replace(cboMOP.Text, "'", "''") & "'," & _
                             "[TaxType] ='" & Tax & "'," & _
                             "[TaxMode]='" & Replace(cboTaxMode.Text, "'", "''") & "'," & _
@@ -537,6 +537,7 @@ Partial Public Class frmSales
                         ' types get no stock history.
                         If grd.Cell(i, ItTp).Text = "STOCK ITEM" Or Trim(grd.Cell(i, ItTp).Text) = "" Then
                             Dim SQty As Double = Val(grd.Cell(i, 8).Text)
+                            Dim SFree As Double = Val(grd.Cell(i, 9).Text)
                             Dim SPRate As Double = Val(grd.Cell(i, PRat).Text)
                             Dim SCRate As Double = Val(grd.Cell(i, CRat).Text)
                             Dim SSRate As Double = Val(grd.Cell(i, Rat).Text)
@@ -549,6 +550,7 @@ Partial Public Class frmSales
                             If GSalesUnit = True Then
                                 If grd.Cell(i, Unt).Text = grd.Cell(i, SUnt).Text Then
                                     SQty = Val(grd.Cell(i, 8).Text) / Val(grd.Cell(i, Pak).Text)
+                                    SFree = Val(grd.Cell(i, 9).Text) / Val(grd.Cell(i, Pak).Text)
                                     SPRate = Val(grd.Cell(i, PRat).Text) * Val(grd.Cell(i, Pak).Text)
                                     SCRate = Val(grd.Cell(i, CRat).Text) * Val(grd.Cell(i, Pak).Text)
                                     SSRate = Val(grd.Cell(i, Rat).Text) * Val(grd.Cell(i, Pak).Text)
@@ -561,7 +563,7 @@ Partial Public Class frmSales
                                      "[QtyOut],[FreeQtyOut],[PRate],[SRate],[CRate],[MRP],[CostCenterId],[PValue],[Pack])" & _
                                      "VALUES (" & StckHisId & "," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "','" & dtpDate.Value.Date & "'," & InvId & "," & Val(grd.Cell(i, 2).Text) & "," & _
                                      Val(grd.Cell(i, 1).Text) & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "','" & Replace(grd.Cell(i, 5).Text, "'", "''") & "','" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," & SQty & "," & _
-                                     Val(grd.Cell(i, 9).Text) & "," & SPRate & "," & SSRate & "," & SCRate & "," & SMRP & "," & CostCentreId & "," & _
+                                     SFree & "," & SPRate & "," & SSRate & "," & SCRate & "," & SMRP & "," & CostCentreId & "," & _
                                      SQty * SPRate & "," & Val(grd.Cell(i, Pak).Text) & ")"
                             strSql = strSql & Query & vbCrLf
                             StckHisId = StckHisId + 1
