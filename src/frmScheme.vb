@@ -98,8 +98,14 @@ Public Class frmScheme
             ' The scheme type is set before the items are loaded, because choosing "Bill" fires
             ' SelectedIndexChanged, which resets the grid.
             cboSchemeType.Text = dr("SchemeType").ToString
-            dtpStartDate.Value = CDate(dr("FromDate").ToString)
-            dtpEndDate.Value = CDate(dr("ToDate").ToString)
+            Dim FromDate As Date = CDate(dr("FromDate").ToString)
+            Dim ToDate As Date = CDate(dr("ToDate").ToString)
+            If FromDate < dtpStartDate.MinDate Then dtpStartDate.MinDate = FromDate
+            If FromDate > dtpStartDate.MaxDate Then dtpStartDate.MaxDate = FromDate
+            dtpStartDate.Value = FromDate
+            If ToDate < dtpEndDate.MinDate Then dtpEndDate.MinDate = ToDate
+            If ToDate > dtpEndDate.MaxDate Then dtpEndDate.MaxDate = ToDate
+            dtpEndDate.Value = ToDate
             txtBillAmt.Text = dr("BillAmt").ToString
             txtDiscountPer.Text = dr("DiscountPer").ToString
             chkActive.Checked = CBool(dr("Active").ToString)
@@ -194,15 +200,15 @@ Public Class frmScheme
                         & "','" & cboSchemeType.Text & "'," & Val(txtBillAmt.Text) & "," & Val(txtDiscountPer.Text) _
                         & ",'" & chkActive.Checked & "'," & UserID & ",'" & Date.Now & "')"
             End If
-            ' Any statement that affects no rows marks the save as failed, and every statement of
-            ' this save is rolled back together.
+            ' Any update or insert that affects no rows marks the save as failed, and every
+            ' statement of this save is rolled back together.
             If obj.ExecuteQuery(Query) = 0 Then blnerror = True
 
             If EditMode = True Then
                 ' Saved items are deleted and re-inserted from the grid, so SlNo is renumbered
                 ' 1..n in the current grid order.
                 Query = "DELETE FROM [tblSchemeItems] WHERE [VchId]=" & Id
-                If obj.ExecuteQuery(Query) = 0 Then blnerror = True
+                obj.ExecuteQuery(Query)
             End If
 
             If cboSchemeType.Text = "Item" Then
@@ -221,6 +227,9 @@ Public Class frmScheme
                 Trans.Commit()
             Else
                 Trans.Rollback()
+                Me.Cursor = Cursors.Default
+                MsgBox("Scheme could not be saved", MsgBoxStyle.Information)
+                Exit Sub
             End If
 
             ' An edit closes the form after saving; a new entry resets the form for the next
@@ -233,6 +242,11 @@ Public Class frmScheme
             NewEntry()
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Try
+                Trans.Rollback()
+            Catch
+            End Try
+            Me.Cursor = Cursors.Default
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
     End Sub
