@@ -526,16 +526,25 @@ Partial Public Class frmStockJournal
 
         ' Loads the salesman list and the installed printer names off the UI thread.
         dtSalesMan = SQL.GetDataTable("SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'")
+        Dim Printers As New List(Of String)
         For Each sPKTsize As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-            cboPrinter.Items.Add(sPKTsize)
+            Printers.Add(sPKTsize)
         Next
+        e.Result = Printers
     End Sub
 
     Private Sub bw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
         Try
             Dim s As String
 
-            s = e.Error.Message
+            If e.Error IsNot Nothing Then
+                s = e.Error.Message
+                MsgBox(s, vbInformation)
+            Else
+                For Each sPKTsize As String In CType(e.Result, List(Of String))
+                    cboPrinter.Items.Add(sPKTsize)
+                Next
+            End If
 
         Catch ex As Exception
 
