@@ -38,7 +38,7 @@ Partial Public Class frmStockJournal
 
         ' The loaded flag is set only once dtSalesMan has rows, so until then every dropdown
         ' clears and rebuilds the list.
-        If dtSalesMan.Rows.Count > 0 Then
+        If flgSalesManLoad = False AndAlso dtSalesMan.Rows.Count > 0 Then
             flgSalesManLoad = True
             ' In edit mode the voucher's own salesman text is kept instead of the saved default.
             If EditMode Then
