@@ -139,6 +139,7 @@ Partial Public Class frmStockJournal
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub PriceListLoad(ByVal index As Integer, ByVal ItemID As Integer)
@@ -209,7 +210,7 @@ Partial Public Class frmStockJournal
                 If Base = "Based on S.Rate" Then
                     ' Unlike PriceListLoad, the markup base here is the batch's SRate rather than
                     ' the item master's.
-                    dt = obj.GetDataTable("SELECT [SRate] FROM [tblBatch] WHERE [BatchCode]='" & Replace(grd.Cell(index, 5).Text, "'", "''") & "'", False)
+                    dt = obj.GetDataTable("SELECT [SRate] FROM [tblBatch] WHERE [ItemID]=" & ItemID & " AND [BatchCode]='" & Replace(grd.Cell(index, 5).Text, "'", "''") & "'", False)
                     For Each dr As DataRow In dt.Rows
                         grd.Cell(index, Rat).Text = dr("SRate").ToString
                     Next
@@ -295,7 +296,9 @@ Partial Public Class frmStockJournal
     Sub CalculateRevDis(ByVal e As Integer)
         ' This is the inverse of CalculateDisPer. For example, DisAmt 50 on GroAmt 500 gives
         ' 10.00.
-        grd.Cell(e, DisPer).Text = Math.Round(Val(grd.Cell(e, DisAmt).Text) * 100 / Val(grd.Cell(e, GroAmt).Text), GCurrencyRound).ToString("0.00")
+        If Val(grd.Cell(e, GroAmt).Text) <> 0 Then
+            grd.Cell(e, DisPer).Text = Math.Round(Val(grd.Cell(e, DisAmt).Text) * 100 / Val(grd.Cell(e, GroAmt).Text), GCurrencyRound).ToString("0.00")
+        End If
     End Sub
     Sub StockAdjust(ByVal e As Integer)
         ' The difference is rounded to GQtyRound before the sign test, so a tiny floating
