@@ -187,7 +187,7 @@ Partial Public Class frmStockJournal
                 & "[MOP] ='" & Replace(cboMOP.Text, "'", "''") & "',[CGSTAmt]=" & Val(lblCGSTAmt.Text) & "," _
                 & "[SGSTAmt]=" & Val(lblSGSTAmt.Text) & ",[IGSTAmt]=" & Val(lblIGSTAmt.Text) & ",[CessAmt]=" & Val(lblCessAmt.Text) & ",[TaxAmt] =" & Val(lblTaxAmt.Text) & ",[TaxType] = '" & Replace(cboTaxType.Text, "'", "''") & "',[TaxMode]='<NA>',[Narration] ='" & Replace(txtNarration.Text, "'", "''") & "',[SalesManID] =" & CType(cboSalesMan.SelectedItem, ValueDescriptionPair).Value & ",[SalesMan] ='" & Replace(cboSalesMan.Text, "'", "''") & "',[CostCenterId]=" & CCenterID & ",[CostCenter]='" & Replace(CCenterName, "'", "''") & "',"
                 sql = sql & "[DiscountPer]=" & Val(txtDiscountPer.Text) & ",[Discount] =" & Val(txtDiscount.Text) & ",[Taxable] =" & Val(lblTaxableAmt.Text) & "" _
-                & ",[NonTaxable]=" & Val(lblNonTaxAmt.Text) & ",[iDiscount]=" & lblItemDiscount.Text & ",[NetAmt]=" & Val(lblNetAmt.Text) & ",[RoundOff] =" & Val(txtRoundOff.Text) & ",[InvDisPer]=" & Val(txtInvDisPer.Text) & ",[InvDiscount]=" & Val(txtInvDiscount.Text) & ",[BillAmt] =" & Val(lblTotal.Text) & " WHERE [VchID] =" & RetID
+                & ",[NonTaxable]=" & Val(lblNonTaxAmt.Text) & ",[iDiscount]=" & Val(lblItemDiscount.Text) & ",[NetAmt]=" & Val(lblNetAmt.Text) & ",[RoundOff] =" & Val(txtRoundOff.Text) & ",[InvDisPer]=" & Val(txtInvDisPer.Text) & ",[InvDiscount]=" & Val(txtInvDiscount.Text) & ",[BillAmt] =" & Val(lblTotal.Text) & " WHERE [VchID] =" & RetID
                 ' Statements are only appended to strSql here. Nothing reaches the database until
                 ' the single SQLBulkQuery call further down.
                 strSql = strSql & sql & vbCrLf
