@@ -262,7 +262,7 @@ Partial Public Class frmStockJournal
     Private Sub txtParty_KeyUp(sender As Object, e As KeyEventArgs) Handles txtParty.KeyUp
         ' With GPartySearch on, sales returns open the customer search only on F7, with no
         ' starting character.
-        If VchType = "SalesReturn" Then
+        If ParentVoucher = "SalesReturn" Then
             If GPartySearch Then
                 If e.KeyData = Keys.F7 Then
                     frmPartySearch.MdiParent = Me.MdiParent

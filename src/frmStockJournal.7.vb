@@ -17,7 +17,7 @@ Partial Public Class frmStockJournal
     End Sub
     ''' <summary>
     ''' The party box's Tag holds the ledger id. F3 opens a new-party dialog, chosen by
-    ''' ParentVoucher. F4 edits the current party, chosen by VchType.
+    ''' ParentVoucher. F4 edits the current party, chosen by ParentVoucher.
     ''' </summary>
     Private Sub txtParty_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtParty.KeyDown
         If e.KeyCode = Keys.F3 Then
@@ -40,7 +40,7 @@ Partial Public Class frmStockJournal
             End Try
             If LID <> 0 Then
                 Dim Obj As New frmParty
-                If VchType = "SalesReturn" Then
+                If ParentVoucher = "SalesReturn" Then
                     Obj.LoadWindow("Customer", True, LID, True, Me)
                 Else
                     Obj.LoadWindow("Supplier", True, LID, True, Me)
