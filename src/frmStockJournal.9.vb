@@ -215,7 +215,7 @@ Partial Public Class frmStockJournal
             SFlag = True
 
             ' Items without expiry get their expiry cell locked.
-            If dr("Expiry").ToString = "False" Then grd.Cell(grd.ActiveCell.Row, 6).Locked = True
+            If dr("Expiry").ToString = "False" Then grd.Cell(i, 6).Locked = True
 
         Next
 
