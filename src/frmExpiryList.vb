@@ -121,7 +121,7 @@ Public Class frmExpiryList
         Else
             'Supplier
             lstSUPP.Insert(0, New KeyValuePair(Of String, String)("0", "<ALL>"))
-            cboSupplier.DataSource = New BindingSource(lstSUPP, Nothing)
+            cboSupplier.DataSource = New BindingSource(New List(Of KeyValuePair(Of String, String))(lstSUPP), Nothing)
             cboSupplier.DisplayMember = "Value"
             cboSupplier.ValueMember = "Key"
             ' The <ALL> entry (key 0) is removed again so lstSUPP keeps its earlier contents.

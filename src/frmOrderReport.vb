@@ -349,6 +349,7 @@ Public Class frmOrderReport
     Private Sub bw_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
         Try
             Dim str As String = e.Error.Message
+            MsgBox(str, MsgBoxStyle.Information)
         Catch ex As Exception
         End Try
     End Sub

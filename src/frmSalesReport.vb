@@ -1376,7 +1376,7 @@ Public Class frmSalesReport
             ' after binding so the shared list is left as it was. btnShow_Click tests the combo's
             ' Text for "<ALL>", not the key.
             lstCUST.Insert(0, New KeyValuePair(Of String, String)("0", "<ALL>"))
-            cboCustomer.DataSource = New BindingSource(lstCUST, Nothing)
+            cboCustomer.DataSource = New BindingSource(New List(Of KeyValuePair(Of String, String))(lstCUST), Nothing)
             cboCustomer.DisplayMember = "Value"
             cboCustomer.ValueMember = "Key"
             lstCUST.RemoveAt(0)
@@ -1408,7 +1408,7 @@ Public Class frmSalesReport
             ' Same placeholder pattern as lstCUST. "<ALL>" with key "0" sits first in the item
             ' list while cboItem is bound, then comes out of the shared lstIM.
             lstIM.Insert(0, New KeyValuePair(Of String, String)("0", "<ALL>"))
-            cboItem.DataSource = New BindingSource(lstIM, Nothing)
+            cboItem.DataSource = New BindingSource(New List(Of KeyValuePair(Of String, String))(lstIM), Nothing)
             cboItem.DisplayMember = "Value"
             cboItem.ValueMember = "Key"
             lstIM.RemoveAt(0)
@@ -1433,11 +1433,12 @@ Public Class frmSalesReport
     ''' <summary>
     ''' Reading e.Error.Message throws a NullReferenceException when the work finished without
     ''' error, and the empty Catch absorbs that. An exception raised inside AccessControl also ends
-    ''' here, and it is not shown to the user.
+    ''' here, and it is shown to the user.
     ''' </summary>
     Private Sub bw_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
         Try
             Dim sTemp As String = e.Error.Message
+            MsgBox(sTemp, MsgBoxStyle.Information)
         Catch ex As Exception
         End Try
     End Sub

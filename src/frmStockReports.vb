@@ -83,6 +83,7 @@ Public Class frmStockReports
         ' consolidated nodes unlock it, so value and movement reports always run from the year
         ' start.
         dtpFrom.Enabled = False : dtpFrom.Value = FyStartDate
+        cboSupplier.Visible = False
         Select Case sNodeName
             Case "StockCategory"
                 dtpFrom.Enabled = True
@@ -666,7 +667,7 @@ Public Class frmStockReports
         ' "<ALL>" is put into the shared lstSUPP only for the binding and is taken out again
         ' afterwards, so lstSUPP is left as it was found.
         lstSUPP.Insert(0, New KeyValuePair(Of String, String)("0", "<ALL>"))
-        cboSupplier.DataSource = New BindingSource(lstSUPP, Nothing)
+        cboSupplier.DataSource = New BindingSource(New List(Of KeyValuePair(Of String, String))(lstSUPP), Nothing)
         cboSupplier.DisplayMember = "Value"
         cboSupplier.ValueMember = "Key"
         lstSUPP.RemoveAt(0)
@@ -674,11 +675,12 @@ Public Class frmStockReports
 
     ''' <summary>
     ''' e.Error is Nothing after a run without errors, and reading its Message then throws and is
-    ''' caught. Any error from AccessControl ends here and is not shown to the user.
+    ''' caught. Any error from AccessControl ends here and is shown to the user.
     ''' </summary>
     Private Sub bw_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
         Try
             Dim sMsg As String = e.Error.Message
+            MsgBox(sMsg, MsgBoxStyle.Information)
         Catch ex As Exception
 
         End Try

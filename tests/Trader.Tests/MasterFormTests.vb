@@ -76,7 +76,7 @@ Public Class MasterFormTests
     <Fact>
     Public Sub Price_list_saves_the_rates_of_two_items_and_shows_them_again_on_reload()
         Session.EnsureAdmin()
-        Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[SRate],[PRate],[Active]) VALUES(9001,'PL-A','Item A',20,15,'True'),(9002,'PL-B','Item B',10,8,'True')")
+        Db.ExecuteQuery("INSERT INTO [tblItemMaster]([ItemID],[ItemCode],[ItemName],[SRate],[PRate],[Active]) VALUES(9021,'PL-A','Item A',20,15,'True'),(9022,'PL-B','Item B',10,8,'True')")
         Session.Main.PriceListToolStripMenuItem.PerformClick()
         Dim f As frmPriceList = Trader.My.MyProject.Forms.frmPriceList
         Dim row As Func(Of String, Integer) = Function(code) Enumerable.Range(1, f.grd.Rows - 2).First(Function(r) f.grd.Cell(r, frmPriceList.ICo).Text = code)
@@ -100,8 +100,8 @@ Public Class MasterFormTests
         Assert.Equal("9.00", f.grd.Cell(row("PL-B"), frmPriceList.Rat).Text)
         Assert.Equal({"Price Updated"}, MessageBoxes.Answer(Sub() f.btnSave.PerformClick()))
         Assert.Equal(2, Db.GetCount("SELECT COUNT(*) FROM [tblPriceListDetail] WHERE [PriceListID]=" & id))
-        Assert.Equal(18.5, Db.GetAmount("SELECT [Rate] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9001"))
-        Assert.Equal("Item B", Db.GetValue("SELECT [ItemName] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9002 AND [Rate]=9 AND [PRate]=8 AND [SRate]=10"))
+        Assert.Equal(18.5, Db.GetAmount("SELECT [Rate] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9021"))
+        Assert.Equal("Item B", Db.GetValue("SELECT [ItemName] FROM [tblPriceListDetail] WHERE [PriceListID]=" & id & " AND [ItemId]=9022 AND [Rate]=9 AND [PRate]=8 AND [SRate]=10"))
         f.Close()
     End Sub
 
