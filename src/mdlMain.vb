@@ -304,11 +304,11 @@ Module mdlMain
     End Sub
 
     Public Sub SetFocus(ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyCode = Keys.Return Then
+        If e.KeyCode = Keys.Return AndAlso Not e.Shift Then
             SendKeys.Send("{TAB}")
         End If
-        If e.KeyCode = (Keys.Return Or Keys.Shift) Then
-            SendKeys.Send("+{TAB)")
+        If e.KeyCode = Keys.Return AndAlso e.Shift Then
+            SendKeys.Send("+{TAB}")
         End If
 
     End Sub
@@ -409,7 +409,7 @@ Module mdlMain
         nn(19) = "Nineteen"
         tn(2) = "Twenty "
         tn(3) = "Thirty "
-        tn(4) = "Fourty "        'Tens in words  '
+        tn(4) = "Forty "        'Tens in words  '
         tn(5) = "Fifty "
         tn(6) = "Sixty "
         tn(7) = "Seventy "
@@ -478,7 +478,11 @@ Module mdlMain
         num = amt
         num = Format(num, "FIXED")
         If Val(num) > 0 Then
-            all2a = all2a & " " & GRupees & " Only"
+            If Val(Right(num, 2)) > 0 Then
+                all2a = all2a & " Only"
+            Else
+                all2a = all2a & " " & GRupees & " Only"
+            End If
         Else
             all2a = "Zero"
         End If
@@ -503,15 +507,18 @@ Module mdlMain
 
     Public Function GetRegValue(ByVal Section As String, ByVal Key As String)
         Dim oKey As Microsoft.Win32.RegistryKey
-        oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
-        oKey.CreateSubKey("BELMEVEL")
-        oKey.Close()
+        oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\BELMEVEL\" + Section, False)
+        If oKey Is Nothing Then
+            oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
+            oKey.CreateSubKey("BELMEVEL")
+            oKey.Close()
 
-        oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\BELMEVEL", True)
-        oKey.CreateSubKey(Section)
-        oKey.Close()
+            oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\BELMEVEL", True)
+            oKey.CreateSubKey(Section)
+            oKey.Close()
 
-        oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\BELMEVEL\" + Section, True)
+            oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\BELMEVEL\" + Section, True)
+        End If
         Dim val As String = CStr(oKey.GetValue(Key, ""))
         oKey.Close()
         Return val
@@ -537,6 +544,8 @@ Module mdlMain
             For Each dr As DataRow In dtIM.Rows
                 If dr("ItemID") = ItemID Then
                     dr("ItemCode") = ItemCode
+                    Dim n As Integer = ascIM.IndexOf(dr("ItemName").ToString)
+                    If n >= 0 Then ascIM(n) = ItemName
                     dr("ItemName") = ItemName
                     dr("Active") = Active
                 End If
@@ -781,7 +790,7 @@ Module mdlMain
         End If
 
         If obj.Execute("ALTER TABLE [tblBatch] ADD [VchDate] [datetime] NULL,[VchNo] [varchar](20) NULL", False) <> 0 Then
-            obj.Execute("UPDATE [tblBatch] SET [VchDate]='" & Now.Date & "',[VchNo]=''", False)
+            obj.Execute("UPDATE [tblBatch] SET [VchDate]='" & Now.Date.ToString("yyyyMMdd") & "',[VchNo]=''", False)
             f = True
         End If
 

@@ -546,6 +546,9 @@ Public Class Engine
                 If v = "" Then x.Text = "0" : x.Kind = TK.Num
             Case "datetime"
                 Dim d = If(v = "", New DateTime(1900, 1, 1), ParseClientDate(v))
+                ' SQL Server also reads a date column's literal in its unseparated form, yyyyMMdd.
+                Dim u As DateTime
+                If Not d.HasValue AndAlso DateTime.TryParseExact(v, "yyyyMMdd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, u) Then d = u
                 If d.HasValue Then x.Text = "'" & Iso(d.Value) & "'"
             Case ""
                 Dim d = ParseClientDate(v)

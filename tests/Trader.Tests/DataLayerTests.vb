@@ -69,7 +69,7 @@ Public Class DataLayerTests
 
     <Fact>
     Public Sub InWords_spells_rupees_and_paise_as_the_code_builds_them()
-        Assert.Equal("One Thousand Two Hundred Thirty Four Rupees  And Fifty Six Paise  Rupees Only", InWords(1234.56))
+        Assert.Equal("One Thousand Two Hundred Thirty Four Rupees  And Fifty Six Paise  Only", InWords(1234.56))
     End Sub
 
     <Fact>
