@@ -1,4 +1,4 @@
-' Issue 8: the report viewer and the report windows, fed with vouchers saved through the
+' The report viewer and the report windows, fed with vouchers saved through the
 ' program. Each test works on its own day of the year and its own items, so the reports it
 ' reads hold only its vouchers; a test that saves bills logs in afresh, so the feature flags
 ' are as the settings say.
