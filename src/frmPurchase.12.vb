@@ -95,9 +95,7 @@ Partial Public Class frmPurchase
     Private Sub bw_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bw.DoWork
         ' Runs in the background; SalesManLoad reads this table once it has rows.
         dtSalesMan = SQL.GetDataTable("SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'")
-        Dim PkInstalledPrinters As String
-        For Each PkInstalledPrinters In PrinterSettings.InstalledPrinters
-            Dim PrinterName As String = PkInstalledPrinters
+        For Each PrinterName As String In PrinterSettings.InstalledPrinters
             cboPrinter.Invoke(New MethodInvoker(Sub() cboPrinter.Items.Add(PrinterName)))
         Next
     End Sub

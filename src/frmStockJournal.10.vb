@@ -527,8 +527,8 @@ Partial Public Class frmStockJournal
         ' Loads the salesman list and the installed printer names off the UI thread.
         dtSalesMan = SQL.GetDataTable("SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'")
         Dim Printers As New List(Of String)
-        For Each sPKTsize As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-            Printers.Add(sPKTsize)
+        For Each PrinterName As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+            Printers.Add(PrinterName)
         Next
         e.Result = Printers
     End Sub
@@ -541,8 +541,8 @@ Partial Public Class frmStockJournal
                 s = e.Error.Message
                 MsgBox(s, vbInformation)
             Else
-                For Each sPKTsize As String In CType(e.Result, List(Of String))
-                    cboPrinter.Items.Add(sPKTsize)
+                For Each PrinterName As String In CType(e.Result, List(Of String))
+                    cboPrinter.Items.Add(PrinterName)
                 Next
             End If
 
