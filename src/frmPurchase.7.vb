@@ -87,7 +87,7 @@ Partial Public Class frmPurchase
     Private Sub txtNarration_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNarration.KeyDown
         SetFocus(e)
     End Sub
-    Private Sub frmStockJournal_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmPurchase_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Skipped while minimized.
         If WindowState <> FormWindowState.Minimized Then
             Dim ExpandLeft As Integer = 0
