@@ -356,21 +356,21 @@ Partial Public Class frmSales
                 For Each dr As DataRow In Ds.Tables(0).Rows
                     ' The conversion ratio must be written before the sale-unit branch, because
                     ' that branch divides by column 40, which is this same Pak cell.
-                    grd.Cell(R, Pak).Text = CStr(dr.Item("CRatio").ToString())
+                    grd.Cell(R, Pak).Text = dr.Item("CRatio").ToString()
                     ' The base unit takes the batch prices unchanged, and stock is the plain sum
                     ' of in, out and free quantities for the selected cost center.
-                    If CStr(dr.Item("Unit").ToString()) = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = CStr(dr.Item("SRate").ToString())
-                        grd.Cell(R, 7).Text = CStr(dr.Item("MRP").ToString())
-                        grd.Cell(R, 11).Text = CStr(dr.Item("PRate").ToString())
-                        grd.Cell(R, 12).Text = CStr(dr.Item("CRate").ToString())
+                    If dr.Item("Unit").ToString() = grd.Cell(R, Unt).Text Then
+                        grd.Cell(R, 13).Text = dr.Item("SRate").ToString()
+                        grd.Cell(R, 7).Text = dr.Item("MRP").ToString()
+                        grd.Cell(R, 11).Text = dr.Item("PRate").ToString()
+                        grd.Cell(R, 12).Text = dr.Item("CRate").ToString()
                         lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
                     End If
                     ' The sale unit divides each base price by the ratio, e.g. SRate 120 with
                     ' CRatio 12 gives 10.00. If unit and sale unit are the same text, both
                     ' branches run and this one wins. If the cell matches neither, prices stay as
                     ' they were but the ratio, expiry and Calculation still update.
-                    If CStr(dr.Item("SaleUnit").ToString()) = grd.Cell(R, Unt).Text Then
+                    If dr.Item("SaleUnit").ToString() = grd.Cell(R, Unt).Text Then
                         grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 11).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
@@ -385,7 +385,7 @@ Partial Public Class frmSales
                         ' multiplied by its Pack.
                         lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
                     End If
-                    grd.Cell(R, 6).Text = CStr(dr.Item("ExpDate").ToString())
+                    grd.Cell(R, 6).Text = dr.Item("ExpDate").ToString()
                     Calculation(R)
                 Next
                 ' After a batch pick, focus moves to the Qty column (8).
@@ -402,15 +402,15 @@ Partial Public Class frmSales
                 Dim Ds As DataSet
                 Ds = obj.ExcuteSelectQuery(SqlStr, False)
                 For Each dr As DataRow In Ds.Tables(0).Rows
-                    grd.Cell(R, Pak).Text = CStr(dr.Item("CRatio").ToString())
-                    If CStr(dr.Item("Unit").ToString()) = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = CStr(dr.Item("SRate").ToString())
-                        grd.Cell(R, 7).Text = CStr(dr.Item("MRP").ToString())
-                        grd.Cell(R, 11).Text = CStr(dr.Item("PRate").ToString())
-                        grd.Cell(R, 12).Text = CStr(dr.Item("CRate").ToString())
+                    grd.Cell(R, Pak).Text = dr.Item("CRatio").ToString()
+                    If dr.Item("Unit").ToString() = grd.Cell(R, Unt).Text Then
+                        grd.Cell(R, 13).Text = dr.Item("SRate").ToString()
+                        grd.Cell(R, 7).Text = dr.Item("MRP").ToString()
+                        grd.Cell(R, 11).Text = dr.Item("PRate").ToString()
+                        grd.Cell(R, 12).Text = dr.Item("CRate").ToString()
                         lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
                     End If
-                    If CStr(dr.Item("SaleUnit").ToString()) = grd.Cell(R, Unt).Text Then
+                    If dr.Item("SaleUnit").ToString() = grd.Cell(R, Unt).Text Then
                         grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
                         grd.Cell(R, 11).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
