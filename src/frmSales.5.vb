@@ -347,7 +347,7 @@ Partial Public Class frmSales
                 Dim SqlStr As String
                 ' Joins the batch with its item master on the hidden item id in column 2. Quotes
                 ' in the batch code are doubled so the SQL literal stays intact.
-                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit],[tblBatch].[SURate],[tblBatch].[SUMRP] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'"
+                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit],[tblBatch].[SURate],[tblBatch].[SUMRP] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'"
                 Dim Ds As DataSet
                 Ds = obj.ExcuteSelectQuery(SqlStr, False)
 
@@ -355,41 +355,41 @@ Partial Public Class frmSales
                 ' row wins.
                 For Each dr As DataRow In Ds.Tables(0).Rows
                     ' The conversion ratio must be written before the sale-unit branch, because
-                    ' that branch divides by column 40, which is this same Pak cell.
+                    ' that branch divides by this Pak cell.
                     grd.Cell(R, Pak).Text = dr.Item("CRatio").ToString()
                     ' The base unit takes the batch prices unchanged, and stock is the plain sum
                     ' of in, out and free quantities for the selected cost center.
                     If dr.Item("Unit").ToString() = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = dr.Item("SRate").ToString()
-                        grd.Cell(R, 7).Text = dr.Item("MRP").ToString()
-                        grd.Cell(R, 11).Text = dr.Item("PRate").ToString()
-                        grd.Cell(R, 12).Text = dr.Item("CRate").ToString()
-                        lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
+                        grd.Cell(R, Rat).Text = dr.Item("SRate").ToString()
+                        grd.Cell(R, MRP).Text = dr.Item("MRP").ToString()
+                        grd.Cell(R, PRat).Text = dr.Item("PRate").ToString()
+                        grd.Cell(R, CRat).Text = dr.Item("CRate").ToString()
+                        lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'")
                     End If
                     ' The sale unit divides each base price by the ratio, e.g. SRate 120 with
                     ' CRatio 12 gives 10.00. If unit and sale unit are the same text, both
                     ' branches run and this one wins. If the cell matches neither, prices stay as
                     ' they were but the ratio, expiry and Calculation still update.
                     If dr.Item("SaleUnit").ToString() = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 11).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 12).Text = Math.Round(Val(dr.Item("CRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, Rat).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, MRP).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, PRat).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, CRat).Text = Math.Round(Val(dr.Item("CRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
                         ' Stored sale-unit rate and MRP replace the derived values only when they
                         ' are non-zero.
                         If GSalesUnitPrice Then
-                            If Val(dr.Item("SURate")) <> 0 Then grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SURate")), GPriceRound).ToString(FixPFormat)
-                            If Val(dr.Item("SUMRP")) <> 0 Then grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("SUMRP")), GPriceRound).ToString(FixPFormat)
+                            If Val(dr.Item("SURate")) <> 0 Then grd.Cell(R, Rat).Text = Math.Round(Val(dr.Item("SURate")), GPriceRound).ToString(FixPFormat)
+                            If Val(dr.Item("SUMRP")) <> 0 Then grd.Cell(R, MRP).Text = Math.Round(Val(dr.Item("SUMRP")), GPriceRound).ToString(FixPFormat)
                         End If
                         ' Stock is given in sale units, since each history row's movement is
                         ' multiplied by its Pack.
-                        lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
+                        lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'")
                     End If
-                    grd.Cell(R, 6).Text = dr.Item("ExpDate").ToString()
+                    grd.Cell(R, EXD).Text = dr.Item("ExpDate").ToString()
                     Calculation(R)
                 Next
                 ' After a batch pick, focus moves to the Qty column (8).
-                grd.Cell(R, 8).SetFocus()
+                grd.Cell(R, Qty).SetFocus()
             End If
 
             ' A unit change reprices the row like a batch pick, but it does not refresh the
@@ -398,28 +398,28 @@ Partial Public Class frmSales
                 Dim R As Integer
                 R = grd.ActiveCell.Row
                 Dim SqlStr As String
-                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit],[tblBatch].[SURate],[tblBatch].[SUMRP] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'"
+                SqlStr = "SELECT [tblBatch].[PRate],[tblBatch].[CRate],[tblBatch].[SRate],[tblBatch].[MRP],[tblBatch].[ExpDate],[tblBatch].[CRatio],[tblItemMaster].[Unit],[tblItemMaster].[SaleUnit],[tblBatch].[SURate],[tblBatch].[SUMRP] FROM [tblItemMaster],[tblBatch]  WHERE [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [tblBatch].[BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'"
                 Dim Ds As DataSet
                 Ds = obj.ExcuteSelectQuery(SqlStr, False)
                 For Each dr As DataRow In Ds.Tables(0).Rows
                     grd.Cell(R, Pak).Text = dr.Item("CRatio").ToString()
                     If dr.Item("Unit").ToString() = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = dr.Item("SRate").ToString()
-                        grd.Cell(R, 7).Text = dr.Item("MRP").ToString()
-                        grd.Cell(R, 11).Text = dr.Item("PRate").ToString()
-                        grd.Cell(R, 12).Text = dr.Item("CRate").ToString()
-                        lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
+                        grd.Cell(R, Rat).Text = dr.Item("SRate").ToString()
+                        grd.Cell(R, MRP).Text = dr.Item("MRP").ToString()
+                        grd.Cell(R, PRat).Text = dr.Item("PRate").ToString()
+                        grd.Cell(R, CRat).Text = dr.Item("CRate").ToString()
+                        lblSOH.Text = obj.QOH("SELECT SUM([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'")
                     End If
                     If dr.Item("SaleUnit").ToString() = grd.Cell(R, Unt).Text Then
-                        grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 11).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
-                        grd.Cell(R, 12).Text = Math.Round(Val(dr.Item("CRate")) / Val(grd.Cell(R, 40).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, Rat).Text = Math.Round(Val(dr.Item("SRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, MRP).Text = Math.Round(Val(dr.Item("MRP")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, PRat).Text = Math.Round(Val(dr.Item("PRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(R, CRat).Text = Math.Round(Val(dr.Item("CRate")) / Val(grd.Cell(R, Pak).Text), GPriceRound).ToString(FixPFormat)
                         If GSalesUnitPrice Then
-                            If Val(dr.Item("SURate")) <> 0 Then grd.Cell(R, 13).Text = Math.Round(Val(dr.Item("SURate")), GPriceRound).ToString(FixPFormat)
-                            If Val(dr.Item("SUMRP")) <> 0 Then grd.Cell(R, 7).Text = Math.Round(Val(dr.Item("SUMRP")), GPriceRound).ToString(FixPFormat)
+                            If Val(dr.Item("SURate")) <> 0 Then grd.Cell(R, Rat).Text = Math.Round(Val(dr.Item("SURate")), GPriceRound).ToString(FixPFormat)
+                            If Val(dr.Item("SUMRP")) <> 0 Then grd.Cell(R, MRP).Text = Math.Round(Val(dr.Item("SUMRP")), GPriceRound).ToString(FixPFormat)
                         End If
-                        lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, 2).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, 5).Text, "'", "''") & "'")
+                        lblSOH.Text = obj.QOH("SELECT SUM(([QtyIN]-[QtyOut]+[FreeQtyIN]-[FreeQtyOut])*[Pack]) AS Balance FROM [tblStockHistory] WHERE [CostCenterId]=" & CType(cboCostCenter.SelectedItem, mdlMain.ValueDescriptionPair).Value & " AND [ItemID]=" & Val(grd.Cell(R, IId).Text) & " AND [BatchCode]='" & Replace(grd.Cell(R, BCo).Text, "'", "''") & "'")
                     End If
                     Calculation(R)
                 Next
