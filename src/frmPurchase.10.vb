@@ -10,8 +10,8 @@ Partial Public Class frmPurchase
             ' Row 0 and the last grid row are never recalculated.
             For i As Integer = 1 To grd.Rows - 2
                 ' A gross of zero would make every share divide by zero, and a zero quantity in
-                ' column 7 would do the same to the rate, so the cost rate is set to 0 instead.
-                If GrossAmt > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
+                ' the Qty column would do the same to the rate, so the cost rate is set to 0 instead.
+                If GrossAmt > 0 AndAlso Val(grd.Cell(i, Qty).Text) <> 0 Then
                     ' Each charge is spread in proportion to the row's PRat against the gross
                     ' amount. For example, freight 50, gross 1000 and PRat 200 add 50 / 1000 × 200
                     ' = 10 to the cost rate.
@@ -23,12 +23,12 @@ Partial Public Class frmPurchase
                     ' either box can recalculate the cost rates last.
                     If grd.Cell(i, PInc).Text = "True" Then
                         ' When PInc holds exactly "True", tax is left out. Any other text takes
-                        ' the other branch, which adds TaxAmt divided by column 7 as tax per unit.
-                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
+                        ' the other branch, which adds TaxAmt divided by Qty as tax per unit.
+                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     Else
-                        ' A zero or blank in column 7 would give Infinity or NaN from Double
+                        ' A zero or blank Qty would give Infinity or NaN from Double
                         ' division rather than an exception, so such rows are kept out above.
-                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text) + Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, Qty).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     End If
                 Else
                     grd.Cell(i, CRat).Text = 0
@@ -46,15 +46,15 @@ Partial Public Class frmPurchase
         Try
             Dim GrossAmt As Double = Val(lblGrossAmt.Text)
             For i As Integer = 1 To grd.Rows - 2
-                If GrossAmt > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
+                If GrossAmt > 0 AndAlso Val(grd.Cell(i, Qty).Text) <> 0 Then
                     Dim OtherExp As Double = Val(txtOtherExpense.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     Dim Disc As Double = Val(txtDiscount.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     Dim Freight As Double = Val(txtFreightCharge.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     Dim Customs As Double = Val(txtCustomsDuty.Text) / GrossAmt * Val(grd.Cell(i, PRat).Text)
                     If grd.Cell(i, PInc).Text = "True" Then
-                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     Else
-                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text) + Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, 7).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round(Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text) + Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, Qty).Text) + OtherExp + Freight + Customs - Disc, GPriceRound).ToString(FixPFormat)
                     End If
                 Else
                     grd.Cell(i, CRat).Text = 0

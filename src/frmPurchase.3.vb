@@ -98,8 +98,8 @@ Partial Public Class frmPurchase
             grd.Cell(iCount, CRat).Text = Math.Round(Val(DRow("CRate")), GPriceRound).ToString(FixPFormat)
             grd.Cell(iCount, Rat).Text = Math.Round(Val(DRow("SRate")), GPriceRound).ToString(FixPFormat)
             grd.Cell(iCount, 16).Text = Math.Round(Val(DRow("MRP")), GPriceRound).ToString(FixPFormat)
-            grd.Cell(iCount, 7).Text = Math.Round(Val(DRow("Qty")), GQtyRound).ToString(FixQFormat)
-            grd.Cell(iCount, 8).Text = Math.Round(Val(DRow("Free")), GQtyRound).ToString(FixQFormat)
+            grd.Cell(iCount, Qty).Text = Math.Round(Val(DRow("Qty")), GQtyRound).ToString(FixQFormat)
+            grd.Cell(iCount, Free).Text = Math.Round(Val(DRow("Free")), GQtyRound).ToString(FixQFormat)
             grd.Cell(iCount, GroAmt).Text = Math.Round(Val(DRow("GrossAmt")), GCurrencyRound).ToString(FixCFormat)
             grd.Cell(iCount, DisPer).Text = DRow("iDiscountPer").ToString
             grd.Cell(iCount, DisAmt).Text = Val(DRow("iDiscount")).ToString("0.00")

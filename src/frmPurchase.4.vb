@@ -293,8 +293,8 @@ Partial Public Class frmPurchase
         grd.Cell(e, DisPer).Text = Round(Val(grd.Cell(e, DisAmt).Text) * 100 / Val(grd.Cell(e, GroAmt).Text), GCurrencyRound).ToString("0.00")
     End Sub
     Sub Calculation(ByVal e As Integer)
-        ' Gross is quantity (column 7) × purchase rate.
-        grd.Cell(e, GroAmt).Text = Round(Val(grd.Cell(e, 7).Text) * Val(grd.Cell(e, PRat).Text), GCurrencyRound).ToString(FixCFormat)
+        ' Gross is quantity (Qty) × purchase rate.
+        grd.Cell(e, GroAmt).Text = Round(Val(grd.Cell(e, Qty).Text) * Val(grd.Cell(e, PRat).Text), GCurrencyRound).ToString(FixCFormat)
         ' While the user edits the discount amount, it is kept as typed and not recomputed from
         ' the percent.
         If grd.ActiveCell.Col <> DisAmt Then
@@ -335,7 +335,7 @@ Partial Public Class frmPurchase
         For i As Integer = 1 To grd.Rows - 2
             TOTAmt += Val(grd.Cell(i, GroAmt).Text)
         Next
-        If TOTAmt > 0 And Val(grd.Cell(e, 7).Text) <> 0 Then
+        If TOTAmt > 0 And Val(grd.Cell(e, Qty).Text) <> 0 Then
             ' Each bill-level charge is shared out as charge / total gross × this row's purchase
             ' rate, which gives a per-unit share. Example: other expense 100, total gross 10000
             ' and rate 50 give 0.5 per unit.
@@ -346,9 +346,9 @@ Partial Public Class frmPurchase
             If grd.Cell(e, PInc).Text = "True" Then
                 ' With tax-inclusive rates the amount already holds the tax. Cost per unit is then
                 ' amount / qty plus the charge shares, less the discount share.
-                grd.Cell(e, CRat).Text = Round(Val(grd.Cell(e, Amt).Text) / Val(grd.Cell(e, 7).Text) + OTRExp + FreCha + CusDut - DisExp, GPriceRound).ToString(FixPFormat)
+                grd.Cell(e, CRat).Text = Round(Val(grd.Cell(e, Amt).Text) / Val(grd.Cell(e, Qty).Text) + OTRExp + FreCha + CusDut - DisExp, GPriceRound).ToString(FixPFormat)
             Else
-                grd.Cell(e, CRat).Text = Round(Val(grd.Cell(e, Amt).Text) / Val(grd.Cell(e, 7).Text) + Val(grd.Cell(e, TaxAmt).Text) / Val(grd.Cell(e, 7).Text) + OTRExp + FreCha + CusDut - DisExp, GPriceRound).ToString(FixPFormat)
+                grd.Cell(e, CRat).Text = Round(Val(grd.Cell(e, Amt).Text) / Val(grd.Cell(e, Qty).Text) + Val(grd.Cell(e, TaxAmt).Text) / Val(grd.Cell(e, Qty).Text) + OTRExp + FreCha + CusDut - DisExp, GPriceRound).ToString(FixPFormat)
             End If
         Else
             grd.Cell(e, CRat).Text = 0
@@ -364,7 +364,7 @@ Partial Public Class frmPurchase
         ' Math.Round's default, which rounds to even (2.5 to 2).
         grd.Cell(e, NetAmt).Text = Round(Val(grd.Cell(e, txbl).Text) + Val(grd.Cell(e, TaxAmt).Text), GCurrencyRound, MidpointRounding.AwayFromZero).ToString(FixCFormat)
         ' Margin is sales rate × qty less the amount after discount.
-        grd.Cell(e, IPf).Text = Round(Val(grd.Cell(e, Rat).Text) * Val(grd.Cell(e, 7).Text) - Val(grd.Cell(e, Amt).Text), GCurrencyRound).ToString(FixCFormat)
+        grd.Cell(e, IPf).Text = Round(Val(grd.Cell(e, Rat).Text) * Val(grd.Cell(e, Qty).Text) - Val(grd.Cell(e, Amt).Text), GCurrencyRound).ToString(FixCFormat)
         grd.Cell(e, SUR).Text = Round(Val(grd.Cell(e, Rat).Text) / Val(grd.Cell(e, Pak).Text), GPriceRound).ToString(FixPFormat)
         grd.Cell(e, SUM).Text = Round(Val(grd.Cell(e, MRP).Text) / Val(grd.Cell(e, Pak).Text), GPriceRound).ToString(FixPFormat)
         ' Totals are refreshed after every row change, so they always show this row's new figures.

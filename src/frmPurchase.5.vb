@@ -88,7 +88,7 @@ Partial Public Class frmPurchase
                 If grd.Cell(i, 5).Text = "" Then BatchNoEmpty = True
             End If
             ' Paid and free quantities are added together, so a line with Qty 0 and Free 2 passes.
-            If Val(grd.Cell(i, 7).Text) + Val(grd.Cell(i, 8).Text) = 0 Then QtyEmpty = True
+            If Val(grd.Cell(i, Qty).Text) + Val(grd.Cell(i, Free).Text) = 0 Then QtyEmpty = True
             If Val(grd.Cell(i, 1).Text) = 0 Then ItemEmpty = True
             ' ExpEmpty is only collected here. It is acted on later, and only for Purchase with
             ' GExpiry on.
@@ -337,10 +337,10 @@ Partial Public Class frmPurchase
                     "[iDiscountPer],[iDiscount],[ExpDate],[NetAmt],[blnTaxIncl],[blnExp],[GrossAmt],[Taxable],[NonTaxable],[ItemType],[Pack],[Margin],[Mnf],[SURate],[SUMRP])" &
                     " VALUES" &
                     "(" & VchID & "," & i & "," & Val(grd.Cell(i, 1).Text) & ",N'" & Replace(grd.Cell(i, 2).Text, "'", "''") & "',N'" & Replace(grd.Cell(i, 3).Text, "'", "''") & "','" & Replace(grd.Cell(i, HSN).Text, "'", "''") & "'," &
-                    "" & Val(grd.Cell(i, 4).Text) & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "','" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'," & Val(grd.Cell(i, 7).Text) & ",'" & Replace(grd.Cell(i, 9).Text, "'", "''") & "'," &
+                    "" & Val(grd.Cell(i, 4).Text) & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "','" & Replace(grd.Cell(i, 5).Text, "'", "''") & "'," & Val(grd.Cell(i, Qty).Text) & ",'" & Replace(grd.Cell(i, 9).Text, "'", "''") & "'," &
                     "" & Val(grd.Cell(i, PRat).Text) & "," & Val(grd.Cell(i, CRat).Text) & "," & Val(grd.Cell(i, Rat).Text) & "," & Val(grd.Cell(i, 16).Text) & "," &
                     "" & Val(grd.Cell(i, CPer).Text) & "," & Val(grd.Cell(i, CAmt).Text) & "," & Val(grd.Cell(i, SPer).Text) & "," & Val(grd.Cell(i, SAmt).Text) & "," & Val(grd.Cell(i, IPer).Text) & "," & Val(grd.Cell(i, IAmt).Text) & "," & Val(grd.Cell(i, CSPer).Text) & "," & Val(grd.Cell(i, CSAmt).Text) & "," & Val(grd.Cell(i, TPer).Text) & "," & Val(grd.Cell(i, TaxAmt).Text) & "," & Val(grd.Cell(i, Amt).Text) & "," &
-                    "" & Val(grd.Cell(i, 8).Text) & "," & Val(grd.Cell(i, DisPer).Text) & "," & Val(grd.Cell(i, DisAmt).Text) & ",'" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," & Val(grd.Cell(i, NetAmt).Text) & ",'" & Replace(grd.Cell(i, PInc).Text, "'", "''") & "','" & Replace(grd.Cell(i, Exp).Text, "'", "''") & "'," & Val(grd.Cell(i, GroAmt).Text) & "," & Val(grd.Cell(i, txbl).Text) & "," & Val(grd.Cell(i, Ntxbl).Text) & ",'" & Replace(grd.Cell(i, ItTp).Text, "'", "''") & "'," & Val(grd.Cell(i, Pak).Text) & "," & Val(grd.Cell(i, IPf).Text) & ",'" & Replace(grd.Cell(i, Mnf).Text, "'", "''") & "'," & Val(grd.Cell(i, SUR).Text) & "," & Val(grd.Cell(i, SUM).Text) & ")"
+                    "" & Val(grd.Cell(i, Free).Text) & "," & Val(grd.Cell(i, DisPer).Text) & "," & Val(grd.Cell(i, DisAmt).Text) & ",'" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," & Val(grd.Cell(i, NetAmt).Text) & ",'" & Replace(grd.Cell(i, PInc).Text, "'", "''") & "','" & Replace(grd.Cell(i, Exp).Text, "'", "''") & "'," & Val(grd.Cell(i, GroAmt).Text) & "," & Val(grd.Cell(i, txbl).Text) & "," & Val(grd.Cell(i, Ntxbl).Text) & ",'" & Replace(grd.Cell(i, ItTp).Text, "'", "''") & "'," & Val(grd.Cell(i, Pak).Text) & "," & Val(grd.Cell(i, IPf).Text) & ",'" & Replace(grd.Cell(i, Mnf).Text, "'", "''") & "'," & Val(grd.Cell(i, SUR).Text) & "," & Val(grd.Cell(i, SUM).Text) & ")"
                 strSql += sqlSave & vbCrLf
                 ' When one item appears on several lines, the last line's rates end up in the item
                 ' master.
@@ -377,9 +377,9 @@ Partial Public Class frmPurchase
                                 "(" & StockHisId & "," & VchTypeID & ",'" & VchType & "','" & ParentVoucher & "'," &
                                 "'" & VDate & "'," & VchID & "," &
                                 "" & Val(grd.Cell(i, 1).Text) & "," & Val(grd.Cell(i, 4).Text) & ",'" & Replace(grd.Cell(i, BCT).Text, "'", "''") & "','" & Replace(grd.Cell(i, 5).Text, "'", "''") & "','" & Replace(grd.Cell(i, 6).Text, "'", "''") & "'," &
-                                "" & Val(grd.Cell(i, 7).Text) & "," & Val(grd.Cell(i, 8).Text) & "," &
+                                "" & Val(grd.Cell(i, Qty).Text) & "," & Val(grd.Cell(i, Free).Text) & "," &
                                 "" & Val(grd.Cell(i, PRat).Text) & "," & Val(grd.Cell(i, CRat).Text) & "," & Val(grd.Cell(i, Rat).Text) & "," & Val(grd.Cell(i, 16).Text) & "," &
-                                "" & CCId & "," & Val(grd.Cell(i, PRat).Text) * Val(grd.Cell(i, 7).Text) & "," & Val(grd.Cell(i, Pak).Text) & ")"
+                                "" & CCId & "," & Val(grd.Cell(i, PRat).Text) * Val(grd.Cell(i, Qty).Text) & "," & Val(grd.Cell(i, Pak).Text) & ")"
                             strSql += sqlSave & vbCrLf
                             StockHisId = StockHisId + 1
                         End If

@@ -75,7 +75,7 @@ Partial Public Class frmPurchase
     End Sub
     ''' <summary>
     ''' Rows with the same batch code and item ID are folded into the first of them. Only quantity
-    ''' (column 7) is added; the other cells of the removed row are dropped before Calculation runs
+    ''' (Qty) is added; the other cells of the removed row are dropped before Calculation runs
     ''' on the kept row.
     ''' </summary>
     Public Sub Summarize()
@@ -87,7 +87,7 @@ Partial Public Class frmPurchase
                 ' merged.
                 If J >= RN Then Exit For
                 If grd.Cell(I, 5).Text = grd.Cell(J, 5).Text And Val(grd.Cell(I, 1).Text) = Val(grd.Cell(J, 1).Text) Then
-                    grd.Cell(I, 7).Text = Val(grd.Cell(I, 7).Text) + Val(grd.Cell(J, 7).Text)
+                    grd.Cell(I, Qty).Text = Val(grd.Cell(I, Qty).Text) + Val(grd.Cell(J, Qty).Text)
                     grd.Row(J).Delete()
                     RN = RN - 1
                     ' Deleting a row moves the next row up into index J, so J is stepped back to

@@ -18,20 +18,20 @@ Partial Public Class frmPurchase
 
             ' Row 0 and the last row are never recalculated.
             For i As Integer = 1 To grd.Rows - 2
-                ' This guards the divisions by gross and by the quantity in column 7. When gross
+                ' This guards the divisions by gross and by the quantity in Qty. When gross
                 ' is zero or negative, every line's CRat is set to 0, and so is a zero-quantity
                 ' line's.
-                If vGrossValue > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
+                If vGrossValue > 0 AndAlso Val(grd.Cell(i, Qty).Text) <> 0 Then
                     Dim vOhter As Double = ((Val(txtOtherExpense.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vDisc As Double = ((Val(txtDiscount.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vFrieght As Double = ((Val(txtFreightCharge.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vCustomDuty As Double = ((Val(txtCustomsDuty.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     ' When PInc reads "True", TaxAmt is left out. Otherwise TaxAmt divided by
-                    ' column 7 is added, like Amt.
+                    ' Qty is added, like Amt.
                     If grd.Cell(i, PInc).Text = "True" Then
-                        grd.Cell(i, CRat).Text = Math.Round(((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text)) + vOhter + vFrieght + vCustomDuty - vDisc), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round(((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text)) + vOhter + vFrieght + vCustomDuty - vDisc), GPriceRound).ToString(FixPFormat)
                     Else
-                        grd.Cell(i, CRat).Text = Math.Round((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text)) + (Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, 7).Text)) + vOhter + vFrieght + vCustomDuty - vDisc, GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text)) + (Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, Qty).Text)) + vOhter + vFrieght + vCustomDuty - vDisc, GPriceRound).ToString(FixPFormat)
                     End If
                 Else
                     grd.Cell(i, CRat).Text = 0
@@ -63,15 +63,15 @@ Partial Public Class frmPurchase
             Dim vGrossValue As Double = Val(lblGrossAmt.Text)
 
             For i As Integer = 1 To grd.Rows - 2
-                If vGrossValue > 0 AndAlso Val(grd.Cell(i, 7).Text) <> 0 Then
+                If vGrossValue > 0 AndAlso Val(grd.Cell(i, Qty).Text) <> 0 Then
                     Dim vOhter As Double = ((Val(txtOtherExpense.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vDisc As Double = ((Val(txtDiscount.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vFrieght As Double = ((Val(txtFreightCharge.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     Dim vCustomDuty As Double = ((Val(txtCustomsDuty.Text) / vGrossValue) * Val(grd.Cell(i, PRat).Text))
                     If grd.Cell(i, PInc).Text = "True" Then
-                        grd.Cell(i, CRat).Text = Math.Round(((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text)) + vOhter + vFrieght + vCustomDuty - vDisc), GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round(((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text)) + vOhter + vFrieght + vCustomDuty - vDisc), GPriceRound).ToString(FixPFormat)
                     Else
-                        grd.Cell(i, CRat).Text = Math.Round((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, 7).Text)) + (Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, 7).Text)) + vOhter + vFrieght + vCustomDuty - vDisc, GPriceRound).ToString(FixPFormat)
+                        grd.Cell(i, CRat).Text = Math.Round((Val(grd.Cell(i, Amt).Text) / Val(grd.Cell(i, Qty).Text)) + (Val(grd.Cell(i, TaxAmt).Text) / Val(grd.Cell(i, Qty).Text)) + vOhter + vFrieght + vCustomDuty - vDisc, GPriceRound).ToString(FixPFormat)
                     End If
                 Else
                     grd.Cell(i, CRat).Text = 0
