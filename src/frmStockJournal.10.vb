@@ -526,25 +526,17 @@ Partial Public Class frmStockJournal
 
         ' Loads the salesman list and the installed printer names off the UI thread.
         dtSalesMan = SQL.GetDataTable("SELECT [EmpID],[EmpCode] FROM [tblEmployeeMaster] WHERE [Designation]='SALES MAN'")
-        Dim Printers As New List(Of String)
         For Each PrinterName As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-            Printers.Add(PrinterName)
+            Me.Invoke(New MethodInvoker(Sub() cboPrinter.Items.Add(PrinterName)))
         Next
-        e.Result = Printers
     End Sub
 
     Private Sub bw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
         Try
             Dim s As String
 
-            If e.Error IsNot Nothing Then
-                s = e.Error.Message
-                MsgBox(s, vbInformation)
-            Else
-                For Each PrinterName As String In CType(e.Result, List(Of String))
-                    cboPrinter.Items.Add(PrinterName)
-                Next
-            End If
+            s = e.Error.Message
+            MsgBox(s, vbInformation)
 
         Catch ex As Exception
 
