@@ -19,11 +19,12 @@ Public Class frmExpiryList
         ' expiring on 9-Mar.
         fDate = fDate.AddDays(-1)
         Dim sSQl As String
-        ' Dates go into the query as text in the machine's date format. The column order here
-        ' fixes the grid columns read by btnReturn_Click: 1 ItemID, 3 Batch Code, 5 SOH.
+        ' Dates go into the query as ISO 8601 text, which the server reads alike under any date
+        ' format. The column order here fixes the grid columns read by btnReturn_Click: 1 ItemID,
+        ' 3 Batch Code, 5 SOH.
         sSQl = "SELECT [tblItemMaster].[ItemID],[tblItemMaster].[ItemName] AS [Item Name],[tblStockHistory].[BatchCode] AS [Batch Code],[tblStockHistory].[ExpDate] AS [Exp.Date],SUM([tblStockHistory].[QtyIN]-[tblStockHistory].[QtyOut]+[tblStockHistory].[FreeQtyIN]-[tblStockHistory].[FreeQtyOut]) AS SOH,[tblItemMaster].[Mnf] AS [Mnf],[tblLedger].[LedgerName] AS [Supplier],[tblBatch].[VchNo],[tblBatch].[VchDate]" & _
                 "FROM [tblItemMaster],[tblStockHistory],[tblBatch],[tblLedger] " & _
-                "WHERE [tblStockHistory].[ItemID]=[tblItemMaster].[ItemID] AND [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[BatchCode]=[tblStockHistory].[BatchCode] AND [tblLedger].[LedgerID]=[tblBatch].[LID] AND [tblItemMaster].[Expiry]='True' AND [tblStockHistory].[ExpDate]<>'' AND [tblStockHistory].[ExpDate] IS NOT NULL AND [tblStockHistory].[ExpDate] >= '" & fDate & "' AND [tblStockHistory].[ExpDate] <= '" & tDate & "' " & _
+                "WHERE [tblStockHistory].[ItemID]=[tblItemMaster].[ItemID] AND [tblItemMaster].[ItemID]=[tblBatch].[ItemID] AND [tblBatch].[BatchCode]=[tblStockHistory].[BatchCode] AND [tblLedger].[LedgerID]=[tblBatch].[LID] AND [tblItemMaster].[Expiry]='True' AND [tblStockHistory].[ExpDate]<>'' AND [tblStockHistory].[ExpDate] IS NOT NULL AND [tblStockHistory].[ExpDate] >= '" & fDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' AND [tblStockHistory].[ExpDate] <= '" & tDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' " & _
                 "GROUP BY [tblItemMaster].[ItemID],[tblItemMaster].[ItemName],[tblStockHistory].[BatchCode],[tblStockHistory].[ExpDate],[tblItemMaster].[MNF],[tblLedger].[LedgerName],[tblBatch].[VchNo],[tblBatch].[VchDate] " & _
                 "ORDER BY [tblItemMaster].[ItemName]"
         Dim ds As DataSet = obj.ExcuteSelectQuery(sSQl, False)

@@ -141,8 +141,16 @@ Public Class StockJournalTests
         Session.Main.ExpiryListToolStripMenuItem.PerformClick()
         Dim x As frmExpiryList = Trader.My.MyProject.Forms.frmExpiryList
         Pump.Until(Function() x.cboSupplier.Items.Count > 1)
-        x.dtpFrom.Value = #11/1/2026#
-        x.btnShow.PerformClick()
+        ' On a machine whose dates read day first, From 2-Nov and To 10-Dec still take in 30-Nov.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            x.dtpFrom.Value = #11/2/2026#
+            x.dtpTo.Value = #12/10/2026#
+            x.btnShow.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal("EX-SYRUP NAME", x.grd.Cell(1, 2).Text)
         ' Each batch once, with its own stock, supplier and voucher.
         Assert.Equal({"EX-SYRUP|10|<GENERAL SUPPLIER>|1", "EX-SYRUP2|4|EXPIRY SUPPLIER|PINV1"}, Enumerable.Range(1, x.grd.Rows - 2).Select(Function(r) String.Join("|", x.grd.Cell(r, 3).Text, x.grd.Cell(r, 5).Text, x.grd.Cell(r, 7).Text, x.grd.Cell(r, 8).Text)).OrderBy(Function(l) l))
