@@ -189,16 +189,16 @@ Public Class frmScheme
             Dim Id As Int32
             If EditMode = True Then
                 Id = RefId
-                Query = "UPDATE [tblScheme]SET [Scheme]='" & Replace(txtScheme.Text, "'", "''") & "',[FromDate]= '" & dtpStartDate.Value.Date _
-                        & "',[ToDate]= '" & _Date & "',[SchemeType]= '" & cboSchemeType.Text _
+                Query = "UPDATE [tblScheme]SET [Scheme]='" & Replace(txtScheme.Text, "'", "''") & "',[FromDate]= '" & dtpStartDate.Value.Date.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) _
+                        & "',[ToDate]= '" & _Date.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',[SchemeType]= '" & cboSchemeType.Text _
                         & "',[BillAmt]=" & Val(txtBillAmt.Text) & ",[DiscountPer]=" & Val(txtDiscountPer.Text) _
                         & ",[Active]='" & chkActive.Checked & "' WHERE [VchId] = " & RefId
             Else
                 Id = obj.GetMaxID("VchId", "tblScheme")
                 Query = "INSERT INTO [tblScheme] ([VchId],[Scheme],[FromDate],[ToDate],[SchemeType],[BillAmt],[DiscountPer],[Active],[UserId],[Date]) " _
-                        & "VALUES  (" & Id & ",'" & Replace(txtScheme.Text, "'", "''") & "','" & dtpStartDate.Value.Date & "','" & _Date _
+                        & "VALUES  (" & Id & ",'" & Replace(txtScheme.Text, "'", "''") & "','" & dtpStartDate.Value.Date.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "','" & _Date.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) _
                         & "','" & cboSchemeType.Text & "'," & Val(txtBillAmt.Text) & "," & Val(txtDiscountPer.Text) _
-                        & ",'" & chkActive.Checked & "'," & UserID & ",'" & Date.Now & "')"
+                        & ",'" & chkActive.Checked & "'," & UserID & ",'" & Date.Now.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "')"
             End If
             ' Any update or insert that affects no rows marks the save as failed, and every
             ' statement of this save is rolled back together.

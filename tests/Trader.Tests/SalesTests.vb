@@ -256,8 +256,16 @@ Public Class SalesTests
             Typing.Press(s, Keys.Enter)
             c.grd.Cell(1, frmScheme.Rat).Text = "80"
             c.grd.Cell(1, frmScheme.MQt).Text = "5"
-            Assert.Empty(MessageBoxes.Answer(Sub() c.btnSave.PerformClick()))
+            ' Saved on a machine whose dates read day first, it starts on the first day of the year.
+            Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+            Try
+                Assert.Empty(MessageBoxes.Answer(Sub() c.btnSave.PerformClick()))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
             Dim vid As Integer = Db.GetID("SELECT [VchId] FROM [tblScheme] WHERE [Scheme]='FESTIVAL' AND [SchemeType]='Item' AND [Active]='True'")
+            Assert.Equal(FyStartDate, CDate(Db.GetValue("SELECT [FromDate] FROM [tblScheme] WHERE [VchId]=" & vid)))
             Assert.Equal(id, Db.GetID("SELECT [ItemId] FROM [tblSchemeItems] WHERE [Rate]=80 AND [MaxQty]=5 AND [VchId]=" & vid))
 
             Dim f As frmSales = OpenBill()
