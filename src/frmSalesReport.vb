@@ -157,7 +157,7 @@ Public Class frmSalesReport
                     ' This joins each invoice to its detail lines, so header columns repeat on
                     ' every line of the same bill. Taxable is shown as the line's Taxable minus
                     ' NonTaxable. Example: 100 and 20 show 80.
-                    strSQL = "SELECT [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvNo],[tblSales].[InvDate] AS [Date],[tblSales].[MOP],[tblSales].[Party] AS [Customer],[tblSales].[OtherExpense] AS [Other Expense],[tblSales].[Discount] AS [Cash Discount],[tblSales].[RoundOff],[tblSales].[BillAmt] AS [Bill Amount],[tblSales].[Narration],[tblSalesDetails].[ItemCode] AS [Item Code],[tblSalesDetails].[ItemName] AS [Item Name],[tblSalesDetails].[Qty],[tblSalesDetails].[Rate],([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],[tblSalesDetails].[NonTaxable] AS [NonTaxable],[tblSalesDetails].[TaxPer] AS [Tax(%)],[tblSalesDetails].[CessPer] AS [Cess(%)],[tblSalesDetails].[TaxAmt] AS [Tax Amount],[tblSalesDetails].[NetAmt] AS [Net Amount] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & strCondition & sVchType & sCondition & " ORDER BY [tblSales].[InvID]"
+                    strSQL = "SELECT [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvNo],[tblSales].[InvDate] AS [Date],[tblSales].[MOP],[tblSales].[Party] AS [Customer],[tblSales].[OtherExpense] AS [Other Expense],[tblSales].[Discount] AS [Cash Discount],[tblSales].[RoundOff],[tblSales].[BillAmt] AS [Bill Amount],[tblSales].[Narration],[tblSalesDetails].[ItemCode] AS [Item Code],[tblSalesDetails].[ItemName] AS [Item Name],[tblSalesDetails].[Qty],[tblSalesDetails].[Rate],([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],[tblSalesDetails].[NonTaxable] AS [NonTaxable],[tblSalesDetails].[TaxPer] AS [Tax(%)],[tblSalesDetails].[CessPer] AS [Cess(%)],[tblSalesDetails].[TaxAmt] AS [Tax Amount],[tblSalesDetails].[NetAmt] AS [Net Amount] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] AND [tblSales].[Cancelled]='False' AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & strCondition2 & strCondition & sVchType & sCondition & " ORDER BY [tblSales].[InvID]"
                     sReport.grd.Column(1).Visible = False
                     sReport.SetWindow("Sales", cboVchType.Text)
                     sReport.MdiParent = frmMain
@@ -187,9 +187,9 @@ Public Class frmSalesReport
                     End If
                     Dim sCondition As String
                     sCondition = " AND [CostCenterId] IN (" & sCC & ") "
-                    ' Totals come out as one row per distinct InvDate value, ordered by that
-                    ' value.
-                    strSQL = "SELECT [InvDate] AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable Amount],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt]) AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM  [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY [InvDate] ORDER BY  [InvDate]"
+                    ' Totals come out as one row per day of InvDate, whatever the time of each
+                    ' invoice, ordered by day.
+                    strSQL = "SELECT CONVERT(DATE,[InvDate]) AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable Amount],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt]) AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM  [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY CONVERT(DATE,[InvDate]) ORDER BY  CONVERT(DATE,[InvDate])"
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()
@@ -278,7 +278,7 @@ Public Class frmSalesReport
                     End If
                     Dim sCondition As String
                     sCondition = " AND [CostCenterId] IN (" & sCC & ") "
-                    strSQL = "SELECT [InvDate] AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt])AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY [InvDate] ORDER BY  [InvDate]"
+                    strSQL = "SELECT CONVERT(DATE,[InvDate]) AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt])AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY CONVERT(DATE,[InvDate]) ORDER BY  CONVERT(DATE,[InvDate])"
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()
@@ -305,7 +305,7 @@ Public Class frmSalesReport
                     End If
                     Dim sCondition As String
                     sCondition = " AND [CostCenterId] IN (" & sCC & ") "
-                    strSQL = "SELECT [InvDate] AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt]) AS [Tax Amount],SUM([NetAmt]) AS [Net Amount],SUM([BillAmt]) AS [Bill Amount] FROM [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY [InvDate] ORDER BY  [InvDate]"
+                    strSQL = "SELECT CONVERT(DATE,[InvDate]) AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt]) AS [Tax Amount],SUM([NetAmt]) AS [Net Amount],SUM([BillAmt]) AS [Bill Amount] FROM [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY CONVERT(DATE,[InvDate]) ORDER BY  CONVERT(DATE,[InvDate])"
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()
@@ -527,6 +527,7 @@ Public Class frmSalesReport
                     End If
                     Dim sCustomer As String = ""
                     If cboCustomer.Text <> "<ALL>" Then sCustomer = " AND [tblSales].[LedgerID]=" & CType(cboCustomer.SelectedItem, KeyValuePair(Of String, String)).Key
+                    If cboMOP.Text <> "<ALL>" Then sCustomer = sCustomer & " AND [tblSales].[MOP]='" & EscapeSql(cboMOP.Text) & "'"
                     Dim sCondition As String
                     sCondition = " AND [CostCenterId] IN (" & sCC & ") "
                     strHead = "Sales Report - Customer [" & cboCustomer.Text & "] From [" & dtpFrom.Text & "] To [" & dtpTo.Text & "]"
@@ -556,7 +557,7 @@ Public Class frmSalesReport
                     ' is chosen, Qty sums only that item's lines, while the amount columns stay
                     ' whole-bill figures. Example: lines of the item with 2 and 3 on one bill show
                     ' Qty 5.
-                    strSQL = "SELECT [tblSales].[InvId],[tblSales].[VchType],[tblSales].[InvDate] AS [Date],[tblSales].[InvNo],[tblSales].[MOP],[tblSales].[Party] AS [Customer],SUM([tblSalesDetails].[Qty]) AS Qty,AVG([tblSalesDetails].[PRate]) AS [Rate],[tblSales].[GrossAmt] AS [Gross Amount],[tblSales].[iDiscount] AS [Item Discount],[tblSales].[TaxAmt] AS [Tax Amount],[tblSales].[NetAmt] AS [Net Amount],[tblSales].[BillAmt] As [Bill Amount] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID]  AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & sItem & sVchType & sCondition & " GROUP BY  [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvNo],[tblSales].[InvDate],[tblSales].[MOP],[tblSales].[Party],[tblSales].[GrossAmt],[tblSales].[iDiscount],[tblSales].[TaxAmt],[tblSales].[NetAmt],[tblSales].[BillAmt] ORDER BY [tblSales].[InvDate]"
+                    strSQL = "SELECT [tblSales].[InvId],[tblSales].[VchType],[tblSales].[InvDate] AS [Date],[tblSales].[InvNo],[tblSales].[MOP],[tblSales].[Party] AS [Customer],SUM([tblSalesDetails].[Qty]) AS Qty,AVG([tblSalesDetails].[PRate]) AS [Rate],[tblSales].[GrossAmt] AS [Gross Amount],[tblSales].[iDiscount] AS [Item Discount],[tblSales].[TaxAmt] AS [Tax Amount],[tblSales].[NetAmt] AS [Net Amount],[tblSales].[BillAmt] As [Bill Amount] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] AND [tblSales].[Cancelled]='False' AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & sItem & sVchType & sCondition & " GROUP BY  [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvNo],[tblSales].[InvDate],[tblSales].[MOP],[tblSales].[Party],[tblSales].[GrossAmt],[tblSales].[iDiscount],[tblSales].[TaxAmt],[tblSales].[NetAmt],[tblSales].[BillAmt] ORDER BY [tblSales].[InvDate]"
                     sReport.grd.Column(1).Visible = False
                     sReport.SetWindow("Sales", cboVchType.Text)
                     ' strHead is set after the SQL but before LoadWindow, which is the only place
@@ -568,7 +569,6 @@ Public Class frmSalesReport
                     sReport.LoadWindow(strSQL, strHead, "6", "", "")
                     sReport.grd.Column(2).Visible = False
 
-                ' The category report keeps cancelled bills, since it does not test Cancelled.
                 Case "DayBookCategory"
                     If cboVchType.Text = "<ALL>" Then
                         sVchType = " AND ([ParentVoucher]='Sales' OR [ParentVoucher]='POS' OR [ParentVoucher]='Service' OR [ParentVoucher]='DeliveryNote') "
@@ -614,7 +614,7 @@ Public Class frmSalesReport
                     Dim sGroupBy As String = "[tblCategories].[Category]"
                     If cboCategory.Text <> "<ALL>" Then sGroupBy = "[tblItemMaster].[ItemCode],[tblItemMaster].[ItemName]"
 
-                    strSQL = "SELECT " & sCategory & ",SUM([tblSalesDetails].[Qty]) AS Qty,AVG([tblSalesDetails].[Rate]) AS Rate,SUM([tblSalesDetails].[GrossAmt]) AS [Gross Amount],SUM([tblSalesDetails].[iDiscount]) AS [Item Discount],SUM([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],SUM([tblSalesDetails].[NonTaxable]) AS [Non Taxable],SUM([tblSalesDetails].[TaxAmt]) AS [Tax Amount],SUM([tblSalesDetails].[NetAmt]) AS [Net Amount] FROM [tblSales],[tblSalesDetails],[tblItemMaster],[tblCategories] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] and [tblSalesDetails].[ItemId]=[tblItemMaster].[ItemId] and [tblItemMaster].CategoryId=tblCategories.CategoryId  AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & sCategoryWise & sVchType & sCondition & " GROUP BY " & sGroupBy
+                    strSQL = "SELECT " & sCategory & ",SUM([tblSalesDetails].[Qty]) AS Qty,AVG([tblSalesDetails].[Rate]) AS Rate,SUM([tblSalesDetails].[GrossAmt]) AS [Gross Amount],SUM([tblSalesDetails].[iDiscount]) AS [Item Discount],SUM([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],SUM([tblSalesDetails].[NonTaxable]) AS [Non Taxable],SUM([tblSalesDetails].[TaxAmt]) AS [Tax Amount],SUM([tblSalesDetails].[NetAmt]) AS [Net Amount] FROM [tblSales],[tblSalesDetails],[tblItemMaster],[tblCategories] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] and [tblSalesDetails].[ItemId]=[tblItemMaster].[ItemId] and [tblItemMaster].CategoryId=tblCategories.CategoryId AND [tblSales].[Cancelled]='False' AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & sCategoryWise & sVchType & sCondition & " GROUP BY " & sGroupBy
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()
@@ -649,7 +649,7 @@ Public Class frmSalesReport
                     If cboMnf.Text <> "<ALL>" Then sMnf = "[tblItemMaster].[ItemCode] AS [Item Code],[tblItemMaster].[ItemName] AS [Item Name]"
                     Dim sGroupBy As String = "[tblMnf].[Mnf]"
                     If cboMnf.Text <> "<ALL>" Then sGroupBy = "[tblItemMaster].[ItemCode],[tblItemMaster].[ItemName]"
-                    strSQL = "SELECT " & sMnf & ",SUM([tblSalesDetails].[Qty]) as Qty,avg([tblSalesDetails].[Rate]) AS Rate,SUM([tblSalesDetails].[GrossAmt]) AS [Gross Amount],SUM([tblSalesDetails].[iDiscount]) AS [Item Discount],SUM([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],SUM([tblSalesDetails].[NonTaxable]) AS [Non Taxable],SUM([tblSalesDetails].[TaxAmt]) AS [Tax Amount],SUM([tblSalesDetails].[NetAmt]) AS [Net Amount] FROM [tblSales],[tblSalesDetails],[tblItemMaster],[tblMnf] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] and [tblSalesDetails].[ItemId]=[tblItemMaster].[ItemId] AND [tblItemMaster].[MnfId]=[tblMnf].[MnfId]  AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & sMnfWise & sVchType & sCondition & "  GROUP BY " & sGroupBy
+                    strSQL = "SELECT " & sMnf & ",SUM([tblSalesDetails].[Qty]) as Qty,avg([tblSalesDetails].[Rate]) AS Rate,SUM([tblSalesDetails].[GrossAmt]) AS [Gross Amount],SUM([tblSalesDetails].[iDiscount]) AS [Item Discount],SUM([tblSalesDetails].[Taxable]-[tblSalesDetails].[NonTaxable]) AS [Taxable],SUM([tblSalesDetails].[NonTaxable]) AS [Non Taxable],SUM([tblSalesDetails].[TaxAmt]) AS [Tax Amount],SUM([tblSalesDetails].[NetAmt]) AS [Net Amount] FROM [tblSales],[tblSalesDetails],[tblItemMaster],[tblMnf] WHERE [tblSales].[InvID]=[tblSalesDetails].[InvID] and [tblSalesDetails].[ItemId]=[tblItemMaster].[ItemId] AND [tblItemMaster].[MnfId]=[tblMnf].[MnfId] AND [tblSales].[Cancelled]='False' AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "'" & sMnfWise & sVchType & sCondition & "  GROUP BY " & sGroupBy
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()
@@ -676,7 +676,7 @@ Public Class frmSalesReport
                     ' PRate 35, iDiscount 4 gives 100 - 70 - 4 = 26. The percentage is
                     ' profit*100/BillAmt, so 26 on a bill of 130 shows 20. The CASE returns 0 for
                     ' a zero bill amount instead of dividing by zero.
-                    strSQL = "SELECT [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvDate] AS [Date],[tblSales].[InvNo],[tblSales].[BillAmt] AS [Bill Amount],SUM(([tblSalesDetails].[Qty]*[tblSalesDetails].[Rate]) - ([tblSalesDetails].[" & cboRate.Text & "]*[tblSalesDetails].[Qty])-[tblSalesDetails].[iDiscount])  AS [Gross Profit],CASE WHEN ([tblSales].[BillAmt])<>0 THEN (SUM(([tblSalesDetails].[Qty]*[tblSalesDetails].[Rate]) - ([tblSalesDetails].[" & cboRate.Text & "]*[tblSalesDetails].[Qty])-[tblSalesDetails].[iDiscount])*100)/([tblSales].[BillAmt]) ELSE 0 END AS [Gross Profit(%)] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvId]=[tblSalesDetails].[InvID] " & sVchType & sCondition & " AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' GROUP BY [tblSales].[InvID],[tblSales].[InvNo],[tblSales].[InvDate],[tblSales].[VchType],[tblSales].[BillAmt] ORDER BY [InvId]"
+                    strSQL = "SELECT [tblSales].[InvID],[tblSales].[VchType],[tblSales].[InvDate] AS [Date],[tblSales].[InvNo],[tblSales].[BillAmt] AS [Bill Amount],SUM(([tblSalesDetails].[Qty]*[tblSalesDetails].[Rate]) - ([tblSalesDetails].[" & cboRate.Text & "]*[tblSalesDetails].[Qty])-[tblSalesDetails].[iDiscount])  AS [Gross Profit],CASE WHEN ([tblSales].[BillAmt])<>0 THEN (SUM(([tblSalesDetails].[Qty]*[tblSalesDetails].[Rate]) - ([tblSalesDetails].[" & cboRate.Text & "]*[tblSalesDetails].[Qty])-[tblSalesDetails].[iDiscount])*100)/([tblSales].[BillAmt]) ELSE 0 END AS [Gross Profit(%)] FROM [tblSales],[tblSalesDetails] WHERE [tblSales].[InvId]=[tblSalesDetails].[InvID] AND [tblSales].[Cancelled]='False' " & sVchType & sCondition & " AND [tblSales].[InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' GROUP BY [tblSales].[InvID],[tblSales].[InvNo],[tblSales].[InvDate],[tblSales].[VchType],[tblSales].[BillAmt] ORDER BY [InvId]"
                     sReport.grd.Column(1).Visible = False
                     sReport.SetWindow("Sales", cboVchType.Text)
                     sReport.MdiParent = frmMain
@@ -728,7 +728,7 @@ Public Class frmSalesReport
                     End If
                     Dim sCondition As String
                     sCondition = " AND [CostCenterId] IN (" & sCC & ") "
-                    strSQL = "SELECT [InvDate] AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable Amount],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt])AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM  [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY [InvDate] ORDER BY  [InvDate]"
+                    strSQL = "SELECT CONVERT(DATE,[InvDate]) AS [Date],SUM([GrossAmt]) AS [Gross Amount],SUM([iDiscount]) AS [Item Discount],SUM([Taxable]) AS [Taxable Amount],SUM([NonTaxable]) AS [Non Taxable],SUM([TaxAmt])AS [Tax Amount],SUM([NetAmt])AS [Net Amount],SUM([BillAmt]) AS [Bill Amount]  FROM  [tblSales] WHERE [Cancelled]='False' AND [InvDate] BETWEEN '" & sFromDate & "' AND '" & sToDate & "' " & strCondition2 & strCondition & sVchType & sCondition & " GROUP BY CONVERT(DATE,[InvDate]) ORDER BY  CONVERT(DATE,[InvDate])"
                     sReport.MdiParent = frmMain
                     sReport.Show()
                     sReport.Activate()

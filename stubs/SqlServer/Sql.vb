@@ -413,7 +413,7 @@ Public Module Sql
                     If len.Success Then rep = "substr(" & rep & ",1," & len.Groups(1).Value & ")"
                 Case "int", "bigint", "bit" : rep = "CAST(" & expr & " AS INTEGER)"
                 Case "float" : rep = "CAST(" & expr & " AS REAL)"
-                Case "datetime" : rep = "strftime('%Y-%m-%d %H:%M:%S'," & expr & ")"
+                Case "datetime" : rep = "strftime('%Y-%m-%d " & If(typ.Trim().ToLowerInvariant() = "date", "00:00:00", "%H:%M:%S") & "'," & expr & ")"
                 Case Else : rep = expr
             End Select
             t(i).Text = rep

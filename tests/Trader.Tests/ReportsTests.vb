@@ -81,7 +81,7 @@ Public Class ReportsTests
         SeedItem(8102, "SR-B", 30)
         Dim day As Date = #5/4/2026#
         Dim first As Integer = SaveBill("Sales", day, "SR-A1", "SR-B1")
-        SaveBill("Sales", day, "SR-A1")
+        Dim second As Integer = SaveBill("Sales", day, "SR-A1")
         Session.Main.SalesRepToolStripMenuItem.PerformClick()
         Dim f As frmSalesReport = Trader.My.MyProject.Forms.frmSalesReport
         Pump.Until(Function() Not f.bw.IsBusy AndAlso f.clbCostCenter.Items.Count > 0)
@@ -122,6 +122,39 @@ Public Class ReportsTests
         f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes("DayBookUserWise")
         r = Report(Sub() f.btnShow.PerformClick())
         Assert.Equal("130.00", r.grd.Cell(3, Col(r, "Bill Amount")).Text)
+
+        ' Bills of one day at two times of day make one row of the day summary.
+        Db.ExecuteQuery("UPDATE [tblSales] SET [InvDate]='2026-05-04T09:00:00' WHERE [InvId]=" & first)
+        Db.ExecuteQuery("UPDATE [tblSales] SET [InvDate]='2026-05-04T15:00:00' WHERE [InvId]=" & second)
+        f.trvMain.SelectedNode = f.trvMain.Nodes("Summary").Nodes("SummaryCustomer")
+        r = Report(Sub() f.btnShow.PerformClick())
+        Assert.Equal({"04-May-2026", "130.00", "Total"}, {r.grd.Cell(1, 1).Text, r.grd.Cell(1, Col(r, "Bill Amount")).Text, r.grd.Cell(2, 1).Text})
+
+        ' With the first bill on credit, the cash mode leaves its items out of the customer item
+        ' summary.
+        Db.ExecuteQuery("UPDATE [tblSales] SET [MOP]='Credit' WHERE [InvId]=" & first)
+        f.trvMain.SelectedNode = f.trvMain.Nodes("Summary").Nodes("SummaryCustomerItem")
+        f.cboMOP.SelectedIndex = f.cboMOP.FindStringExact("Cash")
+        r = Report(Sub() f.btnShow.PerformClick())
+        Assert.Equal({"SR-A", "1.00", "Total"}, {r.grd.Cell(1, 1).Text, r.grd.Cell(1, Col(r, "Qty")).Text, r.grd.Cell(2, 1).Text})
+
+        ' With the second bill cancelled too, the item detail has no cash lines, and of all modes
+        ' only the credit bill's two lines; the item-wise bill and profit lists have the credit bill
+        ' alone, the category and manufacturer summaries its two items.
+        Db.ExecuteQuery("UPDATE [tblSales] SET [Cancelled]='True' WHERE [InvId]=" & second)
+        f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes("CustomerDaybookDetail")
+        Assert.Equal(1, Report(Sub() f.btnShow.PerformClick()).grd.Rows)
+        f.cboMOP.SelectedIndex = 0
+        Assert.Equal(4, Report(Sub() f.btnShow.PerformClick()).grd.Rows)
+        For Each node As String In {"DayBookItemBill", "BillWiseProfit"}
+            f.trvMain.SelectedNode = f.trvMain.Nodes("Daybook").Nodes(node)
+            Assert.Equal(3, Report(Sub() f.btnShow.PerformClick()).grd.Rows)
+        Next
+        For Each node As String In {"DayBookCategory", "DayBookMnf"}
+            f.trvMain.SelectedNode = f.trvMain.Nodes("Summary").Nodes(node)
+            r = Report(Sub() f.btnShow.PerformClick())
+            Assert.Equal("2.00", r.grd.Cell(1, Col(r, "Qty")).Text)
+        Next
         f.Close()
     End Sub
 
